@@ -1,0 +1,41 @@
+Imports System.Windows.Forms
+Imports PPLib
+
+Public Class FormMessagePrint
+    Inherits System.Windows.Forms.Form
+    ' ユーザーがキャンセルしたかどうかを表す
+    Private _cancel As Boolean
+    Private TimerBrink As New Timer()
+
+    ''' <summary>
+    ''' Cancel only records the button press. Clicking does not close the form, so the caller has to
+    ''' poll this property.
+    ''' </summary>
+    Public ReadOnly Property Cancel() As Boolean
+        Get
+            Return Me._cancel
+        End Get
+    End Property
+
+    Private Sub FormMessagePrint_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        Me._cancel = False
+        Me.LabelCount.Text = ""
+
+        'Timer 点滅
+        TimerBrink.Interval = 800
+        AddHandler TimerBrink.Tick, AddressOf Me.TimerBrink_Tick
+        TimerBrink.Enabled = True
+
+    End Sub
+    Private Sub TimerBrink_Tick(ByVal sender As Object, ByVal e As EventArgs)
+        ' Xor True flips the label on every 800 ms tick, which gives one full blink every 1.6
+        ' seconds.
+        Me.LabelWaitMessage.Visible = Me.LabelWaitMessage.Visible Xor True
+    End Sub
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Me._cancel = True
+    End Sub
+
+
+End Class

@@ -1,0 +1,27 @@
+Public Class FormMessagePrint
+    Private TimerBrink As New Timer
+    Private _cancel As Boolean
+
+    Public ReadOnly Property Cancel() As Boolean
+        Get
+            Return Me._cancel
+        End Get
+
+    End Property
+    Private Sub FormMessagePrint_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me._cancel = False
+        ' The label toggles every 800 ms, so one full blink cycle takes 1.6 seconds.
+        Me.TimerBrink.Interval = 800
+        AddHandler Me.TimerBrink.Tick, AddressOf Me.TimerBrink_Tick
+        Me.TimerBrink.Enabled = True
+
+    End Sub
+    Private Sub TimerBrink_Tick(ByVal sender As Object, ByVal e As EventArgs)
+        Me.LabelWaitMessage.Visible = Not Me.LabelWaitMessage.Visible
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ' This only sets the flag and leaves the form open, so the caller has to read Cancel.
+        Me._cancel = True
+    End Sub
+End Class

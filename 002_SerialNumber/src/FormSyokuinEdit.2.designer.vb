@@ -1,0 +1,54 @@
+Partial Class FormSyokuinEdit
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents PanelKihon As System.Windows.Forms.Panel
+    Friend WithEvents TextBoxSyokuinMyNumber As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents PanelMyNumber As System.Windows.Forms.Panel
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents ComboBoxIdent As SerialNumber.ComboBoxEx
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxMikakuninRiyu As System.Windows.Forms.TextBox
+    Friend WithEvents PanelHaigusya As System.Windows.Forms.Panel
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents ComboBoxHaigusyaSyougai As SerialNumber.ComboBoxEx
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxHaigusyaBirthDay As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxHaigusyaName As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents RadioButtonHaigusyaKoujo As System.Windows.Forms.RadioButton
+    Friend WithEvents TextBoxHaigusyaMyNumber As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents ComboBoxHaigusyaDoukyo As SerialNumber.ComboBoxEx
+    Friend WithEvents PanelKazoku As System.Windows.Forms.Panel
+    Friend WithEvents TextBoxHaikiDate As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents PanelHaiki As System.Windows.Forms.Panel
+    Friend WithEvents RadioButtonHaiki As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButtonHaikiNone As System.Windows.Forms.RadioButton
+    Friend WithEvents PanelTop As System.Windows.Forms.Panel
+    Friend WithEvents ButtonCancel As System.Windows.Forms.Button
+    Friend WithEvents ButtonSave As System.Windows.Forms.Button
+    Friend WithEvents ButtonClose As System.Windows.Forms.Button
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents LabelSyokuinID As System.Windows.Forms.Label
+    Friend WithEvents LabelTaisyokuDate As System.Windows.Forms.Label
+    Friend WithEvents LabelNyusyokuDate As System.Windows.Forms.Label
+    Friend WithEvents LabelSyokuinBirthDay As System.Windows.Forms.Label
+    Friend WithEvents LabelSyokuinSex As System.Windows.Forms.Label
+    Friend WithEvents LabelSyokuinName As System.Windows.Forms.Label
+    Friend WithEvents ComboBoxHaigusyaRoujinKubun As SerialNumber.ComboBoxEx
+    Friend WithEvents LabelDigit As System.Windows.Forms.Label
+    Friend WithEvents TextBoxHaigusyaFurigana As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents PanelKihonTitle As System.Windows.Forms.Panel
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,27 @@
+Imports System.IO
+
+Public Class ClassFileWatcher
+
+
+    Private watcher As FileSystemWatcher = Nothing
+
+    Public Sub New(ByVal Filename)
+
+        MyBase.New()
+        watcher = New System.IO.FileSystemWatcher
+        watcher.Path = System.IO.Path.GetDirectoryName(Filename)
+        ' Only LastWrite changes raise Changed, so creating, renaming or deleting the file goes
+        ' unnoticed.
+        watcher.NotifyFilter = System.IO.NotifyFilters.LastWrite
+        watcher.Filter = System.IO.Path.GetFileName(Filename)
+        watcher.SynchronizingObject = Me
+        AddHandler watcher.Changed, AddressOf watcher_Changed
+        ' Set last so no event fires before the watcher is fully configured.
+        watcher.EnableRaisingEvents = True
+
+    End Sub
+
+    Private Sub watcher_Changed()
+    End Sub
+
+End Class
