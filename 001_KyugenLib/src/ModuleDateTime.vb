@@ -1,10 +1,9 @@
 Imports System.Globalization
 
 ''' <summary>
-''' Declared without an access modifier, so the module is Friend and its members can be reached only
-''' inside this assembly.
+''' Public, so that the programs that reference this library reach its members.
 ''' </summary>
-Module ModuleDateTime
+Public Module ModuleDateTime
 
 #Region "wareki"
 
