@@ -23,12 +23,6 @@ Module ModuleIniFile
     Public Const SEC_PRINT As String = "PRINT"  '2012.1.11台帳プリント
     Public Const KEY_PRINT_ORDER As String = "ORDER"     '0 , 1
 
-    ''' <summary>
-    ''' ANSI entry points, so values are converted to and from the system code page.
-    ''' </summary>
-    Public Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
-    Public Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-
     Public Function GetiniFile(ByVal lpszSection As String, ByVal lpszKey As String, Optional ByVal Defaults As String = "", Optional ByVal fileName As String = "") As String
         Dim cRet As Integer
         Dim rtn As String = ""
