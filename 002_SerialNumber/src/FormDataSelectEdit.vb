@@ -48,7 +48,7 @@ Public Class FormDataSelectEdit
     Private Sub TextBoxName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxName.KeyPress
         Dim t_box As TextBox = DirectCast(sender, TextBox)
         '入力文字のチェック
-        If IsMaxLength(t_box, e.KeyChar) = False Then
+        If IsMaxLength(t_box, e.KeyChar) = vbNullChar Then
             ' Marking the key handled drops the character, so it never reaches the text.
             e.Handled = True
             Exit Sub

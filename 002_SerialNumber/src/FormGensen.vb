@@ -496,7 +496,7 @@ Public Class FormGensen
         '
         Call SetComboBoxSyozoku()
         '
-        If LogUser.UserAuth <= enumUserAuth.ReadOnly Then
+        If LogUser.UserAuth <= enumUserAuth.GeneralUser Then
             '閲覧宛ゲストの場合
             'A5（受給者）のみ有効
             '
@@ -510,7 +510,7 @@ Public Class FormGensen
             YousikiArray(3).Enabled = True
         End If
         '
-        If LogUser.UserAuth >= enumUserAuth.Management Then
+        If LogUser.UserAuth >= enumUserAuth.AdminUser Then
             '管理以上なら
             ButtonServer.Visible = True
         Else

@@ -319,9 +319,9 @@ Public Class FormMain
 
         Else
             If ModuleLogUser.LoginErrorEnd = False And ModuleLogUser.LoginCancel = False Then
-                Dim Frm As Object
-                For Each Frm In Application.OpenForms
-                    If TypeOf Frm Is FormSyokuinEdit Then
+                Dim OpenForm As Object
+                For Each OpenForm In Application.OpenForms
+                    If TypeOf OpenForm Is FormSyokuinEdit Then
                         MessageBox.Show(Me, "職員情報画面を閉じてから終了してください。", Me.Text,
                                         System.Windows.Forms.MessageBoxButtons.OK,
                                         System.Windows.Forms.MessageBoxIcon.Information)
@@ -331,7 +331,7 @@ Public Class FormMain
                 Next
 
                 '廃棄対象者アラート
-                If ModuleLogUser.LogUser.UserAuth >= enumAuth.Gamen_Shori AndAlso ModuleApplication.MyNumberHaikiPattern = enumHaikiPattern.Logout Then
+                If ModuleLogUser.LogUser.UserAuth >= enumUserAuth.AdminUser AndAlso ModuleApplication.MyNumberHaikiPattern = enumAutoHaiki.Shutdown Then
                     Dim NumberDB As New ClassNumberDB()
                     NumberDB.NumberOpen()
                     Try
@@ -566,7 +566,7 @@ Public Class FormMain
 
             '廃棄対象者アラート
             ModuleApplication.MyNumberHaikiPattern = GetMyNumberHaiki(NumberDB.DBNumber)
-            If ModuleLogUser.LogUser.UserAuth >= enumAuth.Gamen_Shori AndAlso ModuleApplication.MyNumberHaikiPattern = enumHaikiPattern.Logon Then
+            If ModuleLogUser.LogUser.UserAuth >= enumUserAuth.AdminUser AndAlso ModuleApplication.MyNumberHaikiPattern = enumAutoHaiki.StartUp Then
                 If CheckHaikiList(NumberDB.DBNumber) = True Then
                     '表示処理を行う
                     MessageBox.Show(Me, "廃棄予定日を超過した職員が存在するため" + vbCrLf + "廃棄者一覧を表示します。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -586,12 +586,12 @@ Public Class FormMain
 
         End Try
 
-        If ModuleLogUser.LogUser.UserAuth >= enumAuth.TokkenSyori Then
+        If ModuleLogUser.LogUser.UserAuth >= enumUserAuth.SystemUser Then
             ButtonLog.Enabled = True
         Else
             ButtonLog.Enabled = False
         End If
-        If ModuleLogUser.LogUser.UserAuth >= enumAuth.Gamen_Shori Then
+        If ModuleLogUser.LogUser.UserAuth >= enumUserAuth.AdminUser Then
             ButtonUser.Enabled = True
             ButtonTaisyoku.Enabled = True
         Else

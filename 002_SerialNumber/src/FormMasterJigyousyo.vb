@@ -122,7 +122,7 @@ Public Class FormMasterJigyousyo
     End Sub
     Private Sub TextBoxJigyousyoName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxJigyousyoName.KeyPress
         Dim txt As TextBox = CType(sender, TextBox)
-        If IsMaxLength(txt, e.KeyChar) = False Then e.Handled = True
+        If IsMaxLength(txt, e.KeyChar) = vbNullChar Then e.Handled = True
     End Sub
 
     Private Sub TextBoxJigyousyoNumber_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxJigyousyoNumber.Enter
@@ -136,7 +136,7 @@ Public Class FormMasterJigyousyo
         txt.BackColor = LOST_COLOR
     End Sub
     Private Sub TextBoxJigyousyoNumber_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxJigyousyoNumber.KeyPress
-        If IsKeyNumeric(e.KeyChar) = False Then e.Handled = True
+        If IsKeyNumeric(e.KeyChar) = vbNullChar Then e.Handled = True
     End Sub
 
     Private Sub ComboBoxNumberHaiki_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxNumberHaiki.Enter

@@ -191,7 +191,7 @@ Partial Public Class FormSyokuinEdit
             HaigusyaData = GetControlData(Me.PanelHaigusya)
 
             'ログファイルの書込み
-            SetLogUser(DBNumber, LogUser)
+            SetLogUser(DB_NUMBER.DBNumber, LogUser)
 
             result = True
 
@@ -241,7 +241,7 @@ Partial Public Class FormSyokuinEdit
         text.AppendLine(")")
         ' The command has to be bound to the open transaction, because a command run without it on
         ' a connection with a pending transaction is rejected.
-        Dim command As OleDbCommand = New OleDbCommand(text.ToString(), DBNumber, trans)
+        Dim command As OleDbCommand = New OleDbCommand(text.ToString(), DB_NUMBER.DBNumber, trans)
 
         command.CreateParameter()
         ' OLE DB binds parameters by position, not by name, so these Add calls must stay in the
@@ -277,7 +277,7 @@ Partial Public Class FormSyokuinEdit
         Dim result As Boolean = False
 
         ' トランザクション開始
-        Dim trans As OleDbTransaction = DBNumber.BeginTransaction()
+        Dim trans As OleDbTransaction = DB_NUMBER.DBNumber.BeginTransaction()
 
         Try
             Dim text As System.Text.StringBuilder
@@ -290,7 +290,7 @@ Partial Public Class FormSyokuinEdit
             ' Family rows are keyed by both the employee ID and the employee's birth day, so both
             ' must match the values used in the inserts below.
             text.AppendLine("  AND SYOKUIN_BIRTH_DAY = @SYOKUIN_BIRTH_DAY")
-            command = New OleDbCommand(text.ToString(), DBNumber, trans)
+            command = New OleDbCommand(text.ToString(), DB_NUMBER.DBNumber, trans)
             command.Parameters.Add("@SYOKUIN_ID", OleDbType.Integer).Value = CInt(_syokuinID)
             command.Parameters.Add("@SYOKUIN_BIRTH_DAY", OleDbType.Date).Value = CDate(_birthDay)
             command.ExecuteNonQuery()
@@ -483,7 +483,7 @@ Partial Public Class FormSyokuinEdit
 
     Private Sub TextBoxSyokuinMyNumber_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxSyokuinMyNumber.KeyPress
         ' Any key rejected by IsKeyNumeric is dropped, so only keys it accepts reach the text box.
-        If IsKeyNumeric(e.KeyChar) = False Then
+        If IsKeyNumeric(e.KeyChar) = vbNullChar Then
             e.Handled = True
         End If
     End Sub
@@ -508,7 +508,7 @@ Partial Public Class FormSyokuinEdit
 
     Private Sub TextBoxHaikiDate_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxHaikiDate.KeyPress
         Dim textBox As TextBox = DirectCast(sender, TextBox)
-        If IsKeyDate(textBox, e.KeyChar) = False Then
+        If IsKeyDate(textBox, e.KeyChar) = vbNullChar Then
             e.Handled = True
         End If
     End Sub
@@ -570,7 +570,7 @@ Partial Public Class FormSyokuinEdit
     Private Sub TextBoxMikakuninSonota_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxMikakuninSonota.KeyPress
         Dim textbox As TextBox = DirectCast(sender, TextBox)
         ' Keys rejected by IsMaxLength are dropped.
-        If IsMaxLength(textbox, e.KeyChar) = False Then
+        If IsMaxLength(textbox, e.KeyChar) = vbNullChar Then
             e.Handled = True
         End If
     End Sub
@@ -589,7 +589,7 @@ Partial Public Class FormSyokuinEdit
 
     Private Sub TextBoxMikakunin_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxMikakuninRiyu.KeyPress
         Dim textBox As TextBox = DirectCast(sender, TextBox)
-        If IsMaxLength(textBox, e.KeyChar) = False Then
+        If IsMaxLength(textBox, e.KeyChar) = vbNullChar Then
             e.Handled = True
         End If
     End Sub
@@ -611,7 +611,7 @@ Partial Public Class FormSyokuinEdit
 
     Private Sub TextBoxHaigusyaName_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxHaigusyaName.KeyPress
         Dim textbox As TextBox = DirectCast(sender, TextBox)
-        If IsMaxLength(textbox, e.KeyChar) = False Then
+        If IsMaxLength(textbox, e.KeyChar) = vbNullChar Then
             e.Handled = True
         End If
     End Sub
@@ -630,7 +630,7 @@ Partial Public Class FormSyokuinEdit
 
     Private Sub TextBoxHaigusyaFurigana_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxHaigusyaFurigana.KeyPress
         Dim textbox As TextBox = DirectCast(sender, TextBox)
-        If IsMaxLength(textbox, e.KeyChar) = False Then
+        If IsMaxLength(textbox, e.KeyChar) = vbNullChar Then
             e.Handled = True
         End If
     End Sub

@@ -30,7 +30,7 @@ Partial Public Class FormSyokuinEdit
     Private Sub TextBoxHaigusyaBirthDay_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxHaigusyaBirthDay.KeyPress
         Dim txtbx As TextBox = DirectCast(sender, TextBox)
         ' Keys that cannot belong to a date are dropped before they reach the box.
-        If IsKeyDate(txtbx, e.KeyChar) = False Then
+        If IsKeyDate(txtbx, e.KeyChar) = vbNullChar Then
             ' 入力形式の入らないキーだった場合 イベントをキャンセル
             e.Handled = True
         End If
@@ -89,7 +89,7 @@ Partial Public Class FormSyokuinEdit
     ' テキストボックス KeyPress イベント
     Private Sub TextBoxHaigusyaMyNumber_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxHaigusyaMyNumber.KeyPress
         ' 数字入力型のキーコードは 48～57 をセット
-        If IsKeyNumeric(e.KeyChar) = False Then
+        If IsKeyNumeric(e.KeyChar) = vbNullChar Then
             ' Any non-digit key is dropped.
             e.Handled = True
         End If
@@ -382,21 +382,21 @@ Partial Public Class FormSyokuinEdit
     Private Sub dataGridViewTextBoxHirakana_KeyPress(sender As Object, e As KeyPressEventArgs)
         Dim txtbx As TextBox = DirectCast(sender, TextBox)
         ' Keys past the box's maximum length are dropped.
-        If IsMaxLength(txtbx, e.KeyChar) = False Then
+        If IsMaxLength(txtbx, e.KeyChar) = vbNullChar Then
             e.Handled = True
         End If
     End Sub
 
     Private Sub dataGridViewTextBoxNumeric_KeyPress(sender As Object, e As KeyPressEventArgs)
         ' 数字入力型のキーコードは 48～57 をセット
-        If IsKeyNumeric(e.KeyChar) = False Then
+        If IsKeyNumeric(e.KeyChar) = vbNullChar Then
             e.Handled = True
         End If
     End Sub
 
     Private Sub dataGridViewTextBoxDate_KeyPress(sender As Object, e As KeyPressEventArgs)
         Dim txtbx As TextBox = DirectCast(sender, TextBox)
-        If IsKeyDate(txtbx, e.KeyChar) = False Then
+        If IsKeyDate(txtbx, e.KeyChar) = vbNullChar Then
             ' 入力形式の入らないキーだった場合 イベントをキャンセル
             e.Handled = True
         End If

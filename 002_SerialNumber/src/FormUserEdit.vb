@@ -87,7 +87,7 @@ Public Class FormUserEdit
 
     Private Sub TextBoxUserName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxUserName.KeyPress
         Dim _txt As TextBox = DirectCast(sender, TextBox)
-        If IsMaxLength(_txt, e.KeyChar) = False Then e.Handled = True
+        If IsMaxLength(_txt, e.KeyChar) = vbNullChar Then e.Handled = True
     End Sub
 
     Private Sub ComboBoxAuth_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxAuth.Enter

@@ -500,7 +500,7 @@ Public Class FormUserList
             MessageBox.Show(Me, "権限を選択してください。", Assembly.Title, _
                        MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             ComboBoxAuth.Focus()
-        ElseIf gridList.Rows.Count = 0 AndAlso DirectCast(ComboBoxAuth.Items(ComboBoxAuth.SelectedIndex), ComboItem).Data <> enumUserAuth.RootUser Then
+        ElseIf gridList.Rows.Count = 0 AndAlso DirectCast(ComboBoxAuth.Items(ComboBoxAuth.SelectedIndex), ComboItem).Data <> enumUserAuth.AdminUser Then
             MessageBox.Show(Me, "最初のユーザーは管理者ユーザーで設定してください。", Assembly.Title, _
                            MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             ComboBoxAuth.Focus()
@@ -656,7 +656,7 @@ Public Class FormUserList
 
     Private Sub TextBoxUserName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxUserName.KeyPress
         Dim ctl As TextBox = CType(sender, TextBox)
-        If IsMaxLength(ctl, e.KeyChar) = 0 Then e.Handled = True
+        If IsMaxLength(ctl, e.KeyChar) = vbNullChar Then e.Handled = True
     End Sub
 
     Private Sub ButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
