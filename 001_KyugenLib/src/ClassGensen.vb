@@ -581,7 +581,7 @@ Public Class ClassGensen
                                                 '00/12/06    vvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvv
                                                 If CInt(dr("打出区分")) <> 3 Then
                                                     If IsNumeric(dr("給与控除後")) = True Then
-                                                        XlsReport.Cell("**給与所得控除額").Attr.Format = "#,##0"
+                                                        XlsReport.Cell("**給与所得控除後額").Attr.Format = "#,##0"
                                                         XlsReport.Cell("**給与所得控除後額").Value = CInt(dr("給与控除後"))
                                                     End If
                                                 Else

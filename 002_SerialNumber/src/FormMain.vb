@@ -532,6 +532,7 @@ Public Class FormMain
                     End If
                 End If
             End If
+            MyNumberJigyousyoName = GetJigyousyoName(NumberDB.DBNumber)
 
             Dim DB As New ClassKyuyoDB()
             '給与データベース接続確認

@@ -336,7 +336,7 @@ Partial Public Class FormSyokuinEdit
         S.AppendLine("  NUMBER_MIKAKUNIN,")
         S.AppendLine("  HAIGUSYA_KOUJO,")
         S.AppendLine("  HAIGUSYA_NAME,")
-        S.AppendLine("  HAIFUSYA_FURIGANA,")
+        S.AppendLine("  HAIGUSYA_FURIGANA,")
         S.AppendLine("  HAIGUSYA_BIRTH_DAY,")
         S.AppendLine("  HAIGUSYA_ROUJIN,")
         S.AppendLine("  HAIGUSYA_SYOUGAI,")

@@ -631,7 +631,7 @@ Partial Public Class FormSyokuinEdit
             If MessageBox.Show(Me, "データは変更されています。" + Chr(13) + Chr(10) +
                         "登録して印刷しますか？",
                         Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                If SaveSyokuin() And Not SaveSyokuinKazoku() Then
+                If SaveSyokuin() AndAlso SaveSyokuinKazoku() Then
                     MyNumberData = CStr(GetControlData(PanelMyNumber))
                     HaigusyaData = CStr(GetControlData(PanelHaigusya))
                     KazokuData = CStr(GetControlData(PanelKazoku))

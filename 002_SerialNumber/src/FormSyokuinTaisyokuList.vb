@@ -601,7 +601,7 @@ Public Class FormSyokuinTaisyokuList
 
                     ' The personal number itself is never printed, only a mark showing that a
                     ' valid number is present.
-                    If CheckMyNumber(gridRow.Cells(enumGrid.MyNumber).Value.ToString) Then
+                    If CheckMyNumber(ClassEncrypt.DecryptString(gridRow.Cells(enumGrid.MyNumber).Value.ToString)) Then
                         xls.Cell("**個人番号", 0, LineCount).Value = "○"
                     End If
 

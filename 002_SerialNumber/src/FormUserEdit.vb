@@ -8,7 +8,7 @@ Public Class FormUserEdit
             UserAuthName = _name
         End Sub
     End Structure
-    Private UserAuth As stUserAuth
+    Private UserAuth As New stUserAuth(enumUserAuth.SystemUser, GetUserAuthName(enumUserAuth.SystemUser))
 
 
     Private Sub FormUserEdit_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -118,6 +118,10 @@ Public Class FormUserEdit
                 LogUser.MachineName = Environment.MachineName '操作を行っているマシン名
                 LogUser.LogDateTime = Now '操作時間
                 LogUser.LogComment = Me.TextBoxUserName.Text.Trim
+                Dim cNumberDB As New ClassNumberDB
+                cNumberDB.NumberOpen()
+                SetLogUser(cNumberDB.DBNumber, LogUser)
+                cNumberDB.NumberClose()
 
                 Dim _msg As String = "ユーザー設定しました。" & vbCrLf & "このユーザーで再度ログインを行ってください。"
                 MessageBox.Show(Me, _msg, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
