@@ -520,6 +520,7 @@ Public Class FormMain
                     If dlgMainJigyou.ShowDialog(Me) = vbCancel Then
                         Exit Sub
                     End If
+                    ChangeMyNumberJigyousyoName = (dlgMainJigyou.DialogResult = DialogResult.Yes)
                 End If
             End If
 
