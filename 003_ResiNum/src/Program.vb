@@ -6,8 +6,8 @@ Module Program
 
 
         Dim mainForm As New FormNotifyMain
-        ' Run is given no form, so the loop ends only on Application.Exit, not when a window
-        ' closes.
-        Application.Run()
+        ' Run shows the form, so its Load and Shown run; Shown hides it again and leaves the
+        ' tray icon.
+        Application.Run(mainForm)
     End Sub
 End Module
