@@ -33,7 +33,7 @@ Public Class FormSyokuinList
         Taisyoku = 2
     End Enum
 
-    Private Structure stPrintKazoku
+    Friend Structure stPrintKazoku
         Public FuyouCount As Integer
         Public FuyouMyNumberCount As Integer
         Public NensyouCount As Integer
