@@ -138,6 +138,7 @@ Partial Class FormGensenServer
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.ButtonClose
         Me.ClientSize = New System.Drawing.Size(420, 180)
         Me.Controls.Add(Me.PanelClient)
         Me.Controls.Add(Me.Panel1)

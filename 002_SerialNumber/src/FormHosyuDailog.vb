@@ -9,13 +9,6 @@ Public Class FormHosyuDailog
         Me.TextBoxDatabaseName.Text = ClassNumberDB.DatabaseName
     End Sub
 
-    Private Sub FormHosyuDailog_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        If e.KeyChar = ChrW(Keys.Escape) Then
-            Me.ButtonClose.PerformClick()
-            e.Handled = True
-        End If
-    End Sub
-
     Private Sub ButtonClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClose.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub

@@ -154,6 +154,7 @@ Partial Class FormLogViewOut
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.ButtonClose
         Me.ClientSize = New System.Drawing.Size(500, 210)
         Me.Controls.Add(Me.PanelClient)
         Me.Controls.Add(Me.Panel1)

@@ -21,13 +21,6 @@ Public Class FormLogViewOut
         End Get
     End Property
 
-    Private Sub FormLogViewOut_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        If e.KeyChar = ChrW(Keys.Escape) Then
-            Me.ButtonClose.PerformClick()
-            e.Handled = True
-        End If
-    End Sub
-
     Private Sub RadioButtonCsv_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonCsv.CheckedChanged
         'ファイル名は CSV のときだけ使う
         Me.TextBoxFileName.Enabled = Me.RadioButtonCsv.Checked

@@ -16,13 +16,6 @@ Public Class FormMainJigyousyo
         End Set
     End Property
 
-    Private Sub FormMainJigyousyo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        If e.KeyChar = ChrW(Keys.Escape) Then
-            Me.ButtonClose.PerformClick()
-            e.Handled = True
-        End If
-    End Sub
-
     Private Sub ButtonYes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonYes.Click
         Me.DialogResult = Windows.Forms.DialogResult.Yes
     End Sub

@@ -199,6 +199,7 @@ Partial Class FormSyokuinSearch
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.ButtonClose
         Me.ClientSize = New System.Drawing.Size(561, 410)
         Me.Controls.Add(Me.PanelGrid)
         Me.Controls.Add(Me.PanelInput)

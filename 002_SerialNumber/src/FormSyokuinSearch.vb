@@ -27,13 +27,6 @@ Public Class FormSyokuinSearch
         End Get
     End Property
 
-    Private Sub FormSyokuinSearch_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        If e.KeyChar = ChrW(Keys.Escape) Then
-            Me.ButtonClose.PerformClick()
-            e.Handled = True
-        End If
-    End Sub
-
     Private Sub TextBoxSearch_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxSearch.Enter
         Dim txt As TextBox = DirectCast(sender, TextBox)
         txt.SelectionLength = 0

@@ -220,6 +220,7 @@ Partial Class FormSyokuinTaisyoku
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.ButtonClose
         Me.ClientSize = New System.Drawing.Size(480, 280)
         Me.Controls.Add(Me.PanelClient)
         Me.Controls.Add(Me.Panel1)

@@ -75,10 +75,8 @@ Public Class FormSyokuinTaisyoku
     End Sub
 
     Private Sub FormSyokuinTaisyoku_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        If e.KeyChar = ChrW(Keys.Escape) Then
-            Me.ButtonClose.PerformClick()
-            e.Handled = True
-        ElseIf e.KeyChar = ChrW(Keys.Return) Then
+        ' ESC は CancelButton（ButtonClose）が受ける
+        If e.KeyChar = ChrW(Keys.Return) Then
             Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
             e.Handled = True
         End If
