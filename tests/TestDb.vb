@@ -1,0 +1,66 @@
+Imports Mono.Data.Sqlite
+Imports Xunit
+
+' The tests share the programs' static database paths, so they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Test databases: a fresh DB_PN.MDB from the shipped schema and the payroll host's KYUUYO, SYOKUIN and
+''' KIHON.MDB from stubs/Payroll, in a new temporary folder, with the programs pointed at them.
+''' </summary>
+Public Module TestDb
+
+    ''' <summary>
+    ''' Lays the databases, points SerialNumber's ClassNumberDB.DatabaseName and ClassKyuyoDB.KyuyoDatabaseName
+    ''' and KyugenLib's ClassKyuyoDB.KyuyoFolder at them (with "\" as the programs join paths) and returns the
+    ''' folder. Forms that hold a ClassNumberDB must be made after this.
+    ''' </summary>
+    Public Function NewTestDb() As String
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "pn-test-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim source As String = AppDomain.CurrentDomain.BaseDirectory & "/"
+        RunSql(folder & "/DB_PN.MDB", source & "DB_PN.sql")
+        For Each name As String In {"KYUUYO", "SYOKUIN", "KIHON"}
+            RunSql(folder & "/" & name & ".MDB", source & "Payroll/" & name & ".sql")
+        Next
+        SerialNumber.ClassNumberDB.DatabaseName = folder & "\DB_PN.MDB"
+        SerialNumber.ClassKyuyoDB.KyuyoDatabaseName.Kyuuyo = folder & "\KYUUYO.MDB"
+        SerialNumber.ClassKyuyoDB.KyuyoDatabaseName.Syokuin = folder & "\SYOKUIN.MDB"
+        SerialNumber.ClassKyuyoDB.KyuyoDatabaseName.Kihon = folder & "\KIHON.MDB"
+        KyugenLib.ClassKyuyoDB.KyuyoFolder = folder
+        Return folder
+    End Function
+
+    ''' <summary>Runs SQL statements on a database file of the folder, e.g. Exec(folder, "SYOKUIN.MDB", "UPDATE ...").</summary>
+    Public Sub Exec(folder As String, file As String, sql As String)
+        Using c As New SqliteConnection("Data Source=" & folder & "/" & file)
+            c.Open()
+            Using cmd As New SqliteCommand(sql, c)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>The rows of a query on a database file of the folder, each row's values joined by "|".</summary>
+    Public Function Rows(folder As String, file As String, sql As String) As List(Of String)
+        Rows = New List(Of String)
+        Using c As New SqliteConnection("Data Source=" & folder & "/" & file)
+            c.Open()
+            Using cmd As New SqliteCommand(sql, c), r As SqliteDataReader = cmd.ExecuteReader()
+                While r.Read()
+                    Rows.Add(String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(i) If(TypeOf r.GetValue(i) Is Date, Format(r.GetValue(i), "yyyy-MM-dd"), Convert.ToString(r.GetValue(i))))))
+                End While
+            End Using
+        End Using
+    End Function
+
+    Private Sub RunSql(file As String, sqlFile As String)
+        Using c As New SqliteConnection("Data Source=" & file)
+            c.Open()
+            Using cmd As New SqliteCommand(IO.File.ReadAllText(sqlFile), c)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+End Module
