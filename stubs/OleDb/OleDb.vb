@@ -22,9 +22,9 @@ Namespace Global.System.Data.OleDb
             Next
         End Sub
 
-        ' Only Data Source is read; the password keys are accepted and left alone. A missing file fails, as in Jet.
+        ' Only Data Source is read; the password keys are accepted and left alone.
         Public Sub Open()
-            Sqlite = New SqliteConnection("Data Source=" & LocalPath(Regex.Match(ConnectionString, "Data Source=([^;]*)").Groups(1).Value) & ";FailIfMissing=True")
+            Sqlite = New SqliteConnection("Data Source=" & LocalPath(Regex.Match(ConnectionString, "Data Source=([^;]*)").Groups(1).Value))
             Sqlite.Open()
         End Sub
 
@@ -66,7 +66,6 @@ Namespace Global.System.Data.OleDb
         Friend Function Attach(file As String) As String
             file = LocalPath(file)
             If Not Attached.ContainsKey(file) Then
-                If Not IO.File.Exists(file) Then Throw New IO.FileNotFoundException("Could not find file '" & file & "'.")
                 Using c As New SqliteCommand("ATTACH DATABASE ? AS ext" & Attached.Count, Sqlite)
                     c.Parameters.Add(New SqliteParameter With {.Value = file})
                     c.ExecuteNonQuery()
@@ -76,12 +75,14 @@ Namespace Global.System.Data.OleDb
             Return Attached(file)
         End Function
 
-        ' "\" becomes "/", and as on Windows the case of the file name does not matter.
+        ' The database file: "\" becomes "/", and as on Windows the case of the file name does not matter. A missing
+        ' file fails, as in Jet, and is never created.
         Friend Shared Function LocalPath(file As String) As String
             file = file.Replace("\", "/")
             Dim folder = IO.Path.GetDirectoryName(file)
-            If Not IO.Directory.Exists(folder) Then Return file
-            Return If(IO.Directory.GetFiles(folder).FirstOrDefault(Function(f) String.Equals(IO.Path.GetFileName(f), IO.Path.GetFileName(file), StringComparison.OrdinalIgnoreCase)), file)
+            If IO.Directory.Exists(folder) Then file = If(IO.Directory.GetFiles(folder).FirstOrDefault(Function(f) String.Equals(IO.Path.GetFileName(f), IO.Path.GetFileName(file), StringComparison.OrdinalIgnoreCase)), file)
+            If Not IO.File.Exists(file) Then Throw New IO.FileNotFoundException("Could not find file '" & file & "'.")
+            Return file
         End Function
 
         Friend Shared Function JetText(d As Date) As String
