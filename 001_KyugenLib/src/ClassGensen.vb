@@ -64,7 +64,8 @@ Public Class ClassGensen
             '===============================================================================
             '   ログインユーザー情報取得
             '===============================================================================
-            LogUser = Runtime.InteropServices.Marshal.PtrToStructure(_logUser, LogUser.GetType())
+            Dim u As Object = Runtime.InteropServices.GCHandle.FromIntPtr(_logUser).Target
+            LogUser.UserID = u.UserID : LogUser.Password = u.Password : LogUser.UserAuth = u.UserAuth
 
             '年度取得
             Dim kd As New ClassKyuyoDB

@@ -259,10 +259,9 @@ Public Class FormGensen
         End If
 
         'ログインユーザー情報のアドレス取得
-        Dim ptr As IntPtr = Marshal.AllocHGlobal(Marshal.SizeOf(LogUser))
+        ' A handle, as Mono marshals no Date field (LogDateTime) into memory.
+        Dim ptr As IntPtr = GCHandle.ToIntPtr(GCHandle.Alloc(LogUser))
         Try
-            Call Marshal.StructureToPtr(LogUser, ptr, False)
-
             Dim server As New stNetworkServer      '使用しているサーバー
             Dim server2 As stNetworkServer      '使用しているサーバー
 
@@ -367,7 +366,7 @@ Public Class FormGensen
                 End Try
             Loop
         Finally
-            Marshal.FreeHGlobal(ptr)
+            GCHandle.FromIntPtr(ptr).Free()
         End Try
     End Sub
 
