@@ -1,0 +1,187 @@
+Imports System.Reflection
+Imports Xunit
+
+''' <summary>
+''' The dialogs that the jobs open, as the program joins them: the business-name question at start-up,
+''' 退職者情報's choice reaching the retiree list, the staff search, backup and restore, and the server that
+''' FormGensen keeps in S_SERVER.
+''' </summary>
+Public Class FormsTests
+    Implements IDisposable
+
+    ' The tests keep PN.ini in their own folder; the caller's comes back afterwards.
+    Private ReadOnly config As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", config)
+    End Sub
+
+    ' Calls act once with the first open form that matches, from inside whichever modal loop runs then.
+    Private Shared Sub WhenShown(match As Func(Of Form, Boolean), act As Action(Of Form))
+        Dim tm As New Timer With {.Interval = 100, .Enabled = True}
+        AddHandler tm.Tick, Sub()
+                                Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(match)
+                                If f IsNot Nothing Then tm.Dispose() : act(f)
+                            End Sub
+    End Sub
+
+    Private Shared Function IsMessageBox(f As Form) As Boolean
+        Return f.GetType.Name = "MessageBoxForm"
+    End Function
+
+    Private Shared Function Ids(grid As DataGridView, column As Integer) As List(Of Integer)
+        Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(column).Value)).ToList()
+    End Function
+
+    ' Lays a test database with the payroll staff copied into M_SYOKUIN, as 個人番号登録 does when it opens.
+    Private Shared Function StaffDb() As String
+        Dim folder As String = NewTestDb()
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
+        Using list As New SerialNumber.FormSyokuinList
+            list.Show()
+        End Using
+        Return folder
+    End Function
+
+    <Fact>
+    Public Sub StartUpAsksAboutADifferentBusinessNameAndRenamesOnYes()
+        Dim folder As String = NewTestDb()
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
+        IO.Directory.CreateDirectory(folder & "/evtarex")
+        IO.File.WriteAllLines(folder & "/evtarex/PN.ini", {"[DATABASE]", "PN_DATA=" & folder & "/DB_PN.MDB",
+            "KYUYO_DATA=" & folder & "/KYUUYO.MDB", "SYOKUIN_DATA=" & folder & "/SYOKUIN.MDB", "KIHON_DATA=" & folder & "/KIHON.MDB"})
+        Exec(folder, "DB_PN.MDB", "INSERT INTO M_USER (ID, USER_ID, USER_PASS, USER_NAME, USER_AUTH, USER_DEL) VALUES (1, 'kanri1', 'pass123', '管理', 3, 0)")
+        Exec(folder, "DB_PN.MDB", "INSERT INTO M_JIGYOUSYO (ID, JIGYOUSYO_NAME) VALUES (1, '旧商事')")
+        Dim asked As String = ""
+        WhenShown(Function(f) TypeOf f Is SerialNumber.FormLogin,
+                  Sub(f)
+                      Dim login = DirectCast(f, SerialNumber.FormLogin)
+                      login.TextBoxUser.Text = "kanri1"
+                      login.TextBoxPassword.Text = "pass123"
+                      WhenShown(Function(g) TypeOf g Is SerialNumber.FormMainJigyousyo,
+                                Sub(g)
+                                    Dim dlg = DirectCast(g, SerialNumber.FormMainJigyousyo)
+                                    asked = dlg.TextBoxMyNumberName.Text & "/" & dlg.TextBoxKyuyoName.Text
+                                    dlg.ButtonYes.PerformClick()
+                                End Sub)
+                      login.ButtonLogin.PerformClick()
+                  End Sub)
+        Dim main As New SerialNumber.FormMain
+        main.Show()
+        Application.DoEvents()
+        main.Dispose()
+        Assert.Equal("旧商事/株式会社サンプル商事", asked)
+        Assert.Equal({"株式会社サンプル商事"}, Rows(folder, "DB_PN.MDB", "SELECT JIGYOUSYO_NAME FROM M_JIGYOUSYO"))
+    End Sub
+
+    <Fact>
+    Public Sub RetireeConditionReachesTheListAndIsOfferedAgain()
+        Dim folder As String = StaffDb()
+        Dim dlg As New SerialNumber.FormSyokuinTaisyoku
+        dlg.Show()
+        ' A date that is no date keeps the dialog open.
+        Dim warned As Boolean = False
+        WhenShown(AddressOf IsMessageBox, Sub(f)
+                                              warned = True
+                                              f.Close()
+                                          End Sub)
+        dlg.TextBoxTaisyokuDate.Text = "R9.13.40"
+        dlg.ButtonOk.PerformClick()
+        Assert.True(warned)
+        Assert.Equal(DialogResult.None, dlg.DialogResult)
+
+        dlg.TextBoxTaisyokuDate.Text = "H31.4.1"
+        dlg.CheckBoxSetDate.Checked = True
+        dlg.ButtonOk.PerformClick()
+        Assert.Equal(DialogResult.OK, dlg.DialogResult)
+        dlg.Dispose()
+        ' As FormMain.ButtonTaisyoku_Click hands the choice on: staff 4 retired 2019-03-31, staff 3 in 2026.
+        Dim list As New SerialNumber.FormSyokuinTaisyokuList
+        list.HaikiMode = dlg.HaikiMode
+        list.SetDate = dlg.SetDate
+        list.TaisyokuList = dlg.TaisyokuListMode
+        list.Show()
+        Assert.Equal({4}, Ids(list.gridList, 1))
+        Assert.Equal("退職日：2019年04月01日を基準に表示しています。", list.LabelKensakuJouken.Text)
+        list.Close()
+        Assert.Equal({"20"}, Rows(folder, "DB_PN.MDB", "SELECT LOG_TYPE FROM R_LOG"))
+
+        ' The next time the same mode and date come back; the full list by disposal date lists both.
+        dlg = New SerialNumber.FormSyokuinTaisyoku
+        dlg.Show()
+        Assert.True(dlg.RadioButtonTaisyokuDate.Checked)
+        Assert.Equal("H 31. 4. 1", dlg.TextBoxTaisyokuDate.Text)
+        dlg.RadioButtonTaisyokuList.Checked = True
+        dlg.RadioButtonOrderHaiki.Checked = True
+        dlg.ButtonOk.PerformClick()
+        list = New SerialNumber.FormSyokuinTaisyokuList
+        list.HaikiMode = dlg.HaikiMode
+        list.SetDate = dlg.SetDate
+        list.TaisyokuList = dlg.TaisyokuListMode
+        dlg.Dispose()
+        list.Show()
+        Assert.Equal({4, 3}, Ids(list.gridList, 1))
+        list.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SearchFindsOneStaffByKanaOrIdWithTheBirthday()
+        StaffDb()
+        Using search As New SerialNumber.FormSyokuinSearch
+            search.Show()
+            ' Hiragana finds the payroll's half-width kana.
+            search.TextBoxSearch.Text = "たかはし"
+            search.ButtonSearch.PerformClick()
+            search.ButtonOk.PerformClick()
+            Assert.Equal(DialogResult.OK, search.DialogResult)
+            Assert.Equal(4, search.SyokuinID)
+            Assert.Equal(#2/10/1975#, search.BirthDay)
+            search.TextBoxSearch.Text = "2"
+            search.ButtonSearch.PerformClick()
+            Assert.Equal({2}, Ids(search.gridList, 0))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BackupRestoresTheDatabaseAndNeverCopiesItOntoItself()
+        Dim folder As String = NewTestDb()
+        Using dlg As New SerialNumber.FormHosyuDailog
+            dlg.Backup(folder & "/backup.mdb")
+            Exec(folder, "DB_PN.MDB", "INSERT INTO M_USER (ID, USER_ID) VALUES (1, 'after')")
+            dlg.Restore(folder & "/backup.mdb")
+            Assert.Empty(Rows(folder, "DB_PN.MDB", "SELECT * FROM M_USER"))
+
+            Dim size As Long = New IO.FileInfo(folder & "/DB_PN.MDB").Length
+            Assert.Throws(Of IO.IOException)(Sub() dlg.Restore(folder & "/DB_PN.MDB"))
+            Assert.Throws(Of IO.IOException)(Sub() dlg.Backup(folder & "\db_pn.mdb"))
+            Assert.Equal(size, New IO.FileInfo(folder & "/DB_PN.MDB").Length)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ServerChosenInTheDialogIsKeptInSServer()
+        Dim folder As String = NewTestDb()
+        Dim warned As Boolean = False
+        WhenShown(Function(f) TypeOf f Is SerialNumber.FormGensenServer,
+                  Sub(f)
+                      Dim dlg = DirectCast(f, SerialNumber.FormGensenServer)
+                      Assert.Equal("127.0.0.1", dlg.TextBoxIpAddr.Text)
+                      ' An address that is none keeps the dialog open.
+                      WhenShown(AddressOf IsMessageBox, Sub(m)
+                                                            warned = True
+                                                            m.Close()
+                                                        End Sub)
+                      dlg.TextBoxIpAddr.Text = "999.1.1.1"
+                      dlg.ButtonOk.PerformClick()
+                      dlg.TextBoxIpAddr.Text = "127.0.0.2"
+                      dlg.TextBoxServerName.Text = "PN-SERVER"
+                      dlg.ButtonOk.PerformClick()
+                  End Sub)
+        Using gensen As New SerialNumber.FormGensen
+            GetType(SerialNumber.FormGensen).GetMethod("ButtonServer_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(gensen, {Nothing, EventArgs.Empty})
+        End Using
+        Assert.True(warned)
+        Assert.Equal({"1|127.0.0.2|PN-SERVER"}, Rows(folder, "DB_PN.MDB", "SELECT * FROM S_SERVER"))
+    End Sub
+
+End Class
