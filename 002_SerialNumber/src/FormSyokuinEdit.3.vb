@@ -58,6 +58,13 @@ Partial Public Class FormSyokuinEdit
 
         'データグリッドビューの列設定
         SetGridKazokuColumns()
+        ' Mono paints no text in a text cell lower than the cell font's line, and the font standing in for
+        ' MS UI Gothic here is taller than the designer's 21 px (12 + 9 on Windows): rows are sized to the
+        ' font. Mono's Rows.Clear also keeps the entry row InitializeComponent made (21 px, plain combo cells
+        ' whose "" fails the save), so it is made anew from the template and the columns set above.
+        gridKazoku.RowTemplate.Height = gridKazoku.DefaultCellStyle.Font.Height + 9
+        gridKazoku.AllowUserToAddRows = False
+        gridKazoku.AllowUserToAddRows = True
 
         ' The shared connection is reused and opened only when closed. It must be open before the
         ' View methods and the log write, which all run on it.

@@ -1,0 +1,50 @@
+Imports System.Reflection
+Imports Xunit
+
+''' <summary>
+''' 個人番号登録's family grid (FormSyokuinEdit.gridKazoku) as the form sets it up.
+''' </summary>
+Public Class FamilyGridTests
+
+    <Fact>
+    Public Sub FamilyMemberTypedIntoTheEntryRowShowsAndIsSaved()
+        Dim config As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
+        Dim folder As String = NewTestDb()
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
+        ' A failed save answers with a message box; it is closed so that the test ends.
+        Dim tm As New Timer With {.Interval = 100, .Enabled = True}
+        AddHandler tm.Tick, Sub() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(m) m.GetType.Name = "MessageBoxForm")?.Close()
+        Try
+            Using list As New SerialNumber.FormSyokuinList
+                list.Show()
+            End Using
+            Dim db As New SerialNumber.ClassNumberDB
+            db.NumberOpen()
+            SerialNumber.ModuleDBVersion.DatabaseVersionUp(Nothing, db)
+            Using f As New SerialNumber.FormSyokuinEdit With {.Database = db, .SyokuinID = 1, .BirthDay = #4/1/1980#}
+                f.Show()
+                ' Name and reading typed into the entry row; Tab goes on through 扶養区分, and the save leaves it.
+                Dim grid As DataGridView = f.gridKazoku
+                grid.CurrentCell = grid(1, grid.NewRowIndex)
+                grid.EditingControl.Text = "山田"
+                grid.CurrentCell = grid(2, 0)
+                grid.EditingControl.Text = "ヤマダ"
+                grid.CurrentCell = grid(5, 0)
+                grid.EndEdit()
+                ' The name cell is painted with its text: some pixel in it is darker than the grid lines.
+                Dim cell As Rectangle = grid.GetCellDisplayRectangle(1, 0, False)
+                Using bmp As New Bitmap(grid.Width, grid.Height)
+                    grid.DrawToBitmap(bmp, New Rectangle(Point.Empty, grid.Size))
+                    Assert.True(Enumerable.Range(cell.Left, cell.Width).Any(
+                        Function(x) Enumerable.Range(cell.Top, cell.Height).Any(Function(y) bmp.GetPixel(x, y).GetBrightness < 0.5)))
+                End Using
+                Assert.True(CBool(GetType(SerialNumber.FormSyokuinEdit).GetMethod("SaveSyokuinKazoku", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)))
+            End Using
+            Assert.Equal({"1|山田|ヤマダ"}, Rows(folder, "DB_PN.MDB", "SELECT KAZOKU_NO, KAZOKU_NAME, KAZOKU_FURIGANA FROM M_SYOKUIN_KAZOKU"))
+        Finally
+            tm.Dispose()
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", config)
+        End Try
+    End Sub
+
+End Class
