@@ -1,5 +1,4 @@
 Imports System.IO
-Imports Mono.Data.Sqlite
 Imports Xunit
 
 ''' <summary>
@@ -14,24 +13,18 @@ Public Class ReportTests
     ' one without, one not counted), 2 with none, 3 retired at the end of September 2026.
     Private Shared Sub SampleDb(ParamArray more As String())
         Dim enc As String = SerialNumber.ClassEncrypt.EncryptString(Number1)
-        Dim db As String = Path.Combine(Path.GetTempPath(), "pn_report_" & Guid.NewGuid.ToString("N") & ".mdb")
-        Using c As New SqliteConnection("Data Source=" & db)
-            c.Open()
-            For Each sql As String In {File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DB_PN.sql")),
-                "INSERT INTO M_SYOKUIN (SYOKUIN_ID, BIRTH_DAY, SYOZOKU_NAME, SYOKUIN_NAME, NYUSYOKU_DATE, TAISYOKU_DATE, MY_NUMBER, HAIGUSYA_KOUJO, HAIGUSYA_NAME, HAIGUSYA_BIRTH_DAY, HAIGUSYA_MY_NUMBER) VALUES " &
-                "(1, '1980-04-01', '本社', '山田　太郎', '2005-04-01', NULL, '" & enc & "', 2, '山田　花子', '1982-05-05', '" & enc & "'), " &
-                "(2, '1992-07-15', '本社', '佐藤　花子', '2015-04-01', NULL, NULL, 0, NULL, NULL, NULL), " &
-                "(3, '1966-11-20', '大阪支店', '鈴木　一郎', '1990-04-01', '2026-09-30', NULL, 0, NULL, NULL, NULL)",
-                "INSERT INTO M_SYOKUIN_KAZOKU (SYOKUIN_ID, SYOKUIN_BIRTH_DAY, KAZOKU_NO, KAZOKU_TAISYOUGAI, KAZOKU_NAME, KAZOKU_BIRTH_DAY, KAZOKU_TUDUKI, KAZOKU_FUYOU, KAZOKU_MY_NUMBER) VALUES " &
-                "(1, '1980-04-01', 1, 0, '山田　一郎', '2015-06-01', '長男', 3, '" & enc & "'), " &
-                "(1, '1980-04-01', 2, 0, '山田　梅', '1950-01-01', '母', 1, NULL), " &
-                "(1, '1980-04-01', 3, 1, '山田　次郎', '2000-01-01', '次男', 0, NULL)"}.Concat(more)
-                Using cmd As New SqliteCommand(sql, c)
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
-        SerialNumber.ClassNumberDB.DatabaseName = db
+        Dim folder As String = NewTestDb()
+        For Each sql As String In {
+            "INSERT INTO M_SYOKUIN (SYOKUIN_ID, BIRTH_DAY, SYOZOKU_NAME, SYOKUIN_NAME, NYUSYOKU_DATE, TAISYOKU_DATE, MY_NUMBER, HAIGUSYA_KOUJO, HAIGUSYA_NAME, HAIGUSYA_BIRTH_DAY, HAIGUSYA_MY_NUMBER) VALUES " &
+            "(1, '1980-04-01', '本社', '山田　太郎', '2005-04-01', NULL, '" & enc & "', 2, '山田　花子', '1982-05-05', '" & enc & "'), " &
+            "(2, '1992-07-15', '本社', '佐藤　花子', '2015-04-01', NULL, NULL, 0, NULL, NULL, NULL), " &
+            "(3, '1966-11-20', '大阪支店', '鈴木　一郎', '1990-04-01', '2026-09-30', NULL, 0, NULL, NULL, NULL)",
+            "INSERT INTO M_SYOKUIN_KAZOKU (SYOKUIN_ID, SYOKUIN_BIRTH_DAY, KAZOKU_NO, KAZOKU_TAISYOUGAI, KAZOKU_NAME, KAZOKU_BIRTH_DAY, KAZOKU_TUDUKI, KAZOKU_FUYOU, KAZOKU_MY_NUMBER) VALUES " &
+            "(1, '1980-04-01', 1, 0, '山田　一郎', '2015-06-01', '長男', 3, '" & enc & "'), " &
+            "(1, '1980-04-01', 2, 0, '山田　梅', '1950-01-01', '母', 1, NULL), " &
+            "(1, '1980-04-01', 3, 1, '山田　次郎', '2000-01-01', '次男', 0, NULL)"}.Concat(more)
+            Exec(folder, "DB_PN.MDB", sql)
+        Next
     End Sub
 
     <Fact>
