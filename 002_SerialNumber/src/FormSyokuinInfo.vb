@@ -22,13 +22,6 @@ Public Class FormSyokuinInfo
         LabelSyoriYear.Text = SyoriMonth.ToString("yyyy年M月") & If(SyoriYear > 0, "", "（給与の処理年月が不明のため今月）")
     End Sub
 
-    Private Sub FormSyokuinInfo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        If e.KeyChar = ChrW(Keys.Escape) Then
-            ButtonClose.PerformClick()
-            e.Handled = True
-        End If
-    End Sub
-
     Private Sub ButtonClose_Click(sender As Object, e As EventArgs) Handles ButtonClose.Click
         DialogResult = System.Windows.Forms.DialogResult.Cancel
     End Sub

@@ -8,13 +8,6 @@ Imports AdvanceSoftware.VBReport7.Xlsx
 ''' </summary>
 Public Class FormSyokuinPrint
 
-    Private Sub FormSyokuinPrint_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        If e.KeyChar = ChrW(Keys.Escape) Then
-            ButtonClose.PerformClick()
-            e.Handled = True
-        End If
-    End Sub
-
     Private Sub ButtonClose_Click(sender As Object, e As EventArgs) Handles ButtonClose.Click
         DialogResult = System.Windows.Forms.DialogResult.Cancel
     End Sub

@@ -31,8 +31,11 @@ Namespace Global.PPLib
                 ViewerControl1.Document.Write(fs, False)
             End Using
             Text = DocumentTitle
+            Dim ButtonClose As New Button With {.Dock = DockStyle.Bottom, .Height = 32, .Text = "閉じる(ESC)", .DialogResult = DialogResult.Cancel}
+            CancelButton = ButtonClose
             Controls.Add(New Label With {.Dock = DockStyle.Fill, .Font = New Font("MS UI Gothic", 12),
                          .Text = DocumentTitle & vbCrLf & TotalPage & " ページ" & vbCrLf & LastFile})
+            Controls.Add(ButtonClose)
             MyBase.OnLoad(e)
         End Sub
     End Class
