@@ -25,7 +25,8 @@ Public Class ResiNumTests
         db.NumberOpen()
         SerialNumber.ModuleDBVersion.DatabaseVersionUp(Nothing, db)
         db.NumberClose()
-        Exec(Folder, "KYUUYO.MDB", "ALTER TABLE 年調 ADD COLUMN 配偶者控除 INT") ' as FormMain adds it at start-up
+        Exec(Folder, "KYUUYO.MDB", "ALTER TABLE 年調 ADD COLUMN 配偶者控除 INT;" & ' as FormMain adds it at start-up
+             "UPDATE 年調 SET 摘要欄１ = '住宅借入金' WHERE 職員ID = 1")
         ResiNum.ModuleSocket.StartSocket()
         Do Until ResiNum.ModuleSocket.Listener IsNot Nothing AndAlso ResiNum.ModuleSocket.Listener.Server.IsBound
             Threading.Thread.Sleep(10)
@@ -56,6 +57,8 @@ Public Class ResiNumTests
                          Dim row As IRow = book.GetSheet(page).GetRow(at.RowIndex)
                          Return StrConv(String.Concat(Enumerable.Range(0, 13).Select(Function(i) row.GetCell(at.ColumnIndex + i * 3)?.ToString)), VbStrConv.Narrow)
                      End Function
+        Dim note As ICell = template.Cast(Of IRow).SelectMany(Function(r) r.Cells).First(Function(c) c.ToString = "**摘要")
+        Assert.StartsWith("（摘要）  住宅借入金  " & vbCrLf, book.GetSheet("山田　太郎").GetRow(note.RowIndex).GetCell(note.ColumnIndex).ToString)
         Assert.Equal("111111111118", digits("山田　太郎", "**個人番号"))
         Assert.Equal("222222222226", digits("山田　太郎", "**配偶者個人番号"))
         Assert.Equal("444444444442", digits("山田　太郎", "**扶養個人番号1"))

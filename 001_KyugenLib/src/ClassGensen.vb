@@ -1052,7 +1052,7 @@ Public Class ClassGensen
                                                 Dim strBiko As String
                                                 HaigusyaBase = ""
                                                 BiikoSyounen = ""
-                                                strBiko = "（摘要）  " & String.Join("", ToHanasu.ToArray(GetType(String))) & vbCrLf
+                                                strBiko = "（摘要）  " & String.Join("", CType(ToHanasu.ToArray(GetType(String)), String())) & vbCrLf
 
                                                 HaigusyaBase = KariBiko & "  "
                                                 BiikoSyounen += RecvText
