@@ -117,6 +117,16 @@ Public Module ModuleComboListBox
             End If
             Return Nothing
         End Function
+
+        ''' <summary>
+        ''' Mono's editing control selects the item equal to the formatted text, and no ComboCellItem
+        ''' equals a string: it showed nothing and left the cell Nothing. The item is found by its text.
+        ''' </summary>
+        Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As System.Windows.Forms.DataGridViewCellStyle)
+            MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+            Dim combo As ComboBox = CType(Me.DataGridView.EditingControl, ComboBox)
+            combo.SelectedIndex = combo.FindStringExact(CStr(initialFormattedValue))
+        End Sub
     End Class
 
 #End Region
