@@ -1,0 +1,73 @@
+Imports Xunit
+
+''' <summary>
+''' 個人番号登録's FormSyokuinEdit: a staff member's numbers, spouse and family saved, and its 印刷's two ledgers.
+''' </summary>
+Public Class SyokuinEditTests
+
+    <Fact>
+    Public Sub NewStaffMemberIsSavedOnPrintAndBothLedgersShowTheNumbers()
+        Dim folder As String = NewTestDb()
+        Dim number As String = "123456789018"
+        Dim user = SerialNumber.ModuleLogUser.LogUser
+        SerialNumber.ModuleLogUser.LogUser.UserAuth = SerialNumber.ModuleShare.enumUserAuth.AdminUser
+        Dim db As New SerialNumber.ClassNumberDB
+        db.NumberOpen()
+        SerialNumber.ModuleDBVersion.DatabaseVersionUp(Nothing, db)
+        ' 佐藤 花子 (2) is in the payroll's 基本情報 but not yet in M_SYOKUIN: the form says so and opens empty.
+        Dim f As New SerialNumber.FormSyokuinEdit With {.Database = db, .SyokuinID = 2, .BirthDay = #7/15/1992#}
+        Answer(Sub() f.Show(), Sub(m) m.Close())
+        f.TextBoxSyokuinMyNumber.Text = number
+        f.RadioButtonHaigusyaKoujo.Checked = True
+        f.TextBoxHaigusyaName.Text = "佐藤　一郎"
+        f.TextBoxHaigusyaFurigana.Text = "サトウ　イチロウ"
+        f.TextBoxHaigusyaMyNumber.Text = number
+        Dim grid As DataGridView = f.gridKazoku
+        grid.CurrentCell = grid(1, grid.NewRowIndex)
+        grid.EditingControl.Text = "佐藤　梅"
+        grid.CurrentCell = grid(2, 0)
+        grid.EditingControl.Text = "サトウ　ウメ"
+        grid.CurrentCell = grid(5, 0)
+        DirectCast(grid.EditingControl, ComboBox).SelectedIndex = 1
+        grid.CurrentCell = grid(9, 0)
+        grid.EditingControl.Text = number
+        ' Back along the row through 扶養区分: it keeps 1:老人.
+        grid.CurrentCell = grid(5, 0)
+        grid.CurrentCell = grid(3, 0)
+        grid.EndEdit()
+
+        ' 印刷 asks to save first; then each ledger is printed from the print dialog in turn.
+        Dim ledgers As New List(Of List(Of String))
+        Answer(Sub() f.ButtonPrint.PerformClick(),
+               Sub(m) m.DialogResult = DialogResult.Yes,
+               Sub(p)
+                   Dim dlg = TryCast(p, SerialNumber.FormSyokuinEditPrint)
+                   If dlg Is Nothing Then p.Close() : Return ' a failed save's message
+                   For Each r As RadioButton In {dlg.RadioButtonDaichou1, dlg.RadioButtonDaichou2}
+                       r.Checked = True
+                       dlg.ButtonPrint.PerformClick()
+                       ledgers.Add(Lines(Printed().GetSheetAt(0)))
+                   Next
+                   dlg.Close()
+               End Sub,
+               Sub(preview) preview.Close(),
+               Sub(preview) preview.Close())
+        ' Saved on print, so closing asks nothing more.
+        Answer(Sub() f.Close())
+        SerialNumber.ModuleLogUser.LogUser = user
+
+        Dim enc As String = SerialNumber.ClassEncrypt.EncryptString(number)
+        Assert.Equal({"2|1992-07-15|" & enc & "|2|佐藤　一郎|" & enc}, Rows(folder, "DB_PN.MDB", "SELECT SYOKUIN_ID, BIRTH_DAY, MY_NUMBER, HAIGUSYA_KOUJO, HAIGUSYA_NAME, HAIGUSYA_MY_NUMBER FROM M_SYOKUIN"))
+        Assert.Equal({"1|佐藤　梅|1|" & enc}, Rows(folder, "DB_PN.MDB", "SELECT KAZOKU_NO, KAZOKU_NAME, KAZOKU_FUYOU, KAZOKU_MY_NUMBER FROM M_SYOKUIN_KAZOKU"))
+        ' 個人台帳 writes a number one full-width digit a cell; 職員・家族台帳 marks the family member 老人.
+        Dim digits As String = String.Join("|", StrConv(number, VbStrConv.Wide).Select(Function(c) CStr(c)))
+        Assert.StartsWith("個人番号届書兼台帳|", ledgers(0)(0))
+        Assert.Contains("個人番号|" & digits, ledgers(0))
+        Assert.Contains("1|佐藤　梅|サトウ　ウメ|" & digits, ledgers(0))
+        Assert.StartsWith("個人番号届書兼台帳（職員・家族情報）|", ledgers(1)(0))
+        Assert.Contains(number, ledgers(1))
+        Assert.Contains("佐藤　一郎|サトウ　イチロウ|控除あり|" & number, ledgers(1))
+        Assert.Contains("佐藤　梅|サトウ　ウメ|○|" & number, ledgers(1))
+    End Sub
+
+End Class
