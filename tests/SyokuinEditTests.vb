@@ -43,22 +43,26 @@ Public Class SyokuinEditTests
                Sub(p)
                    Dim dlg = TryCast(p, SerialNumber.FormSyokuinEditPrint)
                    If dlg Is Nothing Then p.Close() : Return ' a failed save's message
-                   For Each r As RadioButton In {dlg.RadioButtonDaichou1, dlg.RadioButtonDaichou2}
-                       r.Checked = True
-                       dlg.ButtonPrint.PerformClick()
-                       ledgers.Add(Lines(Printed().GetSheetAt(0)))
-                   Next
-                   dlg.Close()
+                   Try
+                       For Each r As RadioButton In {dlg.RadioButtonDaichou1, dlg.RadioButtonDaichou2}
+                           r.Checked = True
+                           dlg.ButtonPrint.PerformClick()
+                           ledgers.Add(Lines(Printed().GetSheetAt(0)))
+                       Next
+                   Finally
+                       dlg.Close()
+                   End Try
                End Sub,
                Sub(preview) preview.Close(),
                Sub(preview) preview.Close())
-        ' Saved on print, so closing asks nothing more.
-        Answer(Sub() f.Close())
-        SerialNumber.ModuleLogUser.LogUser = user
-
         Dim enc As String = SerialNumber.ClassEncrypt.EncryptString(number)
         Assert.Equal({"2|1992-07-15|" & enc & "|2|佐藤　一郎|" & enc}, Rows(folder, "DB_PN.MDB", "SELECT SYOKUIN_ID, BIRTH_DAY, MY_NUMBER, HAIGUSYA_KOUJO, HAIGUSYA_NAME, HAIGUSYA_MY_NUMBER FROM M_SYOKUIN"))
         Assert.Equal({"1|佐藤　梅|1|" & enc}, Rows(folder, "DB_PN.MDB", "SELECT KAZOKU_NO, KAZOKU_NAME, KAZOKU_FUYOU, KAZOKU_MY_NUMBER FROM M_SYOKUIN_KAZOKU"))
+        ' The member taken off and saved on 印刷 again (no family row refreshes the snapshot then): closing asks nothing more.
+        grid.Rows.RemoveAt(0)
+        Answer(Sub() f.ButtonPrint.PerformClick(), Sub(m) m.DialogResult = DialogResult.Yes, Sub(p) p.Close())
+        Answer(Sub() f.Close())
+        SerialNumber.ModuleLogUser.LogUser = user
         ' 個人台帳 writes a number one full-width digit a cell; 職員・家族台帳 marks the family member 老人.
         Dim digits As String = String.Join("|", StrConv(number, VbStrConv.Wide).Select(Function(c) CStr(c)))
         Assert.StartsWith("個人番号届書兼台帳|", ledgers(0)(0))
