@@ -43,6 +43,8 @@ Public Class SyokuinEditTests
                Sub(p)
                    Dim dlg = TryCast(p, SerialNumber.FormSyokuinEditPrint)
                    If dlg Is Nothing Then p.Close() : Return ' a failed save's message
+                   ' The form read no sex and saved SEX Null, which Jet's Yes/No column keeps as No; SQLite keeps the Null.
+                   Exec(folder, "DB_PN.MDB", "UPDATE M_SYOKUIN SET SEX = 0 WHERE SEX IS NULL")
                    Try
                        For Each r As RadioButton In {dlg.RadioButtonDaichou1, dlg.RadioButtonDaichou2}
                            r.Checked = True
@@ -58,6 +60,10 @@ Public Class SyokuinEditTests
         Dim enc As String = SerialNumber.ClassEncrypt.EncryptString(number)
         Assert.Equal({"2|1992-07-15|" & enc & "|2|佐藤　一郎|" & enc}, Rows(folder, "DB_PN.MDB", "SELECT SYOKUIN_ID, BIRTH_DAY, MY_NUMBER, HAIGUSYA_KOUJO, HAIGUSYA_NAME, HAIGUSYA_MY_NUMBER FROM M_SYOKUIN"))
         Assert.Equal({"1|佐藤　梅|1|" & enc}, Rows(folder, "DB_PN.MDB", "SELECT KAZOKU_NO, KAZOKU_NAME, KAZOKU_FUYOU, KAZOKU_MY_NUMBER FROM M_SYOKUIN_KAZOKU"))
+        ' 元に戻す takes back a spouse's birthday typed where none is stored.
+        f.TextBoxHaigusyaBirthDay.Text = "S60.1.1"
+        Answer(Sub() f.ButtonCancel.PerformClick(), Sub(m) m.DialogResult = DialogResult.Yes)
+        Assert.Equal("", f.TextBoxHaigusyaBirthDay.Text)
         ' The member taken off and saved on 印刷 again (no family row refreshes the snapshot then): closing asks nothing more.
         grid.Rows.RemoveAt(0)
         Answer(Sub() f.ButtonPrint.PerformClick(), Sub(m) m.DialogResult = DialogResult.Yes, Sub(p) p.Close())

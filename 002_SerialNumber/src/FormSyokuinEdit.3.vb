@@ -224,10 +224,12 @@ Partial Public Class FormSyokuinEdit
         Try
             If DataReader.Read Then
                 ' An empty stored value means no number is held, so decryption is skipped and the
-                ' box keeps what ControlClear left.
+                ' box is emptied (元に戻す reloads over what was typed).
                 If DataReader("MY_NUMBER").ToString <> "" Then
                     Dim strMyNumber As String = ClassEncrypt.DecryptString(DataReader("MY_NUMBER").ToString)
                     TextBoxSyokuinMyNumber.Text = strMyNumber
+                Else
+                    TextBoxSyokuinMyNumber.Text = ""
                 End If
                 ' Anything other than a numeric 1, including null, counts as not scheduled for
                 ' disposal.
@@ -327,23 +329,33 @@ Partial Public Class FormSyokuinEdit
 
                 TextBoxHaigusyaName.Text = DataReader("HAIGUSYA_NAME").ToString
                 TextBoxHaigusyaFurigana.Text = DataReader("HAIGUSYA_FURIGANA").ToString
-                ' These fields have no Else branch, so a null value leaves what ControlClear set.
+                ' A null value empties the field, so 元に戻す leaves nothing of what was typed.
                 If IsDate(DataReader("HAIGUSYA_BIRTH_DAY")) = True Then
                     TextBoxHaigusyaBirthDay.Text = ConvertWarekiDate(DataReader("HAIGUSYA_BIRTH_DAY"), True, False)
+                Else
+                    TextBoxHaigusyaBirthDay.Text = ""
                 End If
                 If IsNumeric(DataReader("HAIGUSYA_ROUJIN")) = True Then
                     ComboBoxHaigusyaRoujinKubun.SelectedIndex = SetComboHaigusyaRoujinIndex(CInt(DataReader("HAIGUSYA_ROUJIN")))
+                Else
+                    ComboBoxHaigusyaRoujinKubun.SelectedIndex = -1
                 End If
                 If IsNumeric(DataReader("HAIGUSYA_SYOUGAI")) = True Then
                     ComboBoxHaigusyaSyougai.SelectedIndex = SetComboSyougaiIndex(CInt(DataReader("HAIGUSYA_SYOUGAI")))
+                Else
+                    ComboBoxHaigusyaSyougai.SelectedIndex = -1
                 End If
                 If IsNumeric(DataReader("HAIGUSYA_DOUKYO")) = True Then
                     ComboBoxHaigusyaDoukyo.SelectedIndex = SetComboDoukyoIndex(CInt(DataReader("HAIGUSYA_DOUKYO")))
+                Else
+                    ComboBoxHaigusyaDoukyo.SelectedIndex = -1
                 End If
 
                 If DataReader("HAIGUSYA_MY_NUMBER").ToString <> "" Then
                     Dim strMyNumber As String = ClassEncrypt.DecryptString(DataReader("HAIGUSYA_MY_NUMBER").ToString)
                     TextBoxHaigusyaMyNumber.Text = strMyNumber
+                Else
+                    TextBoxHaigusyaMyNumber.Text = ""
                 End If
 
                 If IsNumeric(DataReader("HAIGUSYA_HI_KYOJU")) = True Then
@@ -352,6 +364,8 @@ Partial Public Class FormSyokuinEdit
                     Else
                         CheckBoxHaigusyaHikyoju.Checked = False
                     End If
+                Else
+                    CheckBoxHaigusyaHikyoju.Checked = False
                 End If
 
                 ' A null NEW_RECORD counts as 1.
