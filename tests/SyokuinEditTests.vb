@@ -31,6 +31,7 @@ Public Class SyokuinEditTests
         DirectCast(grid.EditingControl, ComboBox).SelectedIndex = 1
         grid.CurrentCell = grid(9, 0)
         grid.EditingControl.Text = number
+        grid(8, 0).Value = True ' 非居住者 ticked
         ' Back along the row through 扶養区分: it keeps 1:老人.
         grid.CurrentCell = grid(5, 0)
         grid.CurrentCell = grid(3, 0)
@@ -59,17 +60,18 @@ Public Class SyokuinEditTests
                Sub(preview) preview.Close())
         Dim enc As String = SerialNumber.ClassEncrypt.EncryptString(number)
         Assert.Equal({"2|1992-07-15|" & enc & "|2|佐藤　一郎|" & enc}, Rows(folder, "DB_PN.MDB", "SELECT SYOKUIN_ID, BIRTH_DAY, MY_NUMBER, HAIGUSYA_KOUJO, HAIGUSYA_NAME, HAIGUSYA_MY_NUMBER FROM M_SYOKUIN"))
-        Assert.Equal({"1|佐藤　梅|1|" & enc}, Rows(folder, "DB_PN.MDB", "SELECT KAZOKU_NO, KAZOKU_NAME, KAZOKU_FUYOU, KAZOKU_MY_NUMBER FROM M_SYOKUIN_KAZOKU"))
-        ' 元に戻す takes back a spouse's birthday typed where none is stored.
+        Assert.Equal({"1|佐藤　梅|1|1|" & enc}, Rows(folder, "DB_PN.MDB", "SELECT KAZOKU_NO, KAZOKU_NAME, KAZOKU_FUYOU, KAZOKU_HI_KYOJU, KAZOKU_MY_NUMBER FROM M_SYOKUIN_KAZOKU"))
+        ' 元に戻す takes back a spouse's birthday typed where none is stored, and shows the member reloaded as 非居住者.
         f.TextBoxHaigusyaBirthDay.Text = "S60.1.1"
         Answer(Sub() f.ButtonCancel.PerformClick(), Sub(m) m.DialogResult = DialogResult.Yes)
         Assert.Equal("", f.TextBoxHaigusyaBirthDay.Text)
+        Assert.Equal(True, grid(8, 0).FormattedValue)
         ' The member taken off and saved on 印刷 again (no family row refreshes the snapshot then): closing asks nothing more.
         grid.Rows.RemoveAt(0)
         Answer(Sub() f.ButtonPrint.PerformClick(), Sub(m) m.DialogResult = DialogResult.Yes, Sub(p) p.Close())
         Answer(Sub() f.Close())
         SerialNumber.ModuleLogUser.LogUser = user
-        ' 個人台帳 writes a number one full-width digit a cell; 職員・家族台帳 marks the family member 老人.
+        ' 個人台帳 writes a number one full-width digit a cell; 職員・家族台帳 marks the family member 老人 and 非居住者.
         Dim digits As String = String.Join("|", StrConv(number, VbStrConv.Wide).Select(Function(c) CStr(c)))
         Assert.StartsWith("個人番号届書兼台帳|", ledgers(0)(0))
         Assert.Contains("個人番号|" & digits, ledgers(0))
@@ -77,7 +79,7 @@ Public Class SyokuinEditTests
         Assert.StartsWith("個人番号届書兼台帳（職員・家族情報）|", ledgers(1)(0))
         Assert.Contains(number, ledgers(1))
         Assert.Contains("佐藤　一郎|サトウ　イチロウ|控除あり|" & number, ledgers(1))
-        Assert.Contains("佐藤　梅|サトウ　ウメ|○|" & number, ledgers(1))
+        Assert.Contains("佐藤　梅|サトウ　ウメ|○|○|" & number, ledgers(1))
     End Sub
 
 End Class

@@ -456,12 +456,13 @@ Partial Public Class FormSyokuinEdit
                     Dim row As New DataGridViewRow
                     row.CreateCells(gridKazoku)
 
-                    ' Cells 0 and 8 hold 1 or 0. Anything but a numeric 1 shows as unchecked.
+                    ' Cells 0 and 8 hold True or False (Mono's check box cell reads only a Boolean: 1 showed
+                    ' unchecked and became False when the cell was entered). Anything but a numeric 1 is False.
                     If IsNumeric(DataReader("KAZOKU_TAISYOUGAI")) = True AndAlso _
                         CInt(DataReader("KAZOKU_TAISYOUGAI")) = 1 Then
-                        row.Cells(0).Value = 1
+                        row.Cells(0).Value = True
                     Else
-                        row.Cells(0).Value = 0
+                        row.Cells(0).Value = False
                     End If
 
                     row.Cells(1).Value = DataReader("KAZOKU_NAME").ToString
@@ -505,9 +506,9 @@ Partial Public Class FormSyokuinEdit
 
                     If IsNumeric(DataReader("KAZOKU_HI_KYOJU")) = True AndAlso _
                         CInt(DataReader("KAZOKU_HI_KYOJU")) = 1 Then
-                        row.Cells(8).Value = 1
+                        row.Cells(8).Value = True
                     Else
-                        row.Cells(8).Value = 0
+                        row.Cells(8).Value = False
                     End If
 
                     ' An empty stored number becomes an empty string rather than Nothing, so the
