@@ -1063,7 +1063,7 @@ Public Class FormMain
 
     End Sub
 
-    Private Sub FormMain_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
+    Private Sub FormMain_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress, PanelSystemTitle.KeyPress
 
         If MentCode.Length >= 4 Then
             MentCode = MentCode.Substring(1, 3)
