@@ -373,7 +373,7 @@ Public Class FormUserList
                     Exit Sub
                 ElseIf cmbItem.Data <> enumUserAuth.SystemUser Then
                     CanEdit = True
-                ElseIf cmbItem.Data = enumUserAuth.SystemUser AndAlso CheckSystemUserMode() >= 1 Then
+                ElseIf cmbItem.Data = enumUserAuth.SystemUser AndAlso CheckSystemUserMode() > 1 Then
                     CanEdit = True
                 Else
                     MessageBox.Show(Me, "システム管理ユーザーは１人必要のため利用不可にすることはできません。", Assembly.Title, _
