@@ -1,0 +1,167 @@
+Imports System.Reflection
+Imports Xunit
+Imports SerialNumber
+
+''' <summary>
+''' 事業所情報, ユーザー情報 with its last-system-user rule, the first user's registration at start-up, and
+''' the maintenance dialog that the title opens, each driven through the program's own forms.
+''' </summary>
+Public Class JobsTests
+    Implements IDisposable
+
+    ' The start-up test keeps PN.ini in its own folder; the caller's comes back afterwards.
+    Private ReadOnly config As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", config)
+    End Sub
+
+    Private Shared Sub Raise(target As Control, method As String, e As EventArgs)
+        GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {e})
+    End Sub
+
+    ' As a double-click on a row of the user grid.
+    Private Shared Sub PickUser(list As FormUserList, row As Integer)
+        list.gridList.CurrentCell = list.gridList.Rows(row).Cells(1)
+        GetType(FormUserList).GetMethod("gridList_CellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, {list.gridList, New DataGridViewCellEventArgs(1, row)})
+    End Sub
+
+    Private Shared Function UserList(folder As String, ParamArray users As String()) As FormUserList
+        For Each u As String In users
+            Exec(folder, "DB_PN.MDB", "INSERT INTO M_USER (ID, USER_ID, USER_PASS, USER_NAME, USER_AUTH, USER_DEL) VALUES (" & u & ")")
+        Next
+        LogUser = New stLogUser With {.UserID = "kanri1", .UserAuth = enumUserAuth.SystemUser}
+        Dim list As New FormUserList
+        list.Show()
+        Return list
+    End Function
+
+    <Fact>
+    Public Sub BusinessInfoWantsThirteenDigitsAndSavesTheDisposalSetting()
+        Dim folder As String = NewTestDb()
+        Exec(folder, "DB_PN.MDB", "INSERT INTO M_JIGYOUSYO (ID, JIGYOUSYO_NAME) VALUES (1, '株式会社サンプル商事')")
+        ' The disposal pattern column comes with the database's version-up at start-up.
+        Dim db As New ClassNumberDB
+        db.NumberOpen()
+        DatabaseVersionUp(Nothing, db)
+        db.NumberClose()
+        Using dlg As New FormMasterJigyousyo
+            dlg.Show()
+            dlg.TextBoxJigyousyoNumber.Text = "123456789012"
+            Answer(Sub() dlg.ButtonSave.PerformClick(), Sub(refused) refused.Close())
+            dlg.TextBoxJigyousyoNumber.Text &= "3"
+            dlg.CheckBoxNumberHaiki.Checked = True
+            dlg.ComboBoxNumberHaiki.SelectedIndex = 2
+            dlg.ButtonSave.PerformClick()
+            Assert.Equal(DialogResult.OK, dlg.DialogResult)
+        End Using
+        Assert.Equal({"株式会社サンプル商事|1234567890123|1|1|2"}, Rows(folder, "DB_PN.MDB", "SELECT JIGYOUSYO_NAME, JIGYOUSYO_NUMBER, RIYOU_MY_NUMBER, HAIKI_MY_NUMBER, HAIKI_PATTERN FROM M_JIGYOUSYO"))
+        Assert.Equal(enumAutoHaiki.Shutdown, CType(MyNumberHaikiPattern, enumAutoHaiki))
+    End Sub
+
+    <Fact>
+    Public Sub UsersAreAddedEditedDisabledAndSaved()
+        Dim folder As String = NewTestDb()
+        Dim list As FormUserList = UserList(folder, "1, 'kanri1', 'pass123', '管理', 3, 0")
+        ' An ID under 6 characters is refused; then the user is added, made 個人番号管理, disabled and saved.
+        list.TextBoxUserID.Text = "jimu"
+        list.TextBoxPassword.Text = "jimupw1"
+        list.TextBoxRePassword.Text = "jimupw1"
+        list.TextBoxUserName.Text = "事務"
+        list.ComboBoxAuth.SelectedIndex = 0
+        Answer(Sub() list.ButtonAdd.PerformClick(), Sub(refused) refused.Close())
+        list.TextBoxUserID.Text = "jimu01"
+        list.ButtonAdd.PerformClick()
+        PickUser(list, 1)
+        list.ComboBoxAuth.SelectedIndex = 1
+        list.ButtonEdit.PerformClick()
+        PickUser(list, 1)
+        Answer(Sub() list.ButtonDel.PerformClick(), Sub(yes) yes.DialogResult = DialogResult.Yes)
+        list.ButtonSave.PerformClick()
+        Assert.True(list.IsDisposed)
+        Assert.Equal({"1|kanri1|pass123|3|0", "2|jimu01|jimupw1|2|1"}, Rows(folder, "DB_PN.MDB", "SELECT ID, USER_ID, USER_PASS, USER_AUTH, USER_DEL FROM M_USER ORDER BY ID"))
+    End Sub
+
+    <Fact>
+    Public Sub TheLastSystemUserCannotBeDisabled()
+        Dim folder As String = NewTestDb()
+        Dim list As FormUserList = UserList(folder, "1, 'kanri1', 'pass123', '管理', 3, 0", "2, 'kanri2', 'pass456', '管理２', 3, 0")
+        ' The logged-in user steps down to 個人番号管理; kanri2 is then the only system user left.
+        PickUser(list, 0)
+        list.ComboBoxAuth.SelectedIndex = 1
+        list.ButtonEdit.PerformClick()
+        PickUser(list, 1)
+        Answer(Sub() list.ButtonDel.PerformClick(), Sub(refused) refused.DialogResult = DialogResult.Yes)
+        Assert.Equal(0, CInt(list.gridList.Rows(1).Cells(6).Value))
+        list.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub FirstUserAtStartUpIsASystemUserAndIsLogged()
+        Dim folder As String = NewTestDb()
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
+        IO.Directory.CreateDirectory(folder & "/evtarex")
+        IO.File.WriteAllLines(folder & "/evtarex/PN.ini", {"[DATABASE]", "PN_DATA=" & folder & "/DB_PN.MDB",
+            "KYUYO_DATA=" & folder & "/KYUUYO.MDB", "SYOKUIN_DATA=" & folder & "/SYOKUIN.MDB", "KIHON_DATA=" & folder & "/KIHON.MDB"})
+        Dim login = Function(user As String, pass As String) As Action(Of Form)
+                        Return Sub(f)
+                                   Dim dlg = DirectCast(f, FormLogin)
+                                   dlg.TextBoxUser.Text = user
+                                   dlg.TextBoxPassword.Text = pass
+                                   dlg.ButtonLogin.PerformClick()
+                               End Sub
+                    End Function
+        Using main As New FormMain
+            Answer(Sub()
+                       main.Show()
+                       Application.DoEvents()
+                   End Sub,
+                   login("admin", "9999"),
+                   Sub(f)
+                       Dim dlg = DirectCast(f, FormUserEdit)
+                       dlg.TextBoxUserID.Text = "kanri1"
+                       dlg.TextBoxPassword.Text = "pass123"
+                       dlg.TextBoxRePassword.Text = "pass123"
+                       dlg.TextBoxUserName.Text = "管理　太郎"
+                       dlg.ButtonSave.PerformClick()
+                   End Sub,
+                   Sub(done) done.Close(),
+                   login("kanri1", "pass123"))
+            Assert.True(main.ButtonUser.Enabled AndAlso main.ButtonLog.Enabled)
+        End Using
+        Assert.Equal({"kanri1|管理　太郎|3"}, Rows(folder, "DB_PN.MDB", "SELECT USER_ID, USER_NAME, USER_AUTH FROM M_USER"))
+        Assert.Equal({"admin|90|管理　太郎", "kanri1|1|"}, Rows(folder, "DB_PN.MDB", "SELECT LOG_USER_ID, LOG_TYPE, LOG_COMMENT FROM R_LOG ORDER BY LOG_DATETIME, LOG_TYPE DESC"))
+    End Sub
+
+    <Fact>
+    Public Sub MaintenanceCodeOnTheTitleOpensTheEmptyingOfDbPnOnly()
+        Dim folder As String = NewTestDb()
+        Exec(folder, "DB_PN.MDB", "INSERT INTO M_USER (ID, USER_ID) VALUES (1, 'kanri1'); INSERT INTO M_JIGYOUSYO (ID) VALUES (1)")
+        Using main As New FormMain
+            Dim title As Panel = main.PanelSystemTitle
+            ' A wrong code opens nothing; 1234 opens FormMent, which refuses a file that is not DB_PN.mdb.
+            Answer(Sub()
+                       For Each code As String In {"91233", "1234"}
+                           For Each c As Char In code
+                               Raise(title, "OnKeyPress", New KeyPressEventArgs(c))
+                           Next
+                           Raise(title, "OnDoubleClick", EventArgs.Empty)
+                       Next
+                   End Sub,
+                   Sub(f)
+                       Dim ment = DirectCast(f, FormMent)
+                       ment.TextBoxDatabaseName.Text = folder & "\KYUUYO.MDB"
+                       ment.ButtonDatabaseInit.PerformClick()
+                       ment.TextBoxDatabaseName.Text = folder & "\DB_PN.MDB"
+                       ment.ButtonDatabaseInit.PerformClick()
+                       ment.ButtonClose.PerformClick()
+                   End Sub,
+                   Sub(refused) refused.Close(),
+                   Sub(sure) sure.DialogResult = DialogResult.Yes,
+                   Sub(done) done.Close())
+        End Using
+        Assert.Equal({"0|0"}, Rows(folder, "DB_PN.MDB", "SELECT (SELECT COUNT(*) FROM M_USER), (SELECT COUNT(*) FROM M_JIGYOUSYO)"))
+        Assert.Equal({"1"}, Rows(folder, "KYUUYO.MDB", "SELECT COUNT(*) FROM 事業所データ"))
+    End Sub
+
+End Class
