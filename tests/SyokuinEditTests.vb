@@ -44,8 +44,6 @@ Public Class SyokuinEditTests
                Sub(p)
                    Dim dlg = TryCast(p, SerialNumber.FormSyokuinEditPrint)
                    If dlg Is Nothing Then p.Close() : Return ' a failed save's message
-                   ' The form read no sex and saved SEX Null, which Jet's Yes/No column keeps as No; SQLite keeps the Null.
-                   Exec(folder, "DB_PN.MDB", "UPDATE M_SYOKUIN SET SEX = 0 WHERE SEX IS NULL")
                    Try
                        For Each r As RadioButton In {dlg.RadioButtonDaichou1, dlg.RadioButtonDaichou2}
                            r.Checked = True
