@@ -11,7 +11,7 @@ Imports Xunit
 Public Module TestDb
 
     ''' <summary>
-    ''' Lays the databases, points SerialNumber's ClassNumberDB.DatabaseName and ClassKyuyoDB.KyuyoDatabaseName
+    ''' Lays the databases and the report templates, points SerialNumber's ClassNumberDB.DatabaseName and ClassKyuyoDB.KyuyoDatabaseName
     ''' and KyugenLib's ClassKyuyoDB.KyuyoFolder at them (with "\" as the programs join paths) and returns the
     ''' folder. Forms that hold a ClassNumberDB must be made after this.
     ''' </summary>
@@ -22,6 +22,12 @@ Public Module TestDb
         RunSql(folder & "/DB_PN.MDB", source & "DB_PN.sql")
         For Each name As String In {"KYUUYO", "SYOKUIN", "KIHON"}
             RunSql(folder & "/" & name & ".MDB", source & "Payroll/" & name & ".sql")
+        Next
+        ' The print jobs read XLT\ beside the program, which is the test host here.
+        Dim xlt As String = IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "XLT")
+        IO.Directory.CreateDirectory(xlt)
+        For Each f As String In IO.Directory.GetFiles(source & "XLT")
+            IO.File.Copy(f, IO.Path.Combine(xlt, IO.Path.GetFileName(f)), True)
         Next
         SerialNumber.ClassNumberDB.DatabaseName = folder & "\DB_PN.MDB"
         SerialNumber.ClassKyuyoDB.KyuyoDatabaseName.Kyuuyo = folder & "\KYUUYO.MDB"

@@ -2,19 +2,10 @@ Imports System.IO
 Imports NPOI.SS.UserModel
 
 ''' <summary>
-''' For the print jobs' tests: answers the modal forms a job opens, reads the workbook that the
-''' preview stand-in wrote, and puts XLT\ beside the test host, where the code looks for it
-''' (Application.ExecutablePath is the test host here).
+''' For the print jobs' tests: answers the modal forms a job opens and reads the workbook that the
+''' preview stand-in wrote.
 ''' </summary>
 Public Module TestReport
-
-    Sub New()
-        Dim xlt As String = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "XLT")
-        Directory.CreateDirectory(xlt)
-        For Each f As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "XLT"))
-            File.Copy(f, Path.Combine(xlt, Path.GetFileName(f)), True)
-        Next
-    End Sub
 
     ''' <summary>Runs job; the modal forms it opens go, in the order they appear, to answers.</summary>
     Public Sub Answer(job As Action, ParamArray answers As Action(Of Form)())
