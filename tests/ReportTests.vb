@@ -3,7 +3,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The jobs that print through the report stand-in, each read back from what it wrote: the log
-''' export (Excel and CSV), the staff list and the personal information list.
+''' export (Excel and CSV), the staff list, the personal information list and the retiree list.
 ''' </summary>
 Public Class ReportTests
 
@@ -70,6 +70,16 @@ Public Class ReportTests
         Assert.Contains("2|本社|佐藤　花子|本人|H 4. 7.15|H27. 4. 1", october)
         Assert.DoesNotContain(october, Function(l) l.Contains("鈴木"))
         Assert.Contains(print(202609), Function(l) l.StartsWith("3|大阪支店|鈴木　一郎|本人"))
+    End Sub
+
+    <Fact>
+    Public Sub RetireeListMarksAStaffWhoseNumberIsRegistered()
+        SampleDb("UPDATE M_SYOKUIN SET MY_NUMBER = '" & SerialNumber.ClassEncrypt.EncryptString(Number1) & "' WHERE SYOKUIN_ID = 3")
+        Using list As New SerialNumber.FormSyokuinTaisyokuList With {.HaikiMode = SerialNumber.FormSyokuinTaisyoku.enumHaikiMode.TaisyokuList}
+            list.Show()
+            Answer(Sub() list.ButtonPrint.PerformClick(), Sub(preview) preview.Close())
+        End Using
+        Assert.Contains(Lines(Printed().GetSheetAt(0)), Function(l) l.Contains("鈴木　一郎") AndAlso l.Contains("○"))
     End Sub
 
     <Fact>
