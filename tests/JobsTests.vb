@@ -3,8 +3,8 @@ Imports Xunit
 Imports SerialNumber
 
 ''' <summary>
-''' 事業所情報, ユーザー情報 with its last-system-user rule, the first user's registration at start-up, and
-''' the maintenance dialog that the title opens, each driven through the program's own forms.
+''' 事業所情報, ユーザー情報 with its last-system-user rule, the first user's registration at start-up, the
+''' maintenance dialog that the title opens, and the exit, each driven through the program's own forms.
 ''' </summary>
 Public Class JobsTests
     Implements IDisposable
@@ -15,6 +15,24 @@ Public Class JobsTests
     Public Sub Dispose() Implements IDisposable.Dispose
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", config)
     End Sub
+
+    ' PN.ini, in the test's own folder, naming the test databases as the start-up reads them.
+    Private Sub PointIniAt(folder As String)
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
+        IO.Directory.CreateDirectory(folder & "/evtarex")
+        IO.File.WriteAllLines(folder & "/evtarex/PN.ini", {"[DATABASE]", "PN_DATA=" & folder & "/DB_PN.MDB",
+            "KYUYO_DATA=" & folder & "/KYUUYO.MDB", "SYOKUIN_DATA=" & folder & "/SYOKUIN.MDB", "KIHON_DATA=" & folder & "/KIHON.MDB"})
+    End Sub
+
+    ' Answers FormLogin.
+    Private Shared Function Login(user As String, pass As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim dlg = DirectCast(f, FormLogin)
+                   dlg.TextBoxUser.Text = user
+                   dlg.TextBoxPassword.Text = pass
+                   dlg.ButtonLogin.PerformClick()
+               End Sub
+    End Function
 
     Private Shared Sub Raise(target As Control, method As String, e As EventArgs)
         GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {e})
@@ -99,24 +117,13 @@ Public Class JobsTests
     <Fact>
     Public Sub FirstUserAtStartUpIsASystemUserAndIsLogged()
         Dim folder As String = NewTestDb()
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
-        IO.Directory.CreateDirectory(folder & "/evtarex")
-        IO.File.WriteAllLines(folder & "/evtarex/PN.ini", {"[DATABASE]", "PN_DATA=" & folder & "/DB_PN.MDB",
-            "KYUYO_DATA=" & folder & "/KYUUYO.MDB", "SYOKUIN_DATA=" & folder & "/SYOKUIN.MDB", "KIHON_DATA=" & folder & "/KIHON.MDB"})
-        Dim login = Function(user As String, pass As String) As Action(Of Form)
-                        Return Sub(f)
-                                   Dim dlg = DirectCast(f, FormLogin)
-                                   dlg.TextBoxUser.Text = user
-                                   dlg.TextBoxPassword.Text = pass
-                                   dlg.ButtonLogin.PerformClick()
-                               End Sub
-                    End Function
+        PointIniAt(folder)
         Using main As New FormMain
             Answer(Sub()
                        main.Show()
                        Application.DoEvents()
                    End Sub,
-                   login("admin", "9999"),
+                   Login("admin", "9999"),
                    Sub(f)
                        Dim dlg = DirectCast(f, FormUserEdit)
                        dlg.TextBoxUserID.Text = "kanri1"
@@ -126,7 +133,7 @@ Public Class JobsTests
                        dlg.ButtonSave.PerformClick()
                    End Sub,
                    Sub(done) done.Close(),
-                   login("kanri1", "pass123"))
+                   Login("kanri1", "pass123"))
             Assert.True(main.ButtonUser.Enabled AndAlso main.ButtonLog.Enabled)
         End Using
         Assert.Equal({"kanri1|管理　太郎|3"}, Rows(folder, "DB_PN.MDB", "SELECT USER_ID, USER_NAME, USER_AUTH FROM M_USER"))
@@ -162,6 +169,51 @@ Public Class JobsTests
         End Using
         Assert.Equal({"0|0"}, Rows(folder, "DB_PN.MDB", "SELECT (SELECT COUNT(*) FROM M_USER), (SELECT COUNT(*) FROM M_JIGYOUSYO)"))
         Assert.Equal({"1"}, Rows(folder, "KYUUYO.MDB", "SELECT COUNT(*) FROM 事業所データ"))
+    End Sub
+
+    <Fact>
+    Public Sub ExitWaitsForTheStaffFormShowsOverdueRetireesAndLogsOut()
+        Dim folder As String = NewTestDb()
+        PointIniAt(folder)
+        Exec(folder, "DB_PN.MDB", "INSERT INTO M_USER (ID, USER_ID, USER_PASS, USER_NAME, USER_AUTH, USER_DEL) VALUES (1, 'kanri1', 'pass123', '管理', 3, 0);" &
+             "INSERT INTO M_JIGYOUSYO (ID, JIGYOUSYO_NAME) VALUES (1, '株式会社サンプル商事');" &
+             "INSERT INTO M_SYOKUIN (SYOKUIN_ID, BIRTH_DAY, SYOKUIN_NAME, TAISYOKU_DATE, HAIKI_YOTEI_DATE) VALUES (4, '1975-02-10', '高橋　次郎', '2019-03-31', '2026-04-01')")
+        ' The disposal alert at logout is set in 事業所情報, whose columns come with the version-up.
+        Dim db As New ClassNumberDB
+        db.NumberOpen()
+        DatabaseVersionUp(Nothing, db)
+        Exec(folder, "DB_PN.MDB", "UPDATE M_JIGYOUSYO SET HAIKI_MY_NUMBER = 1, HAIKI_PATTERN = " & enumAutoHaiki.Shutdown)
+        Dim main As New FormMain
+        Answer(Sub()
+                   main.Show()
+                   Application.DoEvents()
+               End Sub, Login("kanri1", "pass123"))
+        ' While a staff member's form is open the program stays.
+        Dim edit As New FormSyokuinEdit With {.Database = db, .SyokuinID = 4, .BirthDay = #2/10/1975#}
+        edit.Show()
+        Answer(Sub() main.Close(), Sub(refused) refused.Close())
+        Assert.False(main.IsDisposed)
+        edit.Close()
+        db.NumberClose()
+        ' Then the overdue retirees are listed, and the program ends when the list is closed and the end confirmed.
+        Dim overdue As New List(Of Integer)
+        Answer(Sub() main.Close(),
+               Sub(alert)
+                   alert.Close()
+                   Dim t As New Timer With {.Interval = 100, .Enabled = True}
+                   AddHandler t.Tick, Sub()
+                                          Dim list = Application.OpenForms.OfType(Of FormSyokuinTaisyokuList).FirstOrDefault
+                                          If list Is Nothing Then Return
+                                          t.Dispose()
+                                          overdue.AddRange(list.gridList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(1).Value)))
+                                          list.ButtonClose.PerformClick()
+                                      End Sub
+               End Sub,
+               Sub(sure) sure.DialogResult = DialogResult.Yes)
+        Assert.True(main.IsDisposed)
+        Assert.Equal({4}, overdue)
+        ' Login, the staff form opened, logout.
+        Assert.Equal({"kanri1|1", "kanri1|10", "kanri1|99"}, Rows(folder, "DB_PN.MDB", "SELECT LOG_USER_ID, LOG_TYPE FROM R_LOG ORDER BY LOG_TYPE"))
     End Sub
 
 End Class
