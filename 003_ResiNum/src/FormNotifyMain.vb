@@ -313,6 +313,8 @@ Public Class FormNotifyMain
     Private Sub ButtonClose_Click(sender As System.Object, e As System.EventArgs) Handles ButtonClose.Click
         WindowState = FormWindowState.Minimized
         Me.Visible = False
+        ' Mono raises no ClientSizeChanged for the minimizing above, so the icon is shown here.
+        NotifyIcon1.Visible = True
     End Sub
 
 End Class
