@@ -16,15 +16,6 @@ Public Class FormsTests
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", config)
     End Sub
 
-    ' Calls act once with the first open form that matches, from inside whichever modal loop runs then.
-    Private Shared Sub WhenShown(match As Func(Of Form, Boolean), act As Action(Of Form))
-        Dim tm As New Timer With {.Interval = 100, .Enabled = True}
-        AddHandler tm.Tick, Sub()
-                                Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(match)
-                                If f IsNot Nothing Then tm.Dispose() : act(f)
-                            End Sub
-    End Sub
-
     Private Shared Function IsMessageBox(f As Form) As Boolean
         Return f.GetType.Name = "MessageBoxForm"
     End Function
@@ -46,10 +37,7 @@ Public Class FormsTests
     <Fact>
     Public Sub StartUpAsksAboutADifferentBusinessNameAndRenamesOnYes()
         Dim folder As String = NewTestDb()
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
-        IO.Directory.CreateDirectory(folder & "/evtarex")
-        IO.File.WriteAllLines(folder & "/evtarex/PN.ini", {"[DATABASE]", "PN_DATA=" & folder & "/DB_PN.MDB",
-            "KYUYO_DATA=" & folder & "/KYUUYO.MDB", "SYOKUIN_DATA=" & folder & "/SYOKUIN.MDB", "KIHON_DATA=" & folder & "/KIHON.MDB"})
+        PointIniAt(folder)
         Exec(folder, "DB_PN.MDB", "INSERT INTO M_USER (ID, USER_ID, USER_PASS, USER_NAME, USER_AUTH, USER_DEL) VALUES (1, 'kanri1', 'pass123', '管理', 3, 0)")
         Exec(folder, "DB_PN.MDB", "INSERT INTO M_JIGYOUSYO (ID, JIGYOUSYO_NAME) VALUES (1, '旧商事')")
         Dim asked As String = ""

@@ -16,14 +16,6 @@ Public Class JobsTests
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", config)
     End Sub
 
-    ' PN.ini, in the test's own folder, naming the test databases as the start-up reads them.
-    Private Sub PointIniAt(folder As String)
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
-        IO.Directory.CreateDirectory(folder & "/evtarex")
-        IO.File.WriteAllLines(folder & "/evtarex/PN.ini", {"[DATABASE]", "PN_DATA=" & folder & "/DB_PN.MDB",
-            "KYUYO_DATA=" & folder & "/KYUUYO.MDB", "SYOKUIN_DATA=" & folder & "/SYOKUIN.MDB", "KIHON_DATA=" & folder & "/KIHON.MDB"})
-    End Sub
-
     ' Answers FormLogin.
     Private Shared Function Login(user As String, pass As String) As Action(Of Form)
         Return Sub(f)
@@ -200,14 +192,12 @@ Public Class JobsTests
         Answer(Sub() main.Close(),
                Sub(alert)
                    alert.Close()
-                   Dim t As New Timer With {.Interval = 100, .Enabled = True}
-                   AddHandler t.Tick, Sub()
-                                          Dim list = Application.OpenForms.OfType(Of FormSyokuinTaisyokuList).FirstOrDefault
-                                          If list Is Nothing Then Return
-                                          t.Dispose()
-                                          overdue.AddRange(list.gridList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(1).Value)))
-                                          list.ButtonClose.PerformClick()
-                                      End Sub
+                   WhenShown(Function(f) TypeOf f Is FormSyokuinTaisyokuList,
+                             Sub(f)
+                                 Dim list = DirectCast(f, FormSyokuinTaisyokuList)
+                                 overdue.AddRange(list.gridList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(1).Value)))
+                                 list.ButtonClose.PerformClick()
+                             End Sub)
                End Sub,
                Sub(sure) sure.DialogResult = DialogResult.Yes)
         Assert.True(main.IsDisposed)

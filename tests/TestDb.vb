@@ -37,6 +37,14 @@ Public Module TestDb
         Return folder
     End Function
 
+    ''' <summary>PN.ini, in the test's own folder, naming the test databases as the start-up reads them.</summary>
+    Public Sub PointIniAt(folder As String)
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
+        IO.Directory.CreateDirectory(folder & "/evtarex")
+        IO.File.WriteAllLines(folder & "/evtarex/PN.ini", {"[DATABASE]", "PN_DATA=" & folder & "/DB_PN.MDB",
+            "KYUYO_DATA=" & folder & "/KYUUYO.MDB", "SYOKUIN_DATA=" & folder & "/SYOKUIN.MDB", "KIHON_DATA=" & folder & "/KIHON.MDB"})
+    End Sub
+
     ''' <summary>Runs SQL statements on a database file of the folder, e.g. Exec(folder, "SYOKUIN.MDB", "UPDATE ...").</summary>
     Public Sub Exec(folder As String, file As String, sql As String)
         Using c As New SqliteConnection("Data Source=" & folder & "/" & file)

@@ -2,8 +2,8 @@ Imports System.IO
 Imports NPOI.SS.UserModel
 
 ''' <summary>
-''' For the print jobs' tests: answers the modal forms a job opens and reads the workbook that the
-''' preview stand-in wrote.
+''' For the jobs' tests: answers the forms a job opens and reads the workbook that the preview
+''' stand-in wrote.
 ''' </summary>
 Public Module TestReport
 
@@ -26,6 +26,15 @@ Public Module TestReport
             job()
         End Using
         If seen.Count <> answers.Length Then Throw New InvalidOperationException(String.Join(", ", seen.Select(Function(f) f.Text)) & ": " & seen.Count & " dialogs, not " & answers.Length)
+    End Sub
+
+    ''' <summary>Calls act once with the first open form that matches, from inside whichever modal loop runs then.</summary>
+    Public Sub WhenShown(match As Func(Of Form, Boolean), act As Action(Of Form))
+        Dim tm As New Timer With {.Interval = 100, .Enabled = True}
+        AddHandler tm.Tick, Sub()
+                                Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(match)
+                                If f IsNot Nothing Then tm.Dispose() : act(f)
+                            End Sub
     End Sub
 
     ''' <summary>The workbook that the last preview wrote.</summary>
