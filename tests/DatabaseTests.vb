@@ -11,10 +11,6 @@ Public Class DatabaseTests
         Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
     End Function
 
-    Private Shared Function Ids(grid As DataGridView, column As Integer) As IEnumerable(Of Integer)
-        Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(column).Value)).ToList()
-    End Function
-
     <Fact>
     Public Sub StartUpBringsANewDatabaseToItsVersionAndTakesTheMastersFromThePayroll()
         Dim folder As String = NewTestDb()

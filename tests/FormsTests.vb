@@ -20,10 +20,6 @@ Public Class FormsTests
         Return f.GetType.Name = "MessageBoxForm"
     End Function
 
-    Private Shared Function Ids(grid As DataGridView, column As Integer) As List(Of Integer)
-        Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(column).Value)).ToList()
-    End Function
-
     ' Lays a test database with the payroll staff copied into M_SYOKUIN, as 個人番号登録 does when it opens.
     Private Shared Function StaffDb() As String
         Dim folder As String = NewTestDb()

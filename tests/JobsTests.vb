@@ -195,7 +195,7 @@ Public Class JobsTests
                    WhenShown(Function(f) TypeOf f Is FormSyokuinTaisyokuList,
                              Sub(f)
                                  Dim list = DirectCast(f, FormSyokuinTaisyokuList)
-                                 overdue.AddRange(list.gridList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(1).Value)))
+                                 overdue.AddRange(Ids(list.gridList, 1))
                                  list.ButtonClose.PerformClick()
                              End Sub)
                End Sub,

@@ -37,6 +37,11 @@ Public Module TestReport
                             End Sub
     End Sub
 
+    ''' <summary>The numbers in a column of the grid, row by row.</summary>
+    Public Function Ids(grid As DataGridView, column As Integer) As List(Of Integer)
+        Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(column).Value)).ToList()
+    End Function
+
     ''' <summary>The workbook that the last preview wrote.</summary>
     Public Function Printed() As IWorkbook
         Using fs As FileStream = File.OpenRead(PPLib.frmPreview.LastFile)
