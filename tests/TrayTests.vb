@@ -17,6 +17,11 @@ Public Class TrayTests
         End Try
     End Function
 
+    ' Mono keeps every window handle it makes in one table; a second, hidden tray form adds its icon's window.
+    Private Shared Function WindowCount() As Integer
+        Return DirectCast(Type.GetType("System.Windows.Forms.Hwnd, System.Windows.Forms").GetField("windows", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), ICollection).Count
+    End Function
+
     <Fact>
     Public Sub ButtonsStartAndStopTheServerAndClosingLeavesTheIcon()
         Using tray As New ResiNum.FormNotifyMain
@@ -27,7 +32,14 @@ Public Class TrayTests
             Assert.True(tray.Visible And Not tray.NotifyIcon1.Visible)
             Assert.False(Listening())
             tray.ButtonStart.PerformClick()
+            Dim windows As Integer = WindowCount()
             Assert.True(Listening() And tray.ButtonStop.Enabled)
+            ' The client is handed to the window, which opens the database for it; no other window was made.
+            Threading.SpinWait.SpinUntil(Function()
+                                             Application.DoEvents()
+                                             Return ResiNum.ModuleSocket.DB_NUMBER IsNot Nothing
+                                         End Function, 5000)
+            Assert.Equal(windows, WindowCount())
             tray.ButtonStop.PerformClick()
             Assert.False(Listening() Or tray.ButtonStop.Enabled)
             tray.ButtonClose.PerformClick()
@@ -36,6 +48,7 @@ Public Class TrayTests
         End Using
         ' The window that hands the server's clients on is gone with this test.
         ResiNum.ModuleSocket.MainForm = Nothing
+        ResiNum.ModuleSocket.DB_NUMBER = Nothing
     End Sub
 
 End Class

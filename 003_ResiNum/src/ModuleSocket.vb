@@ -78,7 +78,9 @@ Public Module ModuleSocket
                 ' the loop below.
                 socket = Listener.AcceptSocket()       'コネクション確立処理中
 
-                ch = New ClientHandler(socket, FormNotifyMain.clsMyNumber)
+                ' The running window's own object: FormNotifyMain's default instance on this thread would
+                ' be a second, hidden window with its own tray icon.
+                ch = New ClientHandler(socket, TryCast(MainForm, FormNotifyMain)?.clsMyNumber)
                 '■受信を開始する前にリストに登録しておく
                 If MainForm IsNot Nothing Then
                     ' When MainForm is Nothing the client is never added to the list, so
