@@ -30,32 +30,46 @@ Public Class FormsTests
         Return folder
     End Function
 
-    <Fact>
-    Public Sub StartUpAsksAboutADifferentBusinessNameAndRenamesOnYes()
-        Dim folder As String = NewTestDb()
+    ' Starts FormMain on a DB_PN whose business name differs from the payroll's; the question goes to answer.
+    Private Shared Function StartedWithAnotherBusinessName(folder As String, answer As Action(Of SerialNumber.FormMainJigyousyo)) As SerialNumber.FormMain
         PointIniAt(folder)
         Exec(folder, "DB_PN.MDB", "INSERT INTO M_USER (ID, USER_ID, USER_PASS, USER_NAME, USER_AUTH, USER_DEL) VALUES (1, 'kanri1', 'pass123', '管理', 3, 0)")
         Exec(folder, "DB_PN.MDB", "INSERT INTO M_JIGYOUSYO (ID, JIGYOUSYO_NAME) VALUES (1, '旧商事')")
-        Dim asked As String = ""
         WhenShown(Function(f) TypeOf f Is SerialNumber.FormLogin,
                   Sub(f)
                       Dim login = DirectCast(f, SerialNumber.FormLogin)
                       login.TextBoxUser.Text = "kanri1"
                       login.TextBoxPassword.Text = "pass123"
-                      WhenShown(Function(g) TypeOf g Is SerialNumber.FormMainJigyousyo,
-                                Sub(g)
-                                    Dim dlg = DirectCast(g, SerialNumber.FormMainJigyousyo)
-                                    asked = dlg.TextBoxMyNumberName.Text & "/" & dlg.TextBoxKyuyoName.Text
-                                    dlg.ButtonYes.PerformClick()
-                                End Sub)
+                      WhenShown(Function(g) TypeOf g Is SerialNumber.FormMainJigyousyo, Sub(g) answer(DirectCast(g, SerialNumber.FormMainJigyousyo)))
                       login.ButtonLogin.PerformClick()
                   End Sub)
         Dim main As New SerialNumber.FormMain
         main.Show()
         Application.DoEvents()
-        main.Dispose()
+        Return main
+    End Function
+
+    <Fact>
+    Public Sub StartUpAsksAboutADifferentBusinessNameAndRenamesOnYes()
+        Dim folder As String = NewTestDb()
+        Dim asked As String = ""
+        StartedWithAnotherBusinessName(folder, Sub(dlg)
+                                                   asked = dlg.TextBoxMyNumberName.Text & "/" & dlg.TextBoxKyuyoName.Text
+                                                   dlg.ButtonYes.PerformClick()
+                                               End Sub).Dispose()
         Assert.Equal("旧商事/株式会社サンプル商事", asked)
         Assert.Equal({"株式会社サンプル商事"}, Rows(folder, "DB_PN.MDB", "SELECT JIGYOUSYO_NAME FROM M_JIGYOUSYO"))
+    End Sub
+
+    <Fact>
+    Public Sub CancelOnTheBusinessNameQuestionEndsTheProgramAsTheOtherCancelsDo()
+        Dim main As SerialNumber.FormMain = StartedWithAnotherBusinessName(NewTestDb(), Sub(dlg) dlg.ButtonClose.PerformClick())
+        Try
+            Assert.True(main.IsDisposed)
+        Finally
+            main.Dispose()
+            SerialNumber.ModuleLogUser.LoginCancel = False
+        End Try
     End Sub
 
     <Fact>
@@ -139,6 +153,20 @@ Public Class FormsTests
             Assert.Throws(Of IO.IOException)(Sub() dlg.Restore(folder & "/DB_PN.MDB"))
             Assert.Throws(Of IO.IOException)(Sub() dlg.Backup(folder & "\db_pn.mdb"))
             Assert.Equal(size, New IO.FileInfo(folder & "/DB_PN.MDB").Length)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PreviousYearFolderBesideThePayrollIsOfferedWhateverTheCaseOfItsFiles()
+        Dim folder As String = NewTestDb()
+        SerialNumber.ModuleShare.DefaultKyuyoMonth = 202612
+        IO.Directory.CreateDirectory(folder & "/2025")
+        For Each name As String In {"KYUUYO.MDB", "SYOKUIN.MDB", "KIHON.MDB"}
+            IO.File.Copy(folder & "/" & name, folder & "/2025/" & name)
+        Next
+        Using gensen As New SerialNumber.FormGensen
+            gensen.Show()
+            Assert.Equal({"現在処理年　源泉徴収票", "2025年　源泉徴収票"}, gensen.ComboBoxSelectData.Items.Cast(Of Object).Select(Function(i) i.ToString))
         End Using
     End Sub
 

@@ -36,11 +36,11 @@ Public Class JobsTests
         GetType(FormUserList).GetMethod("gridList_CellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, {list.gridList, New DataGridViewCellEventArgs(1, row)})
     End Sub
 
-    Private Shared Function UserList(folder As String, ParamArray users As String()) As FormUserList
+    Private Shared Function UserList(folder As String, auth As enumUserAuth, ParamArray users As String()) As FormUserList
         For Each u As String In users
             Exec(folder, "DB_PN.MDB", "INSERT INTO M_USER (ID, USER_ID, USER_PASS, USER_NAME, USER_AUTH, USER_DEL) VALUES (" & u & ")")
         Next
-        LogUser = New stLogUser With {.UserID = "kanri1", .UserAuth = enumUserAuth.SystemUser}
+        LogUser = New stLogUser With {.UserID = "kanri1", .UserAuth = auth}
         Dim list As New FormUserList
         list.Show()
         Return list
@@ -72,7 +72,7 @@ Public Class JobsTests
     <Fact>
     Public Sub UsersAreAddedEditedDisabledAndSaved()
         Dim folder As String = NewTestDb()
-        Dim list As FormUserList = UserList(folder, "1, 'kanri1', 'pass123', '管理', 3, 0")
+        Dim list As FormUserList = UserList(folder, enumUserAuth.SystemUser, "1, 'kanri1', 'pass123', '管理', 3, 0")
         ' An ID under 6 characters is refused; then the user is added, made 個人番号管理, disabled and saved.
         list.TextBoxUserID.Text = "jimu"
         list.TextBoxPassword.Text = "jimupw1"
@@ -95,7 +95,7 @@ Public Class JobsTests
     <Fact>
     Public Sub TheLastSystemUserCannotBeDisabled()
         Dim folder As String = NewTestDb()
-        Dim list As FormUserList = UserList(folder, "1, 'kanri1', 'pass123', '管理', 3, 0", "2, 'kanri2', 'pass456', '管理２', 3, 0")
+        Dim list As FormUserList = UserList(folder, enumUserAuth.SystemUser, "1, 'kanri1', 'pass123', '管理', 3, 0", "2, 'kanri2', 'pass456', '管理２', 3, 0")
         ' The logged-in user steps down to 個人番号管理; kanri2 is then the only system user left.
         PickUser(list, 0)
         list.ComboBoxAuth.SelectedIndex = 1
@@ -104,6 +104,16 @@ Public Class JobsTests
         Answer(Sub() list.ButtonDel.PerformClick(), Sub(refused) refused.DialogResult = DialogResult.Yes)
         Assert.Equal(0, CInt(list.gridList.Rows(1).Cells(6).Value))
         list.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub SavingLeavesTheUsersAboveTheLoggedInAuthorityAsTheyAre()
+        Dim folder As String = NewTestDb()
+        ' A 個人番号管理 user sees only the users up to their own authority, and saves them unchanged.
+        Dim list As FormUserList = UserList(folder, enumUserAuth.AdminUser, "1, 'kanri1', 'pass123', '管理', 3, 0", "2, 'jimu01', 'jimupw1', '事務', 2, 0")
+        Assert.Equal(1, list.gridList.Rows.Count)
+        list.ButtonSave.PerformClick()
+        Assert.Equal({"1|0", "2|0"}, Rows(folder, "DB_PN.MDB", "SELECT ID, USER_DEL FROM M_USER ORDER BY ID"))
     End Sub
 
     <Fact>
@@ -187,21 +197,24 @@ Public Class JobsTests
         Assert.False(main.IsDisposed)
         edit.Close()
         db.NumberClose()
-        ' Then the overdue retirees are listed, and the program ends when the list is closed and the end confirmed.
+        ' Then the overdue retirees are listed, and the program ends when the list is closed and the end confirmed;
+        ' a No keeps it, and the next close lists and asks again.
         Dim overdue As New List(Of Integer)
-        Answer(Sub() main.Close(),
-               Sub(alert)
-                   alert.Close()
-                   WhenShown(Function(f) TypeOf f Is FormSyokuinTaisyokuList,
-                             Sub(f)
-                                 Dim list = DirectCast(f, FormSyokuinTaisyokuList)
-                                 overdue.AddRange(Ids(list.gridList, 1))
-                                 list.ButtonClose.PerformClick()
-                             End Sub)
-               End Sub,
-               Sub(sure) sure.DialogResult = DialogResult.Yes)
-        Assert.True(main.IsDisposed)
-        Assert.Equal({4}, overdue)
+        For Each reply As DialogResult In {DialogResult.No, DialogResult.Yes}
+            Answer(Sub() main.Close(),
+                   Sub(alert)
+                       alert.Close()
+                       WhenShown(Function(f) TypeOf f Is FormSyokuinTaisyokuList,
+                                 Sub(f)
+                                     Dim list = DirectCast(f, FormSyokuinTaisyokuList)
+                                     overdue.AddRange(Ids(list.gridList, 1))
+                                     list.ButtonClose.PerformClick()
+                                 End Sub)
+                   End Sub,
+                   Sub(sure) sure.DialogResult = reply)
+            Assert.Equal(reply = DialogResult.Yes, main.IsDisposed)
+        Next
+        Assert.Equal({4, 4}, overdue)
         ' Login, the staff form opened, logout.
         Assert.Equal({"kanri1|1", "kanri1|10", "kanri1|99"}, Rows(folder, "DB_PN.MDB", "SELECT LOG_USER_ID, LOG_TYPE FROM R_LOG ORDER BY LOG_TYPE"))
     End Sub

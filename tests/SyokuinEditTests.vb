@@ -80,4 +80,44 @@ Public Class SyokuinEditTests
         Assert.Contains("佐藤　梅|サトウ　ウメ|○|○|" & number, ledgers(1))
     End Sub
 
+    <Fact>
+    Public Sub ListBesideTheFormFollowsItsSavesAndItsDeleteAndOnlyTheFirstSaveIsNew()
+        Dim config As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
+        Dim folder As String = NewTestDb()
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
+        Dim user = SerialNumber.ModuleLogUser.LogUser
+        SerialNumber.ModuleLogUser.LogUser.UserAuth = SerialNumber.ModuleShare.enumUserAuth.AdminUser
+        Dim db As New SerialNumber.ClassNumberDB
+        db.NumberOpen()
+        SerialNumber.ModuleDBVersion.DatabaseVersionUp(Nothing, db)
+        ' As FormMain.DockPanelForm lays them: the list, with the payroll's 5 staff new in M_SYOKUIN, and a staff form in one panel.
+        Dim host As New Form
+        host.Show()
+        Dim docked = Function(f As Form)
+                         f.TopLevel = False
+                         f.Parent = host
+                         f.Show()
+                         Return f
+                     End Function
+        Dim list = DirectCast(docked(New SerialNumber.FormSyokuinList), SerialNumber.FormSyokuinList)
+        Dim edit = DirectCast(docked(New SerialNumber.FormSyokuinEdit With {.Database = db, .SyokuinID = 1, .BirthDay = #4/1/1980#}), SerialNumber.FormSyokuinEdit)
+        ' Saved on 印刷, then on 登録 in the same form: the second save is an edit.
+        edit.TextBoxSyokuinMyNumber.Text = "123456789018"
+        Answer(Sub() edit.ButtonPrint.PerformClick(), Sub(m) m.DialogResult = DialogResult.Yes, Sub(p) p.Close())
+        edit.ButtonSave.PerformClick()
+        Assert.True(edit.IsDisposed)
+        Assert.Equal({"10", "11", "12"}, Rows(folder, "DB_PN.MDB", "SELECT LOG_TYPE FROM R_LOG ORDER BY LOG_TYPE"))
+        Assert.Equal({"1|1"}, Rows(folder, "DB_PN.MDB", "SELECT CREATE_DATE IS NOT NULL, UP_DATE IS NOT NULL FROM M_SYOKUIN WHERE SYOKUIN_ID = 1"))
+        Assert.Equal("5件", list.LabelDisplayCount.Text)
+        ' 削除 takes the member off the list.
+        edit = DirectCast(docked(New SerialNumber.FormSyokuinEdit With {.Database = db, .SyokuinID = 1, .BirthDay = #4/1/1980#}), SerialNumber.FormSyokuinEdit)
+        Answer(Sub() edit.ButtonDelete.PerformClick(), Sub(m) m.DialogResult = DialogResult.Yes)
+        Assert.DoesNotContain(1, Ids(list.gridList, 0))
+        Assert.Equal("4件", list.LabelDisplayCount.Text)
+        host.Dispose()
+        db.NumberClose()
+        SerialNumber.ModuleLogUser.LogUser = user
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", config)
+    End Sub
+
 End Class

@@ -556,7 +556,7 @@ Public Class FormGensen
             If IsNumeric(nen) = True Then
                 If BMonth = CDbl(Trim(nen)) Then
                     'フォルダー名が前年と一致
-                    Dim files() As String = System.IO.Directory.GetFiles(path, "*.mdb")
+                    Dim files() As String = System.IO.Directory.GetFiles(path)
                     Dim dbf As Integer = 0
                     For Each file As String In files
                         ' Names are upper-cased so the match ignores case. All three databases

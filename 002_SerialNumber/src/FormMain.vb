@@ -357,6 +357,7 @@ Public Class FormMain
                             While CheckTaisyokuForm()
                                 Call Application.DoEvents()
                             End While
+                            SystemShutdown = False
 
                         End If
 
@@ -518,6 +519,8 @@ Public Class FormMain
                     dlgMainJigyou.MyNumberJigyousyoName = MyNumberJigyousyo
                     dlgMainJigyou.KyuyoJigyousyoName = KyuyoJigyousyo
                     If dlgMainJigyou.ShowDialog(Me) = vbCancel Then
+                        ModuleLogUser.LoginCancel = True
+                        Application.Exit()
                         Exit Sub
                     End If
                     ChangeMyNumberJigyousyoName = (dlgMainJigyou.DialogResult = DialogResult.Yes)

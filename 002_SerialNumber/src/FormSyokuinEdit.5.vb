@@ -187,6 +187,8 @@ Partial Public Class FormSyokuinEdit
             command.ExecuteNonQuery()
 
             ' ２：変更情報の更新
+            ' The row now holds NEW_RECORD = 0, so the next save in this form is no longer a new one.
+            NewRecord = 0
             MyNumberData = GetControlData(Me.PanelMyNumber)
             HaigusyaData = GetControlData(Me.PanelHaigusya)
 

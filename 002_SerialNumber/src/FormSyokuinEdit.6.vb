@@ -611,6 +611,10 @@ Partial Public Class FormSyokuinEdit
                     MyNumberData = CStr(GetControlData(PanelMyNumber))
                     HaigusyaData = CStr(GetControlData(PanelHaigusya))
                     KazokuData = CStr(GetControlData(PanelKazoku))
+                    ' The list beside this form is read again, so the deleted member's row goes.
+                    For Each frm As Control In Me.Parent.Controls
+                        If TypeOf frm Is FormSyokuinList Then CType(frm, FormSyokuinList).ViewGridSyozokuinList()
+                    Next
                     ButtonClose.PerformClick()
                 Finally
                     ' The cursor is restored in the inner Finally, so it is back to normal before

@@ -440,9 +440,8 @@ Public Class FormSyokuinList
             gridList.Invalidate()
             Me.Cursor = Cursors.Default
         End Try
-        ' After a single-row refresh this shows the rows read by that query, not the size of the
-        ' grid.
-        LabelDisplayCount.Text = I & "件"
+        ' The rows the list holds, also after a single-row refresh.
+        LabelDisplayCount.Text = gridList.Rows.Count & "件"
 
     End Sub
 

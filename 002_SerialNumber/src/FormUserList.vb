@@ -99,7 +99,12 @@ Public Class FormUserList
             StrSQL = New System.Text.StringBuilder
             StrSQL.AppendLine("UPDATE M_USER SET")
             StrSQL.AppendLine("  TEMP = 1")
+            ' Only the users that ViewUser lists are marked; a marked user that the grid no longer holds
+            ' is disabled at the end. Users above the logged-in authority stay as they are.
+            StrSQL.AppendLine("WHERE")
+            StrSQL.AppendLine("  USER_AUTH <= @USER_AUTH")
             dbCommand = New OleDb.OleDbCommand(StrSQL.ToString, DB_NUMBER.DBNumber, tran)
+            dbCommand.Parameters.Add(New OleDb.OleDbParameter("@USER_AUTH", OleDb.OleDbType.Integer)).Value = CInt(LogUser.UserAuth)
             dbCommand.ExecuteNonQuery()
         Catch ex As Exception
             tran.Rollback()
