@@ -7,7 +7,7 @@ Imports Xunit
 Public Class FamilyGridTests
 
     <Fact>
-    Public Sub FamilyMemberTypedIntoTheEntryRowShowsAndIsSaved()
+    Public Sub EntryRowBecomesAMemberOnlyWhenTypedIntoAndTheMemberShowsAndIsSaved()
         Dim config As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
         Dim folder As String = NewTestDb()
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
@@ -23,12 +23,25 @@ Public Class FamilyGridTests
             SerialNumber.ModuleDBVersion.DatabaseVersionUp(Nothing, db)
             Using f As New SerialNumber.FormSyokuinEdit With {.Database = db, .SyokuinID = 1, .BirthDay = #4/1/1980#}
                 f.Show()
-                ' Name and reading typed into the entry row; Tab goes on through 扶養区分, and the save leaves it.
+                ' The entry row entered and left with nothing typed stays the entry row: when the grid is left,
+                ' when the current cell moves to another row (here from 扶養区分's combo) and when the grid is clicked.
                 Dim grid As DataGridView = f.gridKazoku
+                grid.Focus()
+                grid.CurrentCell = grid(1, grid.NewRowIndex)
+                f.ActiveControl = f.TextBoxSyokuinMyNumber
+                Assert.Equal(0, grid.NewRowIndex)
+                ' Name and reading typed into the entry row; Tab goes on through 扶養区分, and the save leaves it.
+                grid.Focus()
+                grid.CurrentCell = grid(2, grid.NewRowIndex)
                 grid.CurrentCell = grid(1, grid.NewRowIndex)
                 grid.EditingControl.Text = "山田"
                 grid.CurrentCell = grid(2, 0)
                 grid.EditingControl.Text = "ヤマダ"
+                grid.CurrentCell = grid(5, grid.NewRowIndex)
+                grid.CurrentCell = grid(5, 0)
+                grid.CurrentCell = grid(1, grid.NewRowIndex)
+                GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, 10, grid.Height - 10, 0)})
+                Assert.Equal(1, grid.NewRowIndex)
                 grid.CurrentCell = grid(5, 0)
                 grid.EndEdit()
                 ' The name cell is painted with its text: some pixel in it is darker than the grid lines.
@@ -38,7 +51,9 @@ Public Class FamilyGridTests
                     Assert.True(Enumerable.Range(cell.Left, cell.Width).Any(
                         Function(x) Enumerable.Range(cell.Top, cell.Height).Any(Function(y) bmp.GetPixel(x, y).GetBrightness < 0.5)))
                 End Using
-                Assert.True(CBool(GetType(SerialNumber.FormSyokuinEdit).GetMethod("SaveSyokuinKazoku", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)))
+                For Each method As String In {"CheckInput", "SaveSyokuinKazoku"}
+                    Assert.True(CBool(GetType(SerialNumber.FormSyokuinEdit).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)))
+                Next
             End Using
             Assert.Equal({"1|山田|ヤマダ"}, Rows(folder, "DB_PN.MDB", "SELECT KAZOKU_NO, KAZOKU_NAME, KAZOKU_FURIGANA FROM M_SYOKUIN_KAZOKU"))
         Finally

@@ -317,6 +317,32 @@ Public Class DataGridViewEx
     End Function
 
     ''' <summary>
+    ''' Mono makes the entry row a row whenever an edit begun in it ends, typed into or not; Windows adds the
+    ''' row only once a cell of it changes. An edit that changed nothing in the entry row is cancelled before
+    ''' the current cell moves, the grid is clicked or left, so the entry row stays the entry row.
+    ''' </summary>
+    Private Sub CancelUnchangedNewRowEdit()
+        If IsCurrentCellInEditMode AndAlso CurrentRow.IsNewRow AndAlso CStr(CurrentCell.EditedFormattedValue) = CStr(CurrentCell.FormattedValue) Then
+            CancelEdit()
+        End If
+    End Sub
+
+    Protected Overrides Function SetCurrentCellAddressCore(columnIndex As Integer, rowIndex As Integer, setAnchorCellAddress As Boolean, validateCurrentCell As Boolean, throughMouseClick As Boolean) As Boolean
+        CancelUnchangedNewRowEdit()
+        Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+    End Function
+
+    Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+        CancelUnchangedNewRowEdit()
+        MyBase.OnMouseDown(e)
+    End Sub
+
+    Protected Overrides Sub OnLeave(e As EventArgs)
+        CancelUnchangedNewRowEdit()
+        MyBase.OnLeave(e)
+    End Sub
+
+    ''' <summary>
     ''' Only the six unmodified navigation keys match; Home and End do not. A value carrying
     ''' modifier bits never equals any of them.
     ''' </summary>
