@@ -1,7 +1,8 @@
 Imports Xunit
 
 ''' <summary>
-''' 個人番号登録's FormSyokuinEdit: a staff member's numbers, spouse and family saved, and its 印刷's two ledgers.
+''' 個人番号登録's FormSyokuinEdit: a staff member's numbers, spouse and family saved, its 印刷's two ledgers, and the list
+''' beside it after a save and a delete.
 ''' </summary>
 Public Class SyokuinEditTests
 

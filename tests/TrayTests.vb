@@ -3,7 +3,7 @@ Imports Xunit
 
 ''' <summary>
 ''' ResiNum's tray window: hidden at start, shown from the icon's menu, its buttons start and stop the
-''' server, and closing it leaves the icon.
+''' server, a client makes no other window, and closing it leaves the icon.
 ''' </summary>
 Public Class TrayTests
 
