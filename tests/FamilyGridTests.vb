@@ -5,10 +5,10 @@ Imports Xunit
 ''' 個人番号登録's family grid (FormSyokuinEdit.gridKazoku) as the form sets it up.
 ''' </summary>
 Public Class FamilyGridTests
+    Inherits KeepsConfigHome
 
     <Fact>
     Public Sub EntryRowBecomesAMemberOnlyWhenTypedIntoAndTheMemberShowsAndIsSaved()
-        Dim config As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
         Dim folder As String = NewTestDb()
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
         ' A failed save answers with a message box; it is closed so that the test ends.
@@ -58,7 +58,6 @@ Public Class FamilyGridTests
             Assert.Equal({"1|山田|ヤマダ"}, Rows(folder, "DB_PN.MDB", "SELECT KAZOKU_NO, KAZOKU_NAME, KAZOKU_FURIGANA FROM M_SYOKUIN_KAZOKU"))
         Finally
             tm.Dispose()
-            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", config)
         End Try
     End Sub
 

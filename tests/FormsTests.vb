@@ -7,14 +7,7 @@ Imports Xunit
 ''' FormGensen keeps in S_SERVER.
 ''' </summary>
 Public Class FormsTests
-    Implements IDisposable
-
-    ' The tests keep PN.ini in their own folder; the caller's comes back afterwards.
-    Private ReadOnly config As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", config)
-    End Sub
+    Inherits KeepsConfigHome
 
     Private Shared Function IsMessageBox(f As Form) As Boolean
         Return f.GetType.Name = "MessageBoxForm"

@@ -7,14 +7,7 @@ Imports SerialNumber
 ''' maintenance dialog that the title opens, and the exit, each driven through the program's own forms.
 ''' </summary>
 Public Class JobsTests
-    Implements IDisposable
-
-    ' The start-up test keeps PN.ini in its own folder; the caller's comes back afterwards.
-    Private ReadOnly config As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", config)
-    End Sub
+    Inherits KeepsConfigHome
 
     ' Answers FormLogin.
     Private Shared Function Login(user As String, pass As String) As Action(Of Form)

@@ -5,6 +5,7 @@ Imports Xunit
 ''' beside it after a save and a delete.
 ''' </summary>
 Public Class SyokuinEditTests
+    Inherits KeepsConfigHome
 
     <Fact>
     Public Sub NewStaffMemberIsSavedOnPrintAndBothLedgersShowTheNumbers()
@@ -83,7 +84,6 @@ Public Class SyokuinEditTests
 
     <Fact>
     Public Sub ListBesideTheFormFollowsItsSavesAndItsDeleteAndOnlyTheFirstSaveIsNew()
-        Dim config As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
         Dim folder As String = NewTestDb()
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
         Dim user = SerialNumber.ModuleLogUser.LogUser
@@ -118,7 +118,6 @@ Public Class SyokuinEditTests
         host.Dispose()
         db.NumberClose()
         SerialNumber.ModuleLogUser.LogUser = user
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", config)
     End Sub
 
 End Class

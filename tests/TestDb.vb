@@ -78,3 +78,18 @@ Public Module TestDb
     End Sub
 
 End Module
+
+''' <summary>
+''' For test classes whose tests point XDG_CONFIG_HOME (the folder of PN.ini) at their own folder: the
+''' caller's comes back after each test.
+''' </summary>
+Public MustInherit Class KeepsConfigHome
+    Implements IDisposable
+
+    Private ReadOnly config As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", config)
+    End Sub
+
+End Class
