@@ -4,7 +4,7 @@ Imports NPOI.SS.UserModel
 Imports Xunit
 
 ''' <summary>
-''' ResiNum's server as ClassGensen meets it on loopback: the numbers of the slips, the refused user,
+''' ResiNum's server as ClassGensen meets it on loopback: the numbers and the 市町村 copy's title of the slips, the refused user,
 ''' and the database a client names with DB: and lets go of with NC:.
 ''' </summary>
 Public Class ResiNumTests
@@ -45,7 +45,7 @@ Public Class ResiNumTests
         AddHandler closer.Tick, Sub() Application.OpenForms.OfType(Of PPLib.frmPreview).ToList.ForEach(Sub(f) f.Close())
         Using owner As New Form, kyugen As New KyugenLib.ClassGensen(owner, Folder & "\DB_PN.MDB", Folder, GCHandle.ToIntPtr(handle), "127.0.0.1")
             Assert.True(kyugen.TcpConnect)
-            kyugen.Print(owner, 1, False, "", kyugen.SyoriYear, 0)
+            kyugen.Print(owner, 0, False, "", kyugen.SyoriYear, 0)
         End Using
         closer.Dispose()
         handle.Free()
@@ -66,6 +66,7 @@ Public Class ResiNumTests
         Assert.Equal("333333333334", digits("佐藤　花子", "**個人番号"))
         Assert.Equal("", digits("佐藤　花子", "**配偶者個人番号"))
         Assert.Equal("1234567890123", digits("佐藤　花子", "**事業所番号"))
+        Assert.Equal("令和|9|年度　給与支払報告書（個人別明細書）|（市町村提出用）", Lines(book.GetSheet("山田　太郎(2)"))(0))
     End Sub
 
     <Fact>
