@@ -3,7 +3,8 @@ Imports Xunit
 
 ''' <summary>
 ''' The jobs that print through the report stand-in, each read back from what it wrote: the log
-''' export (Excel and CSV), the staff list, the personal information list and the retiree list.
+''' export (Excel and CSV), the staff list, the personal information list and the retiree list, also
+''' once 廃棄 has emptied it.
 ''' </summary>
 Public Class ReportTests
 
@@ -11,7 +12,7 @@ Public Class ReportTests
 
     ' A DB_PN of three staff: 1 with a spouse and three family members (one under 16 with a number,
     ' one without, one not counted), 2 with none, 3 retired at the end of September 2026.
-    Private Shared Sub SampleDb(ParamArray more As String())
+    Private Shared Function SampleDb(ParamArray more As String()) As String
         Dim enc As String = SerialNumber.ClassEncrypt.EncryptString(Number1)
         Dim folder As String = NewTestDb()
         For Each sql As String In {
@@ -25,7 +26,8 @@ Public Class ReportTests
             "(1, '1980-04-01', 3, 1, '山田　次郎', '2000-01-01', '次男', 0, NULL)"}.Concat(more)
             Exec(folder, "DB_PN.MDB", sql)
         Next
-    End Sub
+        Return folder
+    End Function
 
     <Fact>
     Public Sub StaffListPrintsTheChosenStaffWithTheirFamilyNumberCounts()
@@ -80,6 +82,26 @@ Public Class ReportTests
             Answer(Sub() list.ButtonPrint.PerformClick(), Sub(preview) preview.Close())
         End Using
         Assert.Contains(Lines(Printed().GetSheetAt(0)), Function(l) l.Contains("鈴木　一郎") AndAlso l.Contains("○"))
+    End Sub
+
+    <Fact>
+    Public Sub RetireeListDisposedOfToTheLastRowPrintsAReportOfNoPage()
+        Dim folder As String = SampleDb()
+        Exec(folder, "SYOKUIN.MDB", "DELETE FROM 基本情報 WHERE 職員ID = 3") ' as the payroll must first
+        Dim pages As Integer = -1
+        Using list As New SerialNumber.FormSyokuinTaisyokuList With {.HaikiMode = SerialNumber.FormSyokuinTaisyoku.enumHaikiMode.TaisyokuList}
+            list.Show()
+            list.gridList.Rows(0).Cells(0).Value = True
+            Answer(Sub() list.ButtonHaiki.PerformClick(), Sub(underFiveYears) underFiveYears.DialogResult = DialogResult.Yes, Sub(sure) sure.DialogResult = DialogResult.Yes)
+            Assert.Equal(0, list.gridList.Rows.Count)
+            Answer(Sub() list.ButtonPrint.PerformClick(),
+                   Sub(preview)
+                       pages = DirectCast(preview, PPLib.frmPreview).TotalPage
+                       preview.Close()
+                   End Sub)
+        End Using
+        Assert.Equal(0, pages)
+        Assert.Equal({"1|2"}, Rows(folder, "DB_PN.MDB", "SELECT MIN(SYOKUIN_ID), MAX(SYOKUIN_ID) FROM M_SYOKUIN"))
     End Sub
 
     <Fact>

@@ -79,13 +79,13 @@ Namespace Global.AdvanceSoftware.VBReport7
             x.Templates = x.Book.NumberOfSheets
         End Sub
 
-        ''' <summary>Drops the template sheets, leaving the pages as the Document.</summary>
+        ''' <summary>Drops the template sheets, leaving the pages, if any, as the Document.</summary>
         Public Sub [End]()
             For i As Integer = 1 To x.Templates
                 x.Book.RemoveSheetAt(0)
             Next
             x.Templates = 0
-            x.Book.SetActiveSheet(0)
+            If x.Book.NumberOfSheets > 0 Then x.Book.SetActiveSheet(0)
             x.Book.GetCreationHelper().CreateFormulaEvaluator().EvaluateAll()
             x.Document = x.Book
         End Sub
