@@ -66,6 +66,20 @@ Public Class FormsTests
     End Sub
 
     <Fact>
+    Public Sub CancelOnTheDataChoiceEndsTheProgramBeforeTheLogin()
+        Dim folder As String = NewTestDb()
+        PointIniAt(folder)
+        IO.File.AppendAllLines(folder & "/evtarex/PN.ini", {"PN_COUNT=1"})
+        Dim main As New SerialNumber.FormMain
+        ' The choice and its notice are the only dialogs: no login follows.
+        Answer(Sub()
+                   main.Show()
+                   Application.DoEvents()
+               End Sub, Sub(choice) choice.Close(), Sub(notice) notice.Close())
+        Assert.True(main.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub RetireeConditionReachesTheListAndIsOfferedAgain()
         Dim folder As String = StaffDb()
         Dim dlg As New SerialNumber.FormSyokuinTaisyoku

@@ -52,6 +52,9 @@ Public Class JobsTests
             dlg.Show()
             dlg.TextBoxJigyousyoNumber.Text = "123456789012"
             Answer(Sub() dlg.ButtonSave.PerformClick(), Sub(refused) refused.Close())
+            ' Closing with the change unsaved asks to save; a save that is refused keeps the dialog open.
+            Answer(Sub() dlg.Close(), Sub(ask) ask.DialogResult = DialogResult.Yes, Sub(refused) refused.Close())
+            Assert.True(dlg.Visible)
             dlg.TextBoxJigyousyoNumber.Text &= "3"
             dlg.CheckBoxNumberHaiki.Checked = True
             dlg.ComboBoxNumberHaiki.SelectedIndex = 2
@@ -83,6 +86,14 @@ Public Class JobsTests
         list.ButtonSave.PerformClick()
         Assert.True(list.IsDisposed)
         Assert.Equal({"1|kanri1|pass123|3|0", "2|jimu01|jimupw1|2|1"}, Rows(folder, "DB_PN.MDB", "SELECT ID, USER_ID, USER_PASS, USER_AUTH, USER_DEL FROM M_USER ORDER BY ID"))
+    End Sub
+
+    <Fact>
+    Public Sub NoUserSeesTheStoredPasswordsInTheList()
+        Dim list As FormUserList = UserList(NewTestDb(), enumUserAuth.SystemUser, "1, 'evtarex', 'pass123', '管理', 3, 0")
+        LogUser.UserID = "evtarex"
+        Assert.Equal("*******", list.gridList.Rows(0).Cells(2).FormattedValue)
+        list.Dispose()
     End Sub
 
     <Fact>
@@ -190,8 +201,12 @@ Public Class JobsTests
         Assert.False(main.IsDisposed)
         edit.Close()
         db.NumberClose()
-        ' Then the overdue retirees are listed, and the program ends when the list is closed and the end confirmed;
-        ' a No keeps it, and the next close lists and asks again.
+        ' Then the other windows close, the overdue retirees are listed, and the program ends when the list is closed
+        ' and the end confirmed; a No keeps it, and the next close lists and asks again.
+        Dim others As Form() = {New Form, New Form}
+        For Each other As Form In others
+            other.Show()
+        Next
         Dim overdue As New List(Of Integer)
         For Each reply As DialogResult In {DialogResult.No, DialogResult.Yes}
             Answer(Sub() main.Close(),
@@ -208,6 +223,7 @@ Public Class JobsTests
             Assert.Equal(reply = DialogResult.Yes, main.IsDisposed)
         Next
         Assert.Equal({4, 4}, overdue)
+        Assert.True(others.All(Function(other) other.IsDisposed))
         ' Login, the staff form opened, logout.
         Assert.Equal({"kanri1|1", "kanri1|10", "kanri1|99"}, Rows(folder, "DB_PN.MDB", "SELECT LOG_USER_ID, LOG_TYPE FROM R_LOG ORDER BY LOG_TYPE"))
     End Sub

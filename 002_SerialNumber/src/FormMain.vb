@@ -339,7 +339,7 @@ Public Class FormMain
                             '表示処理を行う
                             MessageBox.Show(Me, "廃棄予定日を超過した職員が存在するため" + vbCrLf + "廃棄者一覧を表示します。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Dim f As Windows.Forms.Form
-                            For i As Integer = 0 To Application.OpenForms.Count - 1
+                            For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
                                 f = Application.OpenForms(i)
                                 If Not TypeOf f Is FormMain Then
                                     f.Close()
@@ -460,6 +460,7 @@ Public Class FormMain
                                  System.Windows.Forms.MessageBoxButtons.OK,
                                  System.Windows.Forms.MessageBoxIcon.Information)
                 Application.Exit()
+                Exit Sub
             End If
         Else
             ModuleApplication.SelectDBNo = ""

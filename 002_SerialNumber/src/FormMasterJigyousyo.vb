@@ -318,6 +318,8 @@ Public Class FormMasterJigyousyo
             If MessageBox.Show("事業所情報は変更されています。" & vbNewLine & "登録しますか？", Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 '登録する
                 ButtonSave.PerformClick()
+                '登録できなかったときは閉じない
+                e.Cancel = (JigyousyoData <> GetControlData(Me))
             End If
         End If
     End Sub

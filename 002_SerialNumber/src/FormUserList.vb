@@ -700,7 +700,7 @@ Public Class FormUserList
     Private Sub gridList_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles gridList.CellFormatting
         Dim DGV As DataGridView = DirectCast(sender, DataGridView)
 
-        If LogUser.UserID <> "evtarex" AndAlso e.ColumnIndex = enumGrid.Password Then
+        If e.ColumnIndex = enumGrid.Password Then
             e.Value = New String("*"c, e.Value.ToString.Length)
         ElseIf e.ColumnIndex = enumGrid.NotUse Then
             If IsNumeric(e.Value) AndAlso CInt(e.Value) = 0 Then

@@ -26,7 +26,7 @@ Module ModuleIniConvert
         ' Size 8 means a 64-bit process; the older install is then looked for under the path set
         ' here.
         If System.IntPtr.Size = 8 Then
-            OldInstallKyuyoFolder = "C:\Program Files(X86)\Kyuuyo"
+            OldInstallKyuyoFolder = "C:\Program Files (x86)\Kyuuyo"
             OldKyuyoIniFile = OldInstallKyuyoFolder + "\Kyuuyo.ini"
         End If
 
