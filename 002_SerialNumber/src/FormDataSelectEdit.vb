@@ -127,6 +127,7 @@ Public Class FormDataSelectEdit
             ' Cancelling the browser leaves the current path unchanged.
             If ofd.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 Me.TextBoxFolder.Text = ofd.SelectedPath
+                Me.TextBoxFolder.Modified = True
             End If
         End Using
     End Sub

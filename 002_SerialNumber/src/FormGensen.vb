@@ -315,6 +315,7 @@ Public Class FormGensen
                 Dim kyugen As New ClassGensen(Me, strNumberFile, Folder, ptr, server.IpAddr) '新しいデータベース
                 If kyugen.SyoriYear <= 0 Then
                     MessageBox.Show(Me, "給与の処理年を取得できませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    kyugen.Dispose()
                     Exit Sub
                 End If
                 Try

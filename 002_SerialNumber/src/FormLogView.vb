@@ -195,8 +195,9 @@ Public Class FormLogView
                 Try
                     Do While rd.Read
 
-                        ' Cancel is checked once per record. Answering No keeps reading, and rows
-                        ' already added stay in the grid.
+                        ' Cancel is checked once per record, after the wait form's click is let in.
+                        ' Answering No keeps reading, and rows already added stay in the grid.
+                        Application.DoEvents()
                         If frm.Cancel Then
                             If MessageBox.Show(Me, _
                                                "『キャンセルされました。』処理を中止してもよろしいですか？", _
@@ -353,6 +354,7 @@ Public Class FormLogView
                 frm.TotalPage = XlsReport.Page.TotalCount
                 frm.ViewerControl1.Document = XlsReport.Document
                 frm.ShowDialog(Owner)
+                frm.Dispose()
             End Using
 
         Finally

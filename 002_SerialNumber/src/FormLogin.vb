@@ -119,6 +119,7 @@ Public Class FormLogin
                 numberdb.NumberClose()
             End Try
         End If
+        numberdb.NumberClose()
         Return bRet
     End Function
 
@@ -167,12 +168,13 @@ Public Class FormLogin
                     Dim cnum As New ClassNumberDB()
                     Try
                         Try
-                            cnum.NumberOpen()
+                            If cnum.NumberOpen() = False Then Throw New Exception(cnum.DBNumberError)
                             PutiniFile(SEC_NUMBER_DATA, KEY_NUMBER, open.FileName, "")
                         Finally
                             cnum.NumberClose()
                         End Try
                     Catch ex As Exception
+                        ClassNumberDB.DatabaseName = dbPath
                         MessageBox.Show(Me, "データベースの接続に失敗しました。" + vbCrLf + "再度設定しなおしてください。", "接続先変更", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End Try
                 End If

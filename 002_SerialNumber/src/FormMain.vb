@@ -202,6 +202,8 @@ Public Class FormMain
 
             If IsNumeric(version) Then
                 Select Case version
+                    Case Is >= 16
+                        Return "Microsoft Office Excel 2016"
                     Case Is >= 15
                         Return "Microsoft Office Excel 2013"
                     Case Is >= 14
@@ -876,11 +878,12 @@ Public Class FormMain
 
     Private Sub PanelSystemTitle_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles PanelSystemTitle.Paint
 
-        Dim rect As Rectangle = e.ClipRectangle
+        Dim rect As Rectangle = PanelSystemTitle.ClientRectangle
         rect.Inflate(-2, -2)
         Dim p As New Pen(Color.FromArgb(0, 102, 153), 2)
         e.Graphics.DrawRectangle(p, rect)
         rect.Inflate(-3, -3)
+        p.Dispose()
         p = New Pen(Color.FromArgb(0, 102, 153), 1)
         e.Graphics.DrawRectangle(p, rect)
         p.Dispose()
@@ -960,7 +963,9 @@ Public Class FormMain
         Dim rect As Rectangle = PanelButton.ClientRectangle
         rect.Inflate(-1, -1)
         ControlPaint.DrawBorder3D(e.Graphics, rect, Border3DStyle.Raised)
-        e.Graphics.DrawRectangle(New Pen(Color.SeaGreen, 2), rect)
+        Using p As New Pen(Color.SeaGreen, 2)
+            e.Graphics.DrawRectangle(p, rect)
+        End Using
 
     End Sub
 
@@ -1013,7 +1018,7 @@ Public Class FormMain
 
     Private Sub PanelBottom_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles PanelBottom.Paint
 
-        Dim rect As Rectangle = LabelTaikiKanriTitle.ClientRectangle
+        Dim rect As Rectangle = PanelBottom.ClientRectangle
         rect.Inflate(0, 0)
         ControlPaint.DrawBorder3D(e.Graphics, rect, Border3DStyle.Sunken)
 

@@ -431,10 +431,12 @@ Public Class FormSyokuinTaisyokuList
                                 LogUser.OperationType = enumOperation.TaisyokuHaiki
                                 LogUser.LogComment = haiki.SyokuinName
                                 SetLogUser(DB_NUMBER.DBNumber, LogUser)
-
-                                Call DeleteGridList(haiki)
                             Next
                             trans.Commit()
+                            ' 一覧から外すのは廃棄が確定してから
+                            For Each haiki In List
+                                Call DeleteGridList(haiki)
+                            Next
                         Finally
                             Me.Cursor = Cursors.Default
                         End Try
@@ -624,6 +626,7 @@ Public Class FormSyokuinTaisyokuList
                 ' ShowDialog blocks, so the report is disposed only after the preview window
                 ' closes.
                 Preview.ShowDialog(Me.Owner)
+                Preview.Dispose()
             End Using
         Finally
             Me.Cursor = Cursors.Default
@@ -667,7 +670,9 @@ Public Class FormSyokuinTaisyokuList
 
         Dim r As Rectangle = e.ClipRectangle
         r.Inflate(-1, -1)
-        e.Graphics.DrawLine(New Pen(Color.DodgerBlue, 2), e.ClipRectangle.Left, e.ClipRectangle.Height, e.ClipRectangle.Width, e.ClipRectangle.Height)
+        Using p As New Pen(Color.DodgerBlue, 2)
+            e.Graphics.DrawLine(p, e.ClipRectangle.Left, e.ClipRectangle.Height, e.ClipRectangle.Width, e.ClipRectangle.Height)
+        End Using
     End Sub
 
     Private Sub FormSyokuinTaisyokuList_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize

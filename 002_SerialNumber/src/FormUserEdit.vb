@@ -73,7 +73,7 @@ Public Class FormUserEdit
         _txt.BackColor = FOCUS_COLOR
     End Sub
 
-    Private Sub TextBoxRePassword_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxRePassword.Leave
+    Private Sub TextBoxRePassword_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxRePassword.Leave, TextBoxUserName.Leave
         Dim _txt As TextBox = DirectCast(sender, TextBox)
         _txt.BackColor = LOST_COLOR
     End Sub
@@ -82,7 +82,7 @@ Public Class FormUserEdit
         Dim _txt As TextBox = DirectCast(sender, TextBox)
         _txt.SelectionLength = 0
         _txt.SelectionStart = _txt.Text.Length
-        _txt.BackColor = LOST_COLOR
+        _txt.BackColor = FOCUS_COLOR
     End Sub
 
     Private Sub TextBoxUserName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxUserName.KeyPress
@@ -101,7 +101,9 @@ Public Class FormUserEdit
     End Sub
 
     Private Sub Panel3_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel3.Paint
-        e.Graphics.DrawLine(New Pen(Color.Blue, 2), e.ClipRectangle.Left + 4, e.ClipRectangle.Bottom - 2, e.ClipRectangle.Right - 4, e.ClipRectangle.Bottom - 2) '下線
+        Using p As New Pen(Color.Blue, 2)
+            e.Graphics.DrawLine(p, e.ClipRectangle.Left + 4, e.ClipRectangle.Bottom - 2, e.ClipRectangle.Right - 4, e.ClipRectangle.Bottom - 2) '下線
+        End Using
     End Sub
 
     Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
@@ -165,6 +167,7 @@ Public Class FormUserEdit
             cmd.Parameters.AddWithValue("@USER_PASS", Me.TextBoxPassword.Text.Trim)
             cmd.Parameters.AddWithValue("@USER_NAME", Me.TextBoxUserName.Text.Trim)
             cmd.ExecuteNonQuery()
+            cmd.Dispose()
             _bln = True
 
         Catch ex As Exception
@@ -198,7 +201,9 @@ Public Class FormUserEdit
 
 
     Private Sub PanelInput_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PanelInput.Paint
-        e.Graphics.DrawLine(New Pen(Color.Blue, 1), e.ClipRectangle.Left + 4, e.ClipRectangle.Top + 1, e.ClipRectangle.Right - 4, e.ClipRectangle.Top + 1) '下線
+        Using p As New Pen(Color.Blue, 1)
+            e.Graphics.DrawLine(p, e.ClipRectangle.Left + 4, e.ClipRectangle.Top + 1, e.ClipRectangle.Right - 4, e.ClipRectangle.Top + 1) '下線
+        End Using
     End Sub
 
     Private Sub ButtonClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClose.Click

@@ -80,8 +80,8 @@ Module ModuleIniConvert
                 Do
                     textLine = LineInput(FileNo)
                     textLine = textLine.Trim.ToUpper()
-                    ' Lines starting with ' are comments and are skipped.
-                    If textLine.Length > 0 AndAlso Left(textLine, 1) <> "'" Then   '           ex.). TextLine = " 19xx-xx-xx=                   
+                    ' Lines starting with ' are comments, and lines without = hold no key; both are skipped.
+                    If textLine.Length > 0 AndAlso Left(textLine, 1) <> "'" AndAlso InStr(1, textLine, "=") > 0 Then   '           ex.). TextLine = " 19xx-xx-xx=                   
                         lpszKey = Trim(Left(textLine, InStr(1, textLine, "=") - 1)) '                 "  19xx-xx-xx".
                         Select Case lpszKey
                             Case "[KYUUYO]"

@@ -133,6 +133,10 @@ Namespace Global.System.Data.OleDb
             Return New OleDbDataReader(ToSqlite())
         End Function
 
+        ' Each statement's SQLite command is released when it has run, so nothing is left to release here.
+        Public Sub Dispose()
+        End Sub
+
         ' The Jet SQL the program writes, made SQLite SQL (nothing inside a quoted text is touched):
         '   (SELECT DISTINCT * FROM joins) with no alias -> joins, as SQLite hides the table names inside it
         '   table IN 'file'                            -> the file attached, alias.table
