@@ -61,4 +61,39 @@ Public Class FamilyGridTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PageKeysGoAPageFromTheCurrentCellAndTheGridsOwnKeysWorkAlsoWithNoCurrentCell()
+        Dim folder As String = NewTestDb()
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
+        Using list As New SerialNumber.FormSyokuinList
+            list.Show()
+        End Using
+        Dim db As New SerialNumber.ClassNumberDB
+        db.NumberOpen()
+        SerialNumber.ModuleDBVersion.DatabaseVersionUp(Nothing, db)
+        Using f As New SerialNumber.FormSyokuinEdit With {.Database = db, .SyokuinID = 1, .BirthDay = #4/1/1980#}
+            f.Show()
+            Dim grid As DataGridView = f.gridKazoku
+            grid.Rows.Add(12)
+            Dim key = Function(k As Keys) GetType(DataGridView).GetMethod("ProcessDataGridViewKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(k)})
+            ' Each PageDown goes one page on from the current cell, PageUp one page back.
+            grid.CurrentCell = grid(1, 1)
+            Dim page As Integer = grid.DisplayedRowCount(False)
+            key(Keys.PageDown)
+            key(Keys.PageDown)
+            Assert.Equal(1 + 2 * page, grid.CurrentCell.RowIndex)
+            key(Keys.PageUp)
+            Assert.Equal(1 + page, grid.CurrentCell.RowIndex)
+            ' Home is the grid's own: the first column.
+            key(Keys.Home)
+            Assert.Equal(0, grid.CurrentCell.ColumnIndex)
+            ' With no current cell, Enter and PageDown leave the grid as it is.
+            grid.CurrentCell = Nothing
+            GetType(DataGridView).GetMethod("ProcessDialogKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {Keys.Enter})
+            key(Keys.PageDown)
+            Assert.Null(grid.CurrentCell)
+        End Using
+        db.NumberClose()
+    End Sub
+
 End Class

@@ -54,7 +54,11 @@ Public Class DataGridViewEx
 
         _enterProcessedCellCount = 0
 
-        ' A current cell is required. The search starts one column to the right of it.
+        ' Without a current cell the key is left to the base class. The search starts one column to
+        ' the right of it.
+        If CurrentCell Is Nothing Then
+            Return MyBase.ProcessDialogKey(KeyData)
+        End If
         _columnIndex = CurrentCell.ColumnIndex + 1
         _rowIndex = CurrentCell.RowIndex
 
@@ -104,9 +108,9 @@ Public Class DataGridViewEx
         Dim _pageDownColumn, _pageDownOffset, _pageDownTopRow As Integer
         Dim _pageUpColumn, _pageUpOffset, _pageUpTopRow As Integer
 
-        ' Any other key returns False and never reaches the base implementation.
+        ' Any other key is left to the base implementation.
         If e.KeyCode <> Keys.Enter And e.KeyCode <> Keys.Tab And cursorKey(e.KeyCode) = False Then
-            Exit Function
+            Return MyBase.ProcessDataGridViewKey(e)
         End If
 
         ' Right moves like Enter and Tab: on to the next editable visible cell, wrapping to column
@@ -243,6 +247,10 @@ Public Class DataGridViewEx
             Next
 
         ElseIf e.KeyCode = Keys.PageDown Then
+            If CurrentCell Is Nothing Then
+                Exit Function
+            End If
+
             ' The Finally block turns redraw back on and refreshes on every path, including the
             ' Exit Function returns inside Try.
             ModuleMessage.SetRedraw(Me.Handle, 0)
@@ -250,8 +258,8 @@ Public Class DataGridViewEx
                 _pageDownColumn = CurrentCell.ColumnIndex
                 ' The next page starts one full screen further down. The offset keeps the cursor
                 ' at the same height on screen. Example: 10 rows fully visible, current row 23,
-                ' first displayed row 20. That gives top 33, offset 3, and row 36 is selected.
-                _pageDownTopRow = CurrentCell.RowIndex + DisplayedRowCount(False)
+                ' first displayed row 20. That gives top 30, offset 3, and row 33 is selected.
+                _pageDownTopRow = FirstDisplayedScrollingRowIndex + DisplayedRowCount(False)
                 _pageDownOffset = CurrentCell.RowIndex - FirstDisplayedScrollingRowIndex
                 ' When the current row is off screen, the offset falls back to 0.
                 If Not (_pageDownOffset >= 0 AndAlso _pageDownOffset < RowCount) Then
@@ -259,8 +267,8 @@ Public Class DataGridViewEx
                 End If
                 If _pageDownTopRow < RowCount Then
                     FirstDisplayedScrollingRowIndex = _pageDownTopRow
-                    ' This only marks the cell Selected. CurrentCell does not move.
-                    Rows(FirstDisplayedScrollingRowIndex + _pageDownOffset).Cells(_pageDownColumn).Selected = True
+                    ' The current cell moves there, so the next press goes on from it.
+                    CurrentCell = Rows(FirstDisplayedScrollingRowIndex + _pageDownOffset).Cells(_pageDownColumn)
                     e.Handled = True
                     ProcessDataGridViewKey = True
                     Exit Function
@@ -269,7 +277,7 @@ Public Class DataGridViewEx
                 ' selected.
                 FirstDisplayedScrollingRowIndex = RowCount - DisplayedRowCount(False)
                 _pageDownOffset = Rows.Count - FirstDisplayedScrollingRowIndex - 1
-                Rows(FirstDisplayedScrollingRowIndex + _pageDownOffset).Cells(_pageDownColumn).Selected = True
+                CurrentCell = Rows(FirstDisplayedScrollingRowIndex + _pageDownOffset).Cells(_pageDownColumn)
                 e.Handled = True
                 ProcessDataGridViewKey = True
                 Exit Function
@@ -280,6 +288,10 @@ Public Class DataGridViewEx
             End Try
 
         ElseIf e.KeyCode = Keys.PageUp Then
+            If CurrentCell Is Nothing Then
+                Exit Function
+            End If
+
             ModuleMessage.SetRedraw(Me.Handle, 0)
             Try
                 _pageUpColumn = CurrentCell.ColumnIndex
@@ -291,14 +303,14 @@ Public Class DataGridViewEx
                 ' A computed top of exactly 0 takes the branch below, which gives the same result.
                 If _pageUpTopRow > 0 Then
                     FirstDisplayedScrollingRowIndex = _pageUpTopRow
-                    Rows(FirstDisplayedScrollingRowIndex + _pageUpOffset).Cells(_pageUpColumn).Selected = True
+                    CurrentCell = Rows(FirstDisplayedScrollingRowIndex + _pageUpOffset).Cells(_pageUpColumn)
                     e.Handled = True
                     ProcessDataGridViewKey = True
                     Exit Function
                 End If
                 FirstDisplayedScrollingRowIndex = 0
                 _pageUpOffset = 0
-                Rows(FirstDisplayedScrollingRowIndex + _pageUpOffset).Cells(_pageUpColumn).Selected = True
+                CurrentCell = Rows(FirstDisplayedScrollingRowIndex + _pageUpOffset).Cells(_pageUpColumn)
                 e.Handled = True
                 ProcessDataGridViewKey = True
                 Exit Function
