@@ -12,6 +12,9 @@ Public Class RuleTests
         Assert.False(SerialNumber.ModuleMyNumber.CheckMyNumber("123456789017"))
         Assert.False(SerialNumber.ModuleMyNumber.CheckMyNumber("12345678901"))
         Assert.False(SerialNumber.ModuleMyNumber.CheckMyNumber("12345678901A"))
+        ' A space, sign or point passes IsNumeric but is no digit.
+        Assert.False(SerialNumber.ModuleMyNumber.CheckMyNumber("12345678901."))
+        Assert.Equal(0, SerialNumber.ModuleMyNumber.check_digit(" 1234567890"))
     End Sub
 
     <Fact>

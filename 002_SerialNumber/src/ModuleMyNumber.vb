@@ -18,8 +18,8 @@ Module ModuleMyNumber
         Dim tmp As Integer
         Dim rtnValue As Boolean
 
-        '数値型でない場合、0を返す。
-        rtnValue = IsNumeric(myNumber)
+        '数字だけでない場合（空白・符号・小数点を含む場合）、0を返す。
+        rtnValue = IsNumeric(myNumber) AndAlso Not myNumber Like "*[!0-9]*"
         If rtnValue = False Then
             Return 0
         End If
@@ -65,8 +65,8 @@ Module ModuleMyNumber
         Dim cd As Integer
         Dim rtn As Boolean
 
-        ' 数値かどうかは IsNumericを使う
-        If IsNumeric(myNumber) = True AndAlso myNumber.Length = 12 Then
+        ' 数値かどうかは IsNumericを使い、空白・符号・小数点など数字以外の文字は Like で除く
+        If IsNumeric(myNumber) = True AndAlso myNumber.Length = 12 AndAlso Not myNumber Like "*[!0-9]*" Then
             ' チェックデジットと比較する
             cd = check_digit(myNumber.Substring(0, 11))
             ' The twelfth character must equal the digit computed from the first eleven.
