@@ -46,6 +46,11 @@ Public Class RuleTests
             Assert.Equal(vbNullChar, SerialNumber.ModuleKeys.IsKeyDate(box, "x"c).ToString)
             box.Text = "ああ"
             Assert.Equal(vbNullChar, SerialNumber.ModuleKeys.IsMaxLength(box, "1"c).ToString)
+            ' Backspace and Ctrl+X leave the selected text to the box, which deletes or cuts it itself.
+            box.Select(0, 1)
+            Assert.Equal(vbBack, SerialNumber.ModuleKeys.IsKeyDate(box, vbBack.Chars(0)).ToString)
+            Assert.Equal(ChrW(24), SerialNumber.ModuleKeys.IsMaxLength(box, ChrW(24)))
+            Assert.Equal("ああ", box.Text)
         End Using
     End Sub
 

@@ -66,10 +66,9 @@ Module ModuleKeys
 
         Dim convKey As Char = key
 
-        Const DEL As Char = ChrW(3)
         ' Selected text is cleared first because the key replaces it, so the length is measured
-        ' without it. Key ChrW(3) leaves the selection as is.
-        If textBox.SelectionLength > 0 AndAlso key <> DEL Then
+        ' without it. Keys below space (Backspace, Ctrl+C, Ctrl+X...) leave the selection to the box.
+        If textBox.SelectionLength > 0 AndAlso key >= " "c Then
             textBox.SelectedText = ""
         End If
 
