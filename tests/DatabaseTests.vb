@@ -56,11 +56,13 @@ Public Class DatabaseTests
 
         ' The payroll renames staff 1 and retires them a year ago: only that row changes, with history, and
         ' its disposal date becomes today, which the disposal list of today includes and that of yesterday not.
+        ' Staff 2, renamed and retired before 2015-12-01, is left as it is, as the history leaves such staff.
         Exec(folder, "SYOKUIN.MDB", "UPDATE 基本情報 SET 名前 = '健太', 退職年月日 = '" & Format(Today.AddYears(-1), "yyyy-MM-dd") & "' WHERE 職員ID = 1")
+        Exec(folder, "SYOKUIN.MDB", "UPDATE 基本情報 SET 名前 = '花', 退職年月日 = '2015-03-31' WHERE 職員ID = 2")
         list = New SerialNumber.FormSyokuinList
         list.Show()
         list.Close()
-        Assert.Equal({"1|山田　健太|1|" & Format(Today, "yyyy-MM-dd")}, Rows(folder, "DB_PN.MDB", "SELECT SYOKUIN_ID, SYOKUIN_NAME, HAIKI_YOTEI, HAIKI_YOTEI_DATE FROM M_SYOKUIN WHERE SYOKUIN_ID = 1"))
+        Assert.Equal({"1|山田　健太|1|" & Format(Today, "yyyy-MM-dd"), "2|佐藤　花子|0|"}, Rows(folder, "DB_PN.MDB", "SELECT SYOKUIN_ID, SYOKUIN_NAME, HAIKI_YOTEI, HAIKI_YOTEI_DATE FROM M_SYOKUIN WHERE SYOKUIN_ID IN (1, 2) ORDER BY 1"))
         Assert.Equal({"1|山田　太郎"}, Rows(folder, "DB_PN.MDB", "SELECT SYOKUIN_ID, SYOKUIN_NAME FROM M_SYOKUIN_HENKOU"))
         For Each day As Date In {Today, Today.AddDays(-1)}
             Dim disposal As New SerialNumber.FormSyokuinTaisyokuList With {.HaikiMode = SerialNumber.FormSyokuinTaisyoku.enumHaikiMode.HaikiDate, .SetDate = day}

@@ -193,8 +193,8 @@ Public Class FormSyokuinList
                 SQL_STRING.AppendLine("  )")
                 ' Records with no matching payroll row are left alone.
                 SQL_STRING.AppendLine("  AND NOT KYUYO_KIHON.職員ID IS NULL")
-                ' The history step applies the retirement cutoff, but the update selection below
-                ' does not, so the two can cover different rows.
+                ' The history step applies the retirement cutoff, and so does the update selection
+                ' below, so the two cover the same rows.
                 SQL_STRING.AppendLine("  AND (NOT ISDATE(KYUYO_KIHON.退職年月日) OR KYUYO_KIHON.退職年月日 >= #" & #12/1/2015# & "#)")
                 command = New OleDbCommand(SQL_STRING.ToString, DB_NUMBER.DBNumber, tran)
                 ' InsertCount is overwritten by each statement, so the value returned is the count
@@ -234,6 +234,7 @@ Public Class FormSyokuinList
                 SQL_STRING.AppendLine("    OR IIF(ISNULL(M_SYOKUIN.HAIZOKU_NAME), '', M_SYOKUIN.HAIZOKU_NAME) <> IIF(ISNULL(KYUYO_KIHON.配属名), '', KYUYO_KIHON.配属名)")
                 SQL_STRING.AppendLine("  )")
                 SQL_STRING.AppendLine("  AND NOT KYUYO_KIHON.職員ID IS NULL")
+                SQL_STRING.AppendLine("  AND (NOT ISDATE(KYUYO_KIHON.退職年月日) OR KYUYO_KIHON.退職年月日 >= #" & #12/1/2015# & "#)")
 
                 commandSelect = New OleDbCommand(SQL_STRING.ToString, DB_NUMBER.DBNumber, tran)
                 DR = commandSelect.ExecuteReader
