@@ -115,6 +115,12 @@ Public Class SyokuinEditTests
         Answer(Sub() edit.ButtonDelete.PerformClick(), Sub(m) m.DialogResult = DialogResult.Yes)
         Assert.DoesNotContain(1, Ids(list.gridList, 0))
         Assert.Equal("4件", list.LabelDisplayCount.Text)
+        ' Entered again and saved, the member is not on the list, which stays as it is.
+        edit = New SerialNumber.FormSyokuinEdit With {.Database = db, .SyokuinID = 1, .BirthDay = #4/1/1980#}
+        Answer(Sub() docked(edit), Sub(m) m.Close())
+        edit.ButtonSave.PerformClick()
+        Assert.True(edit.IsDisposed)
+        Assert.Equal("4件", list.LabelDisplayCount.Text)
         host.Dispose()
         db.NumberClose()
         SerialNumber.ModuleLogUser.LogUser = user

@@ -367,6 +367,7 @@ Public Class FormSyokuinList
                 Do While (DR.Read())
 
                     row = New DataGridViewRow
+                    row.CreateCells(gridList)
 
                     If SyokuinID < 0 Then
                         row = New DataGridViewRow
