@@ -126,4 +126,14 @@ Public Class SyokuinEditTests
         SerialNumber.ModuleLogUser.LogUser = user
     End Sub
 
+    <Fact>
+    Public Sub SpouseDisabilityFrameStaysOnThePanelEdgeWhenAStripIsRepainted()
+        Using f As New SerialNumber.FormSyokuinEdit, bmp As New Bitmap(f.PanelHaigusyaSyougai.Width, f.PanelHaigusyaSyougai.Height), g As Graphics = Graphics.FromImage(bmp)
+            ' A strip across the middle repainted, as when a window is dragged over it: no line inside the panel.
+            GetType(Control).GetMethod("OnPaint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.PanelHaigusyaSyougai, {New PaintEventArgs(g, New Rectangle(0, 10, bmp.Width, 6))})
+            Assert.NotEqual(Color.ForestGreen.ToArgb, bmp.GetPixel(bmp.Width \ 2, 10).ToArgb)
+            Assert.Equal(Color.ForestGreen.ToArgb, bmp.GetPixel(0, 12).ToArgb)
+        End Using
+    End Sub
+
 End Class

@@ -106,12 +106,15 @@ Partial Public Class FormSyokuinEdit
 
 #Region "配偶者障害情報枠描画"
     Private Sub PanelHaigusyaSyougai_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PanelHaigusyaSyougai.Paint
-        Dim rect As Rectangle = e.ClipRectangle
+        ' The frame follows the panel's edge, also when only a part of it is repainted.
+        Dim rect As Rectangle = PanelHaigusyaSyougai.ClientRectangle
         rect.Height -= 1    '下の線を削除
         ' DrawRectangle with a 1-pixel pen covers Width + 1 pixels, so without this the right edge
         ' would fall outside the panel.
         rect.Width -= 1
-        e.Graphics.DrawRectangle(New Pen(Color.ForestGreen, 1), rect)
+        Using p As New Pen(Color.ForestGreen, 1)
+            e.Graphics.DrawRectangle(p, rect)
+        End Using
     End Sub
 #End Region
 End Class
