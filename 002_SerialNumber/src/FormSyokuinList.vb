@@ -298,6 +298,7 @@ Public Class FormSyokuinList
                     InsertCount = commandUpdate.ExecuteNonQuery
 
                 Loop
+                DR.Close()
 
                 If tran IsNot Nothing Then tran.Commit()
             Finally
@@ -640,7 +641,9 @@ Public Class FormSyokuinList
         End Using
         r = e.ClipRectangle
         r.Inflate(-1, -1)
-        e.Graphics.DrawLine(New Pen(Color.DodgerBlue, 2), e.ClipRectangle.Left, e.ClipRectangle.Height, e.ClipRectangle.Width, e.ClipRectangle.Height)
+        Using p As New Pen(Color.DodgerBlue, 2)
+            e.Graphics.DrawLine(p, PanelTop.ClientRectangle.Left, PanelTop.ClientRectangle.Height, PanelTop.ClientRectangle.Width, PanelTop.ClientRectangle.Height)
+        End Using
     End Sub
 
     Private Sub rbSyokuinAll_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbSyokuinAll.CheckedChanged
