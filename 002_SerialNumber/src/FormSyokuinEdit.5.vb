@@ -366,9 +366,6 @@ Partial Public Class FormSyokuinEdit
 
                 command.ExecuteNonQuery()
 
-                ' ２：変更情報の更新
-                Me.KazokuData = GetControlData(Me.PanelKazoku)
-
                 no += 1
             Next
 
@@ -376,6 +373,9 @@ Partial Public Class FormSyokuinEdit
             ' is reached.
             trans.Commit()
             result = True
+
+            ' ２：変更情報の更新
+            Me.KazokuData = GetControlData(Me.PanelKazoku)
 
         Catch ex As Exception
             ' Undoes the delete as well, so the stored family list stays as it was before the
@@ -443,15 +443,17 @@ Partial Public Class FormSyokuinEdit
             Dim sex As Integer = CInt(label.Text)
             If sex = 0 Then
                 text = "男"
-                brush = New SolidBrush(Color.Blue)
+                brush.Color = Color.Blue
             Else
                 text = "女"
-                brush = New SolidBrush(Color.Red)
+                brush.Color = Color.Red
             End If
         End If
 
         ' Paints the label background over the clip area before drawing the text centred in it.
-        e.Graphics.FillRectangle(New SolidBrush(label.BackColor), rect)
+        Using back As New SolidBrush(label.BackColor)
+            e.Graphics.FillRectangle(back, rect)
+        End Using
         Using f As New StringFormat
             f.Alignment = StringAlignment.Center
             f.LineAlignment = StringAlignment.Center
