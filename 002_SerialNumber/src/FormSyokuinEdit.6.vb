@@ -98,30 +98,36 @@ Partial Public Class FormSyokuinEdit
     ' パネル描画イベント
     Private Sub PanelKihonTitle_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs) Handles PanelKihonTitle.Paint
         Dim pnl As Panel = DirectCast(sender, Panel)
-        Dim rect As Rectangle = e.ClipRectangle
+        Dim rect As Rectangle = pnl.ClientRectangle
         rect.X += pnl.Padding.Left
         ' The line is inset by the panel's left and right padding and drawn 1 pixel above the
         ' bottom edge, so the 2-pixel pen stays inside the panel.
         rect.Width -= (pnl.Padding.Left + pnl.Padding.Right)
-        e.Graphics.DrawLine(New Pen(Color.MediumSlateBlue, 2), rect.Left, rect.Bottom - 1, rect.Right, rect.Bottom - 1)
+        Using p As New Pen(Color.MediumSlateBlue, 2)
+            e.Graphics.DrawLine(p, rect.Left, rect.Bottom - 1, rect.Right, rect.Bottom - 1)
+        End Using
     End Sub
 
     ' パネル描画イベント
     Private Sub PanelHaigusyaTitle_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs) Handles PanelHaigusyaTitle.Paint
         Dim pnl As Panel = DirectCast(sender, Panel)
-        Dim rect As Rectangle = e.ClipRectangle
+        Dim rect As Rectangle = pnl.ClientRectangle
         rect.X += pnl.Padding.Left
         rect.Width -= (pnl.Padding.Left + pnl.Padding.Right)
-        e.Graphics.DrawLine(New Pen(Color.MediumSlateBlue, 2), rect.Left, rect.Bottom - 1, rect.Right, rect.Bottom - 1)
+        Using p As New Pen(Color.MediumSlateBlue, 2)
+            e.Graphics.DrawLine(p, rect.Left, rect.Bottom - 1, rect.Right, rect.Bottom - 1)
+        End Using
     End Sub
 
     ' パネル描画イベント
     Private Sub PanelKazokuTitle_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs) Handles PanelKazokuTitle.Paint
         Dim pnl As Panel = DirectCast(sender, Panel)
-        Dim rect As Rectangle = e.ClipRectangle
+        Dim rect As Rectangle = pnl.ClientRectangle
         rect.X += pnl.Padding.Left
         rect.Width -= (pnl.Padding.Left + pnl.Padding.Right)
-        e.Graphics.DrawLine(New Pen(Color.MediumSlateBlue, 2), rect.Left, rect.Bottom - 1, rect.Right, rect.Bottom - 1)
+        Using p As New Pen(Color.MediumSlateBlue, 2)
+            e.Graphics.DrawLine(p, rect.Left, rect.Bottom - 1, rect.Right, rect.Bottom - 1)
+        End Using
     End Sub
 
     ' パネル描画イベント
@@ -134,7 +140,9 @@ Partial Public Class FormSyokuinEdit
         End Using
         Dim rect As Rectangle = e.ClipRectangle
         rect.Inflate(-1, -1)
-        e.Graphics.DrawLine(New Pen(Color.DodgerBlue, 2), e.ClipRectangle.Left, e.ClipRectangle.Height, e.ClipRectangle.Width, e.ClipRectangle.Height)
+        Using p As New Pen(Color.DodgerBlue, 2)
+            e.Graphics.DrawLine(p, PanelTop.ClientRectangle.Left, PanelTop.ClientRectangle.Height, PanelTop.ClientRectangle.Width, PanelTop.ClientRectangle.Height)
+        End Using
     End Sub
 
     ' グリッドセル フォーカス取得イベント
@@ -681,7 +689,7 @@ Partial Public Class FormSyokuinEdit
         If grid.CurrentCell IsNot Nothing Then
             ' The new-entry row cannot be removed. Rows.Remove throws for it.
             If Not grid.CurrentRow.IsNewRow Then
-                If grid.CurrentRow.Cells(1) Is Nothing Then
+                If grid.CurrentRow.Cells(1).Value Is Nothing Then
                     grid.Rows.Remove(grid.CurrentRow)
                 Else
                     ' No is the default button, so pressing Enter does not delete the family
