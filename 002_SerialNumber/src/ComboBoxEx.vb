@@ -13,9 +13,10 @@ Public Class ComboBoxEx
         ' let the base paint cover the border.
         MyBase.WndProc(m)
         If (m.Msg = ComboBoxEx.WM_PAINT) Then
-            Dim g As Graphics = Graphics.FromHwnd(Me.Handle)
-            Dim rect As New Rectangle(0, 0, Width, Height)
-            ControlPaint.DrawBorder(g, rect, _borderColor, _borderStyle)
+            Using g As Graphics = Graphics.FromHwnd(Me.Handle)
+                Dim rect As New Rectangle(0, 0, Width, Height)
+                ControlPaint.DrawBorder(g, rect, _borderColor, _borderStyle)
+            End Using
         End If
     End Sub
 

@@ -318,6 +318,10 @@ Public Class FormSyokuinEditPrint
                             ' write fails partway through.
                             drKazoku.Close()
                         End Try
+                    Else
+                        MessageBox.Show(Me, "印刷データは取得できませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        frmP.Dispose()
+                        Exit Sub
                     End If
                 Finally
                     dr.Close()
@@ -332,6 +336,7 @@ Public Class FormSyokuinEditPrint
 
                 'プレビュー(ビューア)を表示する
                 frmP.ShowDialog(Me.Owner)
+                frmP.Dispose()
             End Using
         Finally
             ' Runs whether or not the report or the preview threw an exception.
@@ -546,6 +551,7 @@ Public Class FormSyokuinEditPrint
                         MessageBox.Show(Me, "印刷データは取得できませんでした。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         ' Exit Sub still runs dr.Close, disposes the report through Using, and
                         ' then closes the database and resets the cursor in the outer Finally.
+                        frmP.Dispose()
                         Exit Sub
                     End If
                 Finally
@@ -559,6 +565,7 @@ Public Class FormSyokuinEditPrint
 
                 'プレビュー(ビューア)を表示する
                 frmP.ShowDialog(Me.Owner)
+                frmP.Dispose()
             End Using
         Finally
             dbn.NumberClose()
