@@ -12,6 +12,9 @@ Public Class RuleTests
         Assert.False(SerialNumber.ModuleMyNumber.CheckMyNumber("123456789017"))
         Assert.False(SerialNumber.ModuleMyNumber.CheckMyNumber("12345678901"))
         Assert.False(SerialNumber.ModuleMyNumber.CheckMyNumber("12345678901A"))
+        ' A space, sign or point passes IsNumeric but is no digit.
+        Assert.False(SerialNumber.ModuleMyNumber.CheckMyNumber("12345678901."))
+        Assert.Equal(0, SerialNumber.ModuleMyNumber.check_digit(" 1234567890"))
     End Sub
 
     <Fact>
@@ -43,6 +46,11 @@ Public Class RuleTests
             Assert.Equal(vbNullChar, SerialNumber.ModuleKeys.IsKeyDate(box, "x"c).ToString)
             box.Text = "ああ"
             Assert.Equal(vbNullChar, SerialNumber.ModuleKeys.IsMaxLength(box, "1"c).ToString)
+            ' Backspace and Ctrl+X leave the selected text to the box, which deletes or cuts it itself.
+            box.Select(0, 1)
+            Assert.Equal(vbBack, SerialNumber.ModuleKeys.IsKeyDate(box, vbBack.Chars(0)).ToString)
+            Assert.Equal(ChrW(24), SerialNumber.ModuleKeys.IsMaxLength(box, ChrW(24)))
+            Assert.Equal("ああ", box.Text)
         End Using
     End Sub
 

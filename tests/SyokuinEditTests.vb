@@ -115,9 +115,25 @@ Public Class SyokuinEditTests
         Answer(Sub() edit.ButtonDelete.PerformClick(), Sub(m) m.DialogResult = DialogResult.Yes)
         Assert.DoesNotContain(1, Ids(list.gridList, 0))
         Assert.Equal("4件", list.LabelDisplayCount.Text)
+        ' Entered again and saved, the member is not on the list, which stays as it is.
+        edit = New SerialNumber.FormSyokuinEdit With {.Database = db, .SyokuinID = 1, .BirthDay = #4/1/1980#}
+        Answer(Sub() docked(edit), Sub(m) m.Close())
+        edit.ButtonSave.PerformClick()
+        Assert.True(edit.IsDisposed)
+        Assert.Equal("4件", list.LabelDisplayCount.Text)
         host.Dispose()
         db.NumberClose()
         SerialNumber.ModuleLogUser.LogUser = user
+    End Sub
+
+    <Fact>
+    Public Sub SpouseDisabilityFrameStaysOnThePanelEdgeWhenAStripIsRepainted()
+        Using f As New SerialNumber.FormSyokuinEdit, bmp As New Bitmap(f.PanelHaigusyaSyougai.Width, f.PanelHaigusyaSyougai.Height), g As Graphics = Graphics.FromImage(bmp)
+            ' A strip across the middle repainted, as when a window is dragged over it: no line inside the panel.
+            GetType(Control).GetMethod("OnPaint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.PanelHaigusyaSyougai, {New PaintEventArgs(g, New Rectangle(0, 10, bmp.Width, 6))})
+            Assert.NotEqual(Color.ForestGreen.ToArgb, bmp.GetPixel(bmp.Width \ 2, 10).ToArgb)
+            Assert.Equal(Color.ForestGreen.ToArgb, bmp.GetPixel(0, 12).ToArgb)
+        End Using
     End Sub
 
 End Class

@@ -193,8 +193,8 @@ Public Class FormSyokuinList
                 SQL_STRING.AppendLine("  )")
                 ' Records with no matching payroll row are left alone.
                 SQL_STRING.AppendLine("  AND NOT KYUYO_KIHON.職員ID IS NULL")
-                ' The history step applies the retirement cutoff, but the update selection below
-                ' does not, so the two can cover different rows.
+                ' The history step applies the retirement cutoff, and so does the update selection
+                ' below, so the two cover the same rows.
                 SQL_STRING.AppendLine("  AND (NOT ISDATE(KYUYO_KIHON.退職年月日) OR KYUYO_KIHON.退職年月日 >= #" & #12/1/2015# & "#)")
                 command = New OleDbCommand(SQL_STRING.ToString, DB_NUMBER.DBNumber, tran)
                 ' InsertCount is overwritten by each statement, so the value returned is the count
@@ -234,6 +234,7 @@ Public Class FormSyokuinList
                 SQL_STRING.AppendLine("    OR IIF(ISNULL(M_SYOKUIN.HAIZOKU_NAME), '', M_SYOKUIN.HAIZOKU_NAME) <> IIF(ISNULL(KYUYO_KIHON.配属名), '', KYUYO_KIHON.配属名)")
                 SQL_STRING.AppendLine("  )")
                 SQL_STRING.AppendLine("  AND NOT KYUYO_KIHON.職員ID IS NULL")
+                SQL_STRING.AppendLine("  AND (NOT ISDATE(KYUYO_KIHON.退職年月日) OR KYUYO_KIHON.退職年月日 >= #" & #12/1/2015# & "#)")
 
                 commandSelect = New OleDbCommand(SQL_STRING.ToString, DB_NUMBER.DBNumber, tran)
                 DR = commandSelect.ExecuteReader
@@ -297,6 +298,7 @@ Public Class FormSyokuinList
                     InsertCount = commandUpdate.ExecuteNonQuery
 
                 Loop
+                DR.Close()
 
                 If tran IsNot Nothing Then tran.Commit()
             Finally
@@ -366,6 +368,7 @@ Public Class FormSyokuinList
                 Do While (DR.Read())
 
                     row = New DataGridViewRow
+                    row.CreateCells(gridList)
 
                     If SyokuinID < 0 Then
                         row = New DataGridViewRow
@@ -638,7 +641,9 @@ Public Class FormSyokuinList
         End Using
         r = e.ClipRectangle
         r.Inflate(-1, -1)
-        e.Graphics.DrawLine(New Pen(Color.DodgerBlue, 2), e.ClipRectangle.Left, e.ClipRectangle.Height, e.ClipRectangle.Width, e.ClipRectangle.Height)
+        Using p As New Pen(Color.DodgerBlue, 2)
+            e.Graphics.DrawLine(p, PanelTop.ClientRectangle.Left, PanelTop.ClientRectangle.Height, PanelTop.ClientRectangle.Width, PanelTop.ClientRectangle.Height)
+        End Using
     End Sub
 
     Private Sub rbSyokuinAll_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbSyokuinAll.CheckedChanged
