@@ -671,7 +671,7 @@ Public Class FormSyokuinTaisyokuList
         Dim r As Rectangle = e.ClipRectangle
         r.Inflate(-1, -1)
         Using p As New Pen(Color.DodgerBlue, 2)
-            e.Graphics.DrawLine(p, e.ClipRectangle.Left, e.ClipRectangle.Height, e.ClipRectangle.Width, e.ClipRectangle.Height)
+            e.Graphics.DrawLine(p, PanelTop.ClientRectangle.Left, PanelTop.ClientRectangle.Height, PanelTop.ClientRectangle.Width, PanelTop.ClientRectangle.Height)
         End Using
     End Sub
 

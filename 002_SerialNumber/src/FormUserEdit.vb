@@ -102,7 +102,7 @@ Public Class FormUserEdit
 
     Private Sub Panel3_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel3.Paint
         Using p As New Pen(Color.Blue, 2)
-            e.Graphics.DrawLine(p, e.ClipRectangle.Left + 4, e.ClipRectangle.Bottom - 2, e.ClipRectangle.Right - 4, e.ClipRectangle.Bottom - 2) '下線
+            e.Graphics.DrawLine(p, Panel3.ClientRectangle.Left + 4, Panel3.ClientRectangle.Bottom - 2, Panel3.ClientRectangle.Right - 4, Panel3.ClientRectangle.Bottom - 2) '下線
         End Using
     End Sub
 
@@ -202,7 +202,7 @@ Public Class FormUserEdit
 
     Private Sub PanelInput_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PanelInput.Paint
         Using p As New Pen(Color.Blue, 1)
-            e.Graphics.DrawLine(p, e.ClipRectangle.Left + 4, e.ClipRectangle.Top + 1, e.ClipRectangle.Right - 4, e.ClipRectangle.Top + 1) '下線
+            e.Graphics.DrawLine(p, PanelInput.ClientRectangle.Left + 4, PanelInput.ClientRectangle.Top + 1, PanelInput.ClientRectangle.Right - 4, PanelInput.ClientRectangle.Top + 1) '下線
         End Using
     End Sub
 
