@@ -3,7 +3,8 @@ Imports Xunit
 
 ''' <summary>
 ''' ResiNum's tray window: hidden at start, shown from the icon's menu, its buttons start and stop the
-''' server, a client makes no other window, and closing it leaves the icon.
+''' server, a client makes no other window, closing it leaves the icon, and a start while the port is
+''' taken fails and can be tried again.
 ''' </summary>
 Public Class TrayTests
 
@@ -47,6 +48,30 @@ Public Class TrayTests
             Assert.True(tray.NotifyIcon1.Visible And Not tray.Visible)
         End Using
         ' The window that hands the server's clients on is gone with this test.
+        ResiNum.ModuleSocket.MainForm = Nothing
+        ResiNum.ModuleSocket.DB_NUMBER = Nothing
+    End Sub
+
+    <Fact>
+    Public Sub StartWhileThePortIsInUseShowsStoppedAndATryOnceItIsFreeStarts()
+        ' The port held as by a second running instance.
+        Dim other As New TcpListener(Net.IPAddress.Any, 51038)
+        other.Start()
+        Try
+            Using tray As New ResiNum.FormNotifyMain
+                tray.Show()
+                Application.DoEvents()
+                tray.起動OToolStripMenuItem.PerformClick()
+                tray.ButtonStart.PerformClick()
+                Assert.True(tray.ButtonStart.Enabled)
+                other.Stop()
+                tray.ButtonStart.PerformClick()
+                Assert.True(Listening() And tray.ButtonStop.Enabled)
+                tray.ButtonStop.PerformClick()
+            End Using
+        Finally
+            other.Stop()
+        End Try
         ResiNum.ModuleSocket.MainForm = Nothing
         ResiNum.ModuleSocket.DB_NUMBER = Nothing
     End Sub

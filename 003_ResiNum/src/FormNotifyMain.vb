@@ -278,6 +278,9 @@ Public Class FormNotifyMain
         If StartNetwork Then Exit Sub
 
         StartNetwork = StartSocket()
+        ' A start that failed (the port in use) leaves the window showing stopped, Manual as it
+        ' was and 開始 enabled for another try.
+        If StartNetwork = False Then Exit Sub
 
         ButtonStart.Enabled = False
         ButtonStop.Enabled = True

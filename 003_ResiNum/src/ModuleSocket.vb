@@ -48,6 +48,10 @@ Public Module ModuleSocket
             'メイン処理
             'スレッドを使用してUIを立てる
             '___________________________________________________________________________________________________
+            ' Listens on port 51038 on every IPv4 interface; workstations must connect to this port.
+            ' Started here, so that a port already in use is caught below and the start fails.
+            Listener = New TcpListener(IPAddress.Any, 51038)      'tcpの待ち受けをする
+            Listener.Start()                                ' 待ち受け開始
             threadServer = New Thread(AddressOf ServerListen)
             ' The thread is not a background thread, so it keeps the process alive until
             ' CloseServer aborts it.
@@ -63,10 +67,6 @@ Public Module ModuleSocket
     'サーバの起動
     '___________________________________________________________________________________________________
     Private Sub ServerListen()
-
-        ' Listens on port 51038 on every IPv4 interface; workstations must connect to this port.
-        Listener = New TcpListener(IPAddress.Any, 51038)      'tcpの待ち受けをする
-        Listener.Start()                                ' 待ち受け開始
 
         Dim ch As ClientHandler
         Dim socket As Socket
