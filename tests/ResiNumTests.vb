@@ -5,7 +5,7 @@ Imports Xunit
 
 ''' <summary>
 ''' ResiNum's server as ClassGensen meets it on loopback: the numbers and the 市町村 copy's title of the slips, the refused user,
-''' and the database a client names with DB: and lets go of with NC:.
+''' and the database a client names with DB: and lets go of with NC:; and a server's late reply kept off the next person's slip.
 ''' </summary>
 Public Class ResiNumTests
     Implements IDisposable
@@ -67,6 +67,39 @@ Public Class ResiNumTests
         Assert.Equal("", digits("佐藤　花子", "**配偶者個人番号"))
         Assert.Equal("1234567890123", digits("佐藤　花子", "**事業所番号"))
         Assert.Equal("令和|9|年度　給与支払報告書（個人別明細書）|（市町村提出用）", Lines(book.GetSheet("山田　太郎(2)"))(0))
+    End Sub
+
+    <Fact>
+    Public Sub ReplyThatCameAfterItsWaitIsNotPrintedOnTheNextSlip()
+        ' A server that answers staff 1 only after the client's 2 s, while staff 2 is asked for.
+        ResiNum.ModuleSocket.StopSocket()
+        Dim sjis As Text.Encoding = Text.Encoding.GetEncoding("shift-jis")
+        Dim server As New TcpListener(Net.IPAddress.Loopback, 51038)
+        server.Start()
+        Dim serve As New Threading.Thread(
+            Sub()
+                Using c As TcpClient = server.AcceptTcpClient()
+                    Dim buff(4096) As Byte, n As Integer = c.GetStream.Read(buff, 0, buff.Length)
+                    Do While n > 0
+                        Dim request As String = sjis.GetString(buff, 0, n), reply As String = "OK"
+                        Dim first As Boolean = request.Contains("SI:1" & vbTab)
+                        If first Then Threading.Thread.Sleep(2500)
+                        If request.Contains("CM:S_NUM") Then reply = "SYOKUIN" & vbTab & "ID:" & request.Split(vbTab)(3).Substring(3) & vbTab & "MY_NUMBER:" & KyugenLib.ClassEncrypt.EncryptString(If(first, "111111111118", "333333333334"))
+                        If Not request.StartsWith("NC:") Then c.GetStream.Write(sjis.GetBytes(reply), 0, sjis.GetByteCount(reply))
+                        n = c.GetStream.Read(buff, 0, buff.Length)
+                    Loop
+                End Using
+            End Sub)
+        serve.Start()
+        Dim user As New KyugenLib.ModuleShare.stLogUser With {.UserID = "u1", .Password = "p1"}
+        Dim handle As GCHandle = GCHandle.Alloc(user)
+        Using owner As New Form, kyugen As New KyugenLib.ClassGensen(owner, Folder & "\DB_PN.MDB", Folder, GCHandle.ToIntPtr(handle), "127.0.0.1")
+            Answer(Sub() kyugen.Print(owner, 1, False, "", kyugen.SyoriYear, 0), Sub(preview) preview.Close())
+        End Using
+        handle.Free()
+        serve.Join()
+        server.Stop()
+        Assert.DoesNotContain(Lines(Printed().GetSheet("佐藤　花子")), Function(l) l.Contains("１|１|１|１|１|１|１|１|１|１|１|８"))
     End Sub
 
     <Fact>

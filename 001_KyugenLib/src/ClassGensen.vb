@@ -548,6 +548,8 @@ Public Class ClassGensen
                                                 End If
 
                                                 Dim GensenInfo As stGensenMyNumber = TcpDecompInfo(Genzai)
+                                                '他の職員への返信（待ち時間を過ぎて届いたもの）は使わない
+                                                If GensenInfo.SyokuinID <> sID Then GensenInfo = Nothing
 
                                                 XlsReport.Cell("**職員ID").Value = sID.ToString
 
