@@ -4,7 +4,7 @@ Imports Xunit
 ''' <summary>
 ''' The jobs that print through the report stand-in, each read back from what it wrote: the log
 ''' export (Excel and CSV), the staff list, the personal information list and the retiree list, also
-''' once 廃棄 has emptied it.
+''' once 廃棄 has emptied it; and the wait form that the log view and the slips show.
 ''' </summary>
 Public Class ReportTests
 
@@ -137,6 +137,22 @@ Public Class ReportTests
             Assert.Equal("""" & CDate(today & "10:30:00").ToString & """,""yamada"",""山田　太郎"",""職員編集登録"",""職員ID:1"",""win2"",""pc2""", csvLines(1))
             Assert.Equal("""" & CDate(today & "09:00:00").ToString & """,""admin"",""管理者"",""ログイン"","""",""win1"",""pc1""", csvLines(2))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub WaitFormsOfTheLogViewAndTheSlipsStopBlinkingOnceClosed()
+        For Each wait As Form In {New SerialNumber.FormMessagePrint, New KyugenLib.FormMessagePrint}
+            ' As 操作履歴's 表示 and 源泉徴収票's 印刷 use it: shown, then closed and disposed.
+            wait.Show()
+            Dim label As Control = wait.Controls.Find("LabelWaitMessage", True)(0)
+            wait.Close()
+            wait.Dispose()
+            Dim shown As Boolean = label.Visible
+            Assert.False(Threading.SpinWait.SpinUntil(Function()
+                                                           Application.DoEvents()
+                                                           Return label.Visible <> shown
+                                                       End Function, 1200))
+        Next
     End Sub
 
 End Class

@@ -36,6 +36,10 @@ Public Class FormMessagePrint
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me._cancel = True
     End Sub
+    Private Sub FormMessagePrint_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        '点滅 Timer を解放する（閉じたフォームを持ち続けず、破棄されたラベルを点滅させない）
+        TimerBrink.Dispose()
+    End Sub
 
 
 End Class

@@ -24,4 +24,9 @@ Public Class FormMessagePrint
         ' This only sets the flag and leaves the form open, so the caller has to read Cancel.
         Me._cancel = True
     End Sub
+
+    Private Sub FormMessagePrint_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        '点滅 Timer を解放する（閉じたフォームを持ち続けず、破棄されたラベルを点滅させない）
+        Me.TimerBrink.Dispose()
+    End Sub
 End Class
