@@ -2,7 +2,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The rules that the jobs rest on: the my-number check digit, the stored-number encryption, the era
-''' dates of every date box, and the key filters of the input forms.
+''' dates of every date box, the age and time conversions beside them, and the key filters of the input forms.
 ''' </summary>
 Public Class RuleTests
 
@@ -31,6 +31,14 @@ Public Class RuleTests
         Assert.Equal("R 1. 5. 1", KyugenLib.ModuleDateTime.ConvertWarekiDate(#5/1/2019#, True, False))
         Assert.Equal("H31.4.30", KyugenLib.ModuleDateTime.ConvertWarekiDate(#4/30/2019#, False, False))
         Assert.Equal("", KyugenLib.ModuleDateTime.ConvertWarekiDate(#1/1/1800#, False, False))
+    End Sub
+
+    <Fact>
+    Public Sub AgeWaitsForThisYearsBirthdayAndATimeThatIsNoneGivesMinusOne()
+        Assert.Equal(29, KyugenLib.ModuleDateTime.GetAge(Today.AddYears(-30).AddDays(1)))
+        Assert.Equal(-1, KyugenLib.ModuleDateTime.InputTimeToInteger("25"))
+        Assert.Equal(-1, KyugenLib.ModuleDateTime.InputTimeToInteger("975"))
+        Assert.Equal(-1, KyugenLib.ModuleDateTime.InputTimeToInteger("ab"))
     End Sub
 
     <Fact>

@@ -405,8 +405,8 @@ Public Module ModuleDateTime
         b1 = Date.Parse(Birthday.Year & "/" & Birthday.Month & "/" & Birthday.Day)
 
         Dim wf As Integer = 0
-        '   誕生日と今日の差を求める
-        If DateDiff(DateInterval.Day, b1, t3) < 0 Then wf = 1
+        '   今年の誕生日と今日の差を求める（まだ来ていなければ1歳引く）
+        If DateDiff(DateInterval.Day, b1.AddYears(t1Year - b1Year), t3) < 0 Then wf = 1
 
         '   年齢を返す
         Return t1Year - b1Year - wf
@@ -704,25 +704,33 @@ Public Module ModuleDateTime
         If IsNumeric(myTime) Then
             Dim tmpTime As Integer = CInt(myTime)
 
-            ' One or two characters are read as whole hours: "9" and "09" both give 900.
-            If myTime.Length <= 2 Then
-                ' 1時台の場合「9」などはここに来る 「09」はここに来ない
-                Dim tmpDate As Date = Date.Parse(tmpTime.ToString _
-                                     & ":00")
+            ' One or two characters are read as whole hours: "9" and "09" both give 900. Hours or
+            ' minutes that form no time, such as "25" or "975", fail the parse and return -1.
+            Try
+                If myTime.Length <= 2 Then
+                    ' 1時台の場合「9」などはここに来る 「09」はここに来ない
+                    Dim tmpDate As Date = Date.Parse(tmpTime.ToString _
+                                         & ":00")
 
-                myResult = tmpDate.Hour * 100 + tmpDate.Minute
+                    myResult = tmpDate.Hour * 100 + tmpDate.Minute
+                    Return myResult
+                Else
+                    ' 10時台の場合「1030」になるので時と分に分けて変換する
+
+                    Dim tmpDate As Date = Date.Parse((tmpTime \ 100).ToString _
+                                            & ":" & (tmpTime Mod 100).ToString)
+
+                    ' Longer digit strings split as hours = n \ 100 and minutes = n Mod 100: "1030"
+                    ' gives 10:30 and "930" gives 9:30, returned as hh * 100 + mm.
+                    myResult = tmpDate.Hour * 100 + tmpDate.Minute
+                    Return myResult
+                End If
+
+            Catch ex As Exception
+                '   Err Msg
+                '   Return
                 Return myResult
-            Else
-                ' 10時台の場合「1030」になるので時と分に分けて変換する
-
-                Dim tmpDate As Date = Date.Parse((tmpTime \ 100).ToString _
-                                        & ":" & (tmpTime Mod 100).ToString)
-
-                ' Longer digit strings split as hours = n \ 100 and minutes = n Mod 100: "1030"
-                ' gives 10:30 and "930" gives 9:30, returned as hh * 100 + mm.
-                myResult = tmpDate.Hour * 100 + tmpDate.Minute
-                Return myResult
-            End If
+            End Try
         End If
 
         ' 時刻を「.」から「:」に変換
@@ -738,6 +746,8 @@ Public Module ModuleDateTime
             Return myResult
         End If
 
+        '   時刻でない入力
+        Return myResult
     End Function
 
     ''' <summary>
