@@ -359,10 +359,10 @@ Public Class ClassGensen
 
         Owner.Cursor = Cursors.WaitCursor
 
-        kd.DBKyuyo.Open()
-        kd.DBSyokuin.Open()
-
         Try
+            kd.DBKyuyo.Open()
+            kd.DBSyokuin.Open()
+
             Dim sb As StringBuilder
 
             Dim msg As New FormMessagePrint
@@ -1022,7 +1022,7 @@ Public Class ClassGensen
 
                                                 '生年月日
                                                 If IsDate(drSyokuin("生年月日")) Then
-                                                    If SyoriYear >= 2020 Then
+                                                    If GenzaiNen >= 2020 Then
                                                         Dim nen2 As stReturnWareki = ModuleDateTime.SeirekiToWarekiStructure(CDate(drSyokuin("生年月日")))
                                                         XlsReport.Cell("**元号").Value = nen2.Kanji
                                                         XlsReport.Cell("**生年年").Value = nen2.yymmdd \ 10000
