@@ -14,7 +14,8 @@ Public Class ClassFileWatcher
         ' unnoticed.
         watcher.NotifyFilter = System.IO.NotifyFilters.LastWrite
         watcher.Filter = System.IO.Path.GetFileName(Filename)
-        watcher.SynchronizingObject = Me
+        ' Changed comes on the tray window's thread (a thread-pool thread while there is no window).
+        watcher.SynchronizingObject = MainForm
         AddHandler watcher.Changed, AddressOf watcher_Changed
         ' Set last so no event fires before the watcher is fully configured.
         watcher.EnableRaisingEvents = True

@@ -17,6 +17,7 @@ Module ModuleFileWatch
         ' With no timeout, WaitForChanged blocks the calling thread until a matching change
         ' occurs, so TimedOut is never True here.
         result = watcher.WaitForChanged(WatcherChangeTypes.All)
+        watcher.Dispose()
 
         If result.TimedOut Then
             Console.WriteLine("タイムアウトしました。")
