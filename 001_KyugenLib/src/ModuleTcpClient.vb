@@ -60,6 +60,8 @@ Module ModuleTcpClient
             ' checked as well.
             If state.Success = False OrElse client.Connected = False Then
                 WriteLog("クライアント接続エラー")
+                client.Close()                                  '繋がらなかったソケットを閉じる（接続待ちも終わる）
+                client = Nothing                                '閉じたTcpClientのConnectedは例外になるため
                 Return False
             End If
 
