@@ -359,10 +359,10 @@ Public Class ClassGensen
 
         Owner.Cursor = Cursors.WaitCursor
 
-        kd.DBKyuyo.Open()
-        kd.DBSyokuin.Open()
-
         Try
+            kd.DBKyuyo.Open()
+            kd.DBSyokuin.Open()
+
             Dim sb As StringBuilder
 
             Dim msg As New FormMessagePrint
@@ -548,6 +548,8 @@ Public Class ClassGensen
                                                 End If
 
                                                 Dim GensenInfo As stGensenMyNumber = TcpDecompInfo(Genzai)
+                                                '他の職員への返信（待ち時間を過ぎて届いたもの）は使わない
+                                                If GensenInfo.SyokuinID <> sID Then GensenInfo = Nothing
 
                                                 XlsReport.Cell("**職員ID").Value = sID.ToString
 
@@ -1020,7 +1022,7 @@ Public Class ClassGensen
 
                                                 '生年月日
                                                 If IsDate(drSyokuin("生年月日")) Then
-                                                    If SyoriYear >= 2020 Then
+                                                    If GenzaiNen >= 2020 Then
                                                         Dim nen2 As stReturnWareki = ModuleDateTime.SeirekiToWarekiStructure(CDate(drSyokuin("生年月日")))
                                                         XlsReport.Cell("**元号").Value = nen2.Kanji
                                                         XlsReport.Cell("**生年年").Value = nen2.yymmdd \ 10000
