@@ -9,15 +9,11 @@ Public Class FamilyGridTests
 
     <Fact>
     Public Sub EntryRowBecomesAMemberOnlyWhenTypedIntoAndTheMemberShowsAndIsSaved()
-        Dim folder As String = NewTestDb()
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
+        Dim folder As String = StaffDb()
         ' A failed save answers with a message box; it is closed so that the test ends.
         Dim tm As New Timer With {.Interval = 100, .Enabled = True}
         AddHandler tm.Tick, Sub() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(m) m.GetType.Name = "MessageBoxForm")?.Close()
         Try
-            Using list As New SerialNumber.FormSyokuinList
-                list.Show()
-            End Using
             Dim db As New SerialNumber.ClassNumberDB
             db.NumberOpen()
             SerialNumber.ModuleDBVersion.DatabaseVersionUp(Nothing, db)
@@ -63,11 +59,7 @@ Public Class FamilyGridTests
 
     <Fact>
     Public Sub PageKeysGoAPageFromTheCurrentCellAndTheGridsOwnKeysWorkAlsoWithNoCurrentCell()
-        Dim folder As String = NewTestDb()
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
-        Using list As New SerialNumber.FormSyokuinList
-            list.Show()
-        End Using
+        StaffDb()
         Dim db As New SerialNumber.ClassNumberDB
         db.NumberOpen()
         SerialNumber.ModuleDBVersion.DatabaseVersionUp(Nothing, db)

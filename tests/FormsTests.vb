@@ -13,16 +13,6 @@ Public Class FormsTests
         Return f.GetType.Name = "MessageBoxForm"
     End Function
 
-    ' Lays a test database with the payroll staff copied into M_SYOKUIN, as 個人番号登録 does when it opens.
-    Private Shared Function StaffDb() As String
-        Dim folder As String = NewTestDb()
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
-        Using list As New SerialNumber.FormSyokuinList
-            list.Show()
-        End Using
-        Return folder
-    End Function
-
     ' Starts FormMain on a DB_PN whose business name differs from the payroll's; the question goes to answer.
     Private Shared Function StartedWithAnotherBusinessName(folder As String, answer As Action(Of SerialNumber.FormMainJigyousyo)) As SerialNumber.FormMain
         PointIniAt(folder)

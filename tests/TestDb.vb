@@ -37,6 +37,16 @@ Public Module TestDb
         Return folder
     End Function
 
+    ''' <summary>A test database with the payroll staff copied into M_SYOKUIN, as 個人番号登録 does when it opens.</summary>
+    Public Function StaffDb() As String
+        Dim folder As String = NewTestDb()
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
+        Using list As New SerialNumber.FormSyokuinList
+            list.Show()
+        End Using
+        Return folder
+    End Function
+
     ''' <summary>PN.ini, in the test's own folder, naming the test databases as the start-up reads them.</summary>
     Public Sub PointIniAt(folder As String)
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", folder)
