@@ -50,7 +50,7 @@ Public Module ModuleSocket
             '___________________________________________________________________________________________________
             ' Listens on port 51038 on every IPv4 interface; workstations must connect to this port.
             ' Started here, so that a port already in use is caught below and the start fails.
-            Listener = New TcpListener(IPAddress.Any, 51038)      'tcpの待ち受けをする
+            Listener = New TcpListener(IPAddress.Any, COMM_PORT_NO)      'tcpの待ち受けをする
             Listener.Start()                                ' 待ち受け開始
             threadServer = New Thread(AddressOf ServerListen)
             ' The thread is not a background thread, so it keeps the process alive until
