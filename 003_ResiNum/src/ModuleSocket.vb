@@ -58,7 +58,7 @@ Public Module ModuleSocket
             threadServer.Start()
             Return True
         Catch ex As Exception
-            WriteLog("サーバ接続エラー：" + ex.Message.ToString)
+            WriteLog("サーバ接続エラー：" + ex.Message)
             Listener.Stop()
         End Try
         Return False
