@@ -106,8 +106,8 @@ Public Class FormNotifyMain
                 strSQL.AppendLine("WHERE")
                 strSQL.AppendLine("  NEW_RECORD = 0")
 
-                Dim cn As New OleDb.OleDbCommand(strSQL.ToString, clsDB.DBNumber)
-                Dim dr As OleDb.OleDbDataReader = cn.ExecuteReader
+                Dim cmd As New OleDb.OleDbCommand(strSQL.ToString, clsDB.DBNumber)
+                Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader
                 Try
                     '
                     ' データが存在している場合
