@@ -53,7 +53,7 @@ Public Class FormNotifyMain
         End If
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub FormNotifyMain_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         GetAssembly()
         Me.Text = Assembly.Product
 
@@ -190,7 +190,7 @@ Public Class FormNotifyMain
         End If
     End Sub
 
-    Private Sub Form1_ClientSizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ClientSizeChanged
+    Private Sub FormNotifyMain_ClientSizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ClientSizeChanged
         If WindowState = FormWindowState.Minimized Then
             Me.Hide()
             NotifyIcon1.Visible = True
@@ -229,7 +229,7 @@ Public Class FormNotifyMain
     ''' check at the end lets the close through; any other close is cancelled while the icon is
     ''' visible.
     ''' </summary>
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub FormNotifyMain_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
 
         ' ユーザーがフォームのコントロールメニューで閉じるを選択した場合
         If e.CloseReason = CloseReason.WindowsShutDown Then
