@@ -461,7 +461,7 @@ Public Class FormLogView
             If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
 
                 Select Case frm.LogType
-                    Case FormLogViewOut.enumLogType.Elxel
+                    Case FormLogViewOut.enumLogType.Excel
                         PrintLog()
 
                     Case FormLogViewOut.enumLogType.CSV

@@ -4,11 +4,11 @@
 Public Class FormLogViewOut
 
     Public Enum enumLogType
-        Elxel   'Excel（印刷プレビュー）
+        Excel   'Excel（印刷プレビュー）
         CSV     'CSVファイル
     End Enum
 
-    Private _logType As enumLogType = enumLogType.Elxel
+    Private _logType As enumLogType = enumLogType.Excel
     Public ReadOnly Property LogType() As enumLogType
         Get
             Return _logType
@@ -57,7 +57,7 @@ Public Class FormLogViewOut
             End If
             _logType = enumLogType.CSV
         Else
-            _logType = enumLogType.Elxel
+            _logType = enumLogType.Excel
         End If
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
