@@ -53,7 +53,7 @@ Public Class FormSyokuinTaisyokuList
     ''' <summary>
     ''' The three write-only properties are read here, so they must be set before the form is shown.
     ''' </summary>
-    Private Sub FormTaisyokuSyokuinList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormSyokuinTaisyokuList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call EnableDoubleBuffering(Me.gridList)
 
         ' The number database stays open for the life of the form and is closed in FormClosed.
