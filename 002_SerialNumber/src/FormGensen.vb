@@ -399,7 +399,7 @@ Public Class FormGensen
     ''' 選択できる様式をセット
     ''' </summary>
     ''' <remarks>リストの順番で印刷様式が設定される、追加の時はリストに追加</remarks>
-    Private Sub SetYousikiRaay()
+    Private Sub SetYousikiArray()
 
         ' ReDim with 5 gives six slots, 0 to 5, one per layout button. The order filled below
         ' decides which layout each print index means.
@@ -492,7 +492,7 @@ Public Class FormGensen
 
     Private Sub FormGensen_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Call SetYousikiRaay()              '選択できる様式をセット
+        Call SetYousikiArray()              '選択できる様式をセット
         '
         Call SetComboBoxSyozoku()
         '
