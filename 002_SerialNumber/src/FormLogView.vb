@@ -209,15 +209,15 @@ Public Class FormLogView
                         Dim ROW As New DataGridViewRow
 
                         ROW.CreateCells(Me.gridList)
-                        ROW.Cells(0).Value = CDate(rd("LOG_DATETIME"))
-                        ROW.Cells(1).Value = rd("LOG_USER_ID").ToString
-                        ROW.Cells(2).Value = rd("LOG_USER_NAME").ToString
+                        ROW.Cells(enumGrid.LogDateTime).Value = CDate(rd("LOG_DATETIME"))
+                        ROW.Cells(enumGrid.UserID).Value = rd("LOG_USER_ID").ToString
+                        ROW.Cells(enumGrid.UserName).Value = rd("LOG_USER_NAME").ToString
                         ' The cell keeps the numeric type. CellFormatting shows its text, and the
                         ' print and CSV convert it again with StrOperation.
-                        ROW.Cells(3).Value = CInt(rd("LOG_TYPE"))
-                        ROW.Cells(4).Value = rd("LOG_COMMENT").ToString
-                        ROW.Cells(5).Value = rd("LOG_WIN_USER").ToString
-                        ROW.Cells(6).Value = rd("LOG_COMPUTER").ToString
+                        ROW.Cells(enumGrid.OperationType).Value = CInt(rd("LOG_TYPE"))
+                        ROW.Cells(enumGrid.Bikou).Value = rd("LOG_COMMENT").ToString
+                        ROW.Cells(enumGrid.WindowUser).Value = rd("LOG_WIN_USER").ToString
+                        ROW.Cells(enumGrid.ComputerName).Value = rd("LOG_COMPUTER").ToString
 
                         Me.gridList.Rows.Add(ROW)
 
