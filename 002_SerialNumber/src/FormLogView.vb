@@ -465,8 +465,7 @@ Public Class FormLogView
                         PrintLog()
 
                     Case FormLogViewOut.enumLogType.CSV
-                        Dim strFile As String = frm.LogFilename
-                        CsvLog(strFile)
+                        CsvLog(frm.LogFilename)
 
                 End Select
             End If
