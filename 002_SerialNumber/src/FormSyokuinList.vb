@@ -377,14 +377,14 @@ Public Class FormSyokuinList
                         ' The row is found by the ID in column 0. If none matches, the blank row
                         ' has no numeric ID and the Sub exits, leaving the count label unchanged.
                         For J = 0 To gridList.Rows.Count - 1
-                            If IsNumeric(gridList.Rows(J).Cells(0).Value) Then
-                                If CInt(gridList.Rows(J).Cells(0).Value) = SyokuinID Then
+                            If IsNumeric(gridList.Rows(J).Cells(enumGrid.SyokuinID).Value) Then
+                                If CInt(gridList.Rows(J).Cells(enumGrid.SyokuinID).Value) = SyokuinID Then
                                     row = gridList.Rows(J)
                                     Exit For
                                 End If
                             End If
                         Next
-                        If IsNumeric(row.Cells(0).Value) = False Then
+                        If IsNumeric(row.Cells(enumGrid.SyokuinID).Value) = False Then
                             Exit Sub
                         End If
                     End If
@@ -595,7 +595,7 @@ Public Class FormSyokuinList
         Dim gGrid As DataGridView = CType(sender, DataGridView)
 
         ' Double-clicking only opens the edit form when the current row has a numeric ID.
-        If gGrid.CurrentRow IsNot Nothing AndAlso IsNumeric(gGrid.Item(0, gGrid.CurrentRow.Index).Value) Then
+        If gGrid.CurrentRow IsNot Nothing AndAlso IsNumeric(gGrid.Item(enumGrid.SyokuinID, gGrid.CurrentRow.Index).Value) Then
             ButtonEdit.PerformClick()
         End If
     End Sub
@@ -606,9 +606,9 @@ Public Class FormSyokuinList
         Dim gGrid As DataGridView = gridList
         Dim fFormSyokuin As FormSyokuinEdit
         Dim SyokuinID As Integer
-        If gGrid.CurrentRow IsNot Nothing AndAlso IsNumeric(gGrid.Item(0, gGrid.CurrentRow.Index).Value) Then
+        If gGrid.CurrentRow IsNot Nothing AndAlso IsNumeric(gGrid.Item(enumGrid.SyokuinID, gGrid.CurrentRow.Index).Value) Then
 
-            SyokuinID = CInt(gGrid.Item(0, gGrid.CurrentRow.Index).Value)
+            SyokuinID = CInt(gGrid.Item(enumGrid.SyokuinID, gGrid.CurrentRow.Index).Value)
 
             fFormSyokuin = New FormSyokuinEdit
             fFormSyokuin.Database = DB_NUMBER
