@@ -454,7 +454,6 @@ Public Class FormSyokuinList
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function CreateSQLSyokuinList(ByVal SyokuinStatus As enumSyokuinStatus, ByVal SyokuinID As Integer) As OleDbCommand
-        Dim command As OleDbCommand
         Dim SQL_STRING As StringBuilder
         Dim SQL_WHERE As New ArrayList
         Dim I As Integer
@@ -524,9 +523,7 @@ Public Class FormSyokuinList
         SQL_STRING.AppendLine("  IIF(ISNULL(M_SYOZOKU.SYOZOKU_ID), 99999999, M_SYOZOKU.SYOZOKU_ID),")
         SQL_STRING.AppendLine("  IIF(ISNULL(M_HAIZOKU.HAIZOKU_ID), 99999999, M_HAIZOKU.HAIZOKU_ID),")
         SQL_STRING.AppendLine("  M_SYOKUIN.SYOKUIN_FURIGANA")
-        command = New OleDbCommand(SQL_STRING.ToString, DB_NUMBER.DBNumber)
-
-        Return command
+        Return New OleDbCommand(SQL_STRING.ToString, DB_NUMBER.DBNumber)
     End Function
 
     Private Sub gridList_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles gridList.CellFormatting

@@ -206,7 +206,6 @@ Public Class FormSyokuinTaisyokuList
     ''' Lists every retired person with no date cutoff, ordered by retirement or disposal date.
     ''' </summary>
     Private Function SQLTaisyokuList(ByVal order As FormSyokuinTaisyoku.enumTaisyokuListMode) As OleDb.OleDbCommand
-        Dim Sql As OleDb.OleDbCommand
         Dim s As New System.Text.StringBuilder
 
         s.AppendLine("SELECT")
@@ -222,9 +221,7 @@ Public Class FormSyokuinTaisyokuList
             s.AppendLine("  HAIKI_YOTEI_DATE")
         End If
 
-        Sql = New OleDb.OleDbCommand(s.ToString, DB_NUMBER.DBNumber)
-
-        Return Sql
+        Return New OleDb.OleDbCommand(s.ToString, DB_NUMBER.DBNumber)
     End Function
 
     Private Sub FormSyokuinTaisyokuList_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
