@@ -377,14 +377,14 @@ Public Class FormSyokuinList
                         ' The row is found by the ID in column 0. If none matches, the blank row
                         ' has no numeric ID and the Sub exits, leaving the count label unchanged.
                         For J = 0 To gridList.Rows.Count - 1
-                            If IsNumeric(gridList.Rows(J).Cells(0).Value) Then
-                                If CInt(gridList.Rows(J).Cells(0).Value) = SyokuinID Then
+                            If IsNumeric(gridList.Rows(J).Cells(enumGrid.SyokuinID).Value) Then
+                                If CInt(gridList.Rows(J).Cells(enumGrid.SyokuinID).Value) = SyokuinID Then
                                     row = gridList.Rows(J)
                                     Exit For
                                 End If
                             End If
                         Next
-                        If IsNumeric(row.Cells(0).Value) = False Then
+                        If IsNumeric(row.Cells(enumGrid.SyokuinID).Value) = False Then
                             Exit Sub
                         End If
                     End If
@@ -454,7 +454,6 @@ Public Class FormSyokuinList
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function CreateSQLSyokuinList(ByVal SyokuinStatus As enumSyokuinStatus, ByVal SyokuinID As Integer) As OleDbCommand
-        Dim command As OleDbCommand
         Dim SQL_STRING As StringBuilder
         Dim SQL_WHERE As New ArrayList
         Dim I As Integer
@@ -524,9 +523,7 @@ Public Class FormSyokuinList
         SQL_STRING.AppendLine("  IIF(ISNULL(M_SYOZOKU.SYOZOKU_ID), 99999999, M_SYOZOKU.SYOZOKU_ID),")
         SQL_STRING.AppendLine("  IIF(ISNULL(M_HAIZOKU.HAIZOKU_ID), 99999999, M_HAIZOKU.HAIZOKU_ID),")
         SQL_STRING.AppendLine("  M_SYOKUIN.SYOKUIN_FURIGANA")
-        command = New OleDbCommand(SQL_STRING.ToString, DB_NUMBER.DBNumber)
-
-        Return command
+        Return New OleDbCommand(SQL_STRING.ToString, DB_NUMBER.DBNumber)
     End Function
 
     Private Sub gridList_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles gridList.CellFormatting
@@ -595,7 +592,7 @@ Public Class FormSyokuinList
         Dim gGrid As DataGridView = CType(sender, DataGridView)
 
         ' Double-clicking only opens the edit form when the current row has a numeric ID.
-        If gGrid.CurrentRow IsNot Nothing AndAlso IsNumeric(gGrid.Item(0, gGrid.CurrentRow.Index).Value) Then
+        If gGrid.CurrentRow IsNot Nothing AndAlso IsNumeric(gGrid.Item(enumGrid.SyokuinID, gGrid.CurrentRow.Index).Value) Then
             ButtonEdit.PerformClick()
         End If
     End Sub
@@ -606,9 +603,9 @@ Public Class FormSyokuinList
         Dim gGrid As DataGridView = gridList
         Dim fFormSyokuin As FormSyokuinEdit
         Dim SyokuinID As Integer
-        If gGrid.CurrentRow IsNot Nothing AndAlso IsNumeric(gGrid.Item(0, gGrid.CurrentRow.Index).Value) Then
+        If gGrid.CurrentRow IsNot Nothing AndAlso IsNumeric(gGrid.Item(enumGrid.SyokuinID, gGrid.CurrentRow.Index).Value) Then
 
-            SyokuinID = CInt(gGrid.Item(0, gGrid.CurrentRow.Index).Value)
+            SyokuinID = CInt(gGrid.Item(enumGrid.SyokuinID, gGrid.CurrentRow.Index).Value)
 
             fFormSyokuin = New FormSyokuinEdit
             fFormSyokuin.Database = DB_NUMBER
