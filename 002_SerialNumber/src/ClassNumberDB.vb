@@ -12,12 +12,12 @@ Public Class ClassNumberDB
 
     Public Const DB_NUMBER_NAME As String = "DB_PN.MDB"
 
-    Public Shared InitialMyNumberDatabaseFolter As String = "C:\Database\PN"
+    Public Shared InitialMyNumberDatabaseFolder As String = "C:\Database\PN"
     ''' <summary>
     ''' This is evaluated once, when the type is initialised. Changing the folder field afterwards
     ''' does not update it, so assign DatabaseName directly before New.
     ''' </summary>
-    Public Shared DatabaseName As String = InitialMyNumberDatabaseFolter & "\DB_PN.MDB"
+    Public Shared DatabaseName As String = InitialMyNumberDatabaseFolder & "\DB_PN.MDB"
 
     Public Sub New()
 

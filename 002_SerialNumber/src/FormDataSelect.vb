@@ -50,8 +50,8 @@ Public Class FormDataSelect
                 Dim myStr As String = "DATABASE" & gridList.CurrentRow.Cells(enumGrid.No).Value.ToString
                 PutiniFile(myStr, "PN_NAME", gridList.CurrentRow.Cells(enumGrid.Name).Value.ToString, "")
                 ' The number database path comes from the set number, not from the edited fields.
-                ' For example, set 3 gives "3_DB_PN.MDB" in InitialMyNumberDatabaseFolter.
-                PutiniFile(myStr, KEY_NUMBER, ClassNumberDB.InitialMyNumberDatabaseFolter & "\" & gridList.CurrentRow.Cells(enumGrid.No).Value.ToString & "_DB_PN.MDB", "")
+                ' For example, set 3 gives "3_DB_PN.MDB" in InitialMyNumberDatabaseFolder.
+                PutiniFile(myStr, KEY_NUMBER, ClassNumberDB.InitialMyNumberDatabaseFolder & "\" & gridList.CurrentRow.Cells(enumGrid.No).Value.ToString & "_DB_PN.MDB", "")
                 ' The folder is stored as full file paths. Load strips the file name again with
                 ' GetDirectoryName.
                 PutiniFile(myStr, "KYUYO_DATA", gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value.ToString & "\KYUUYO.MDB", "")
@@ -122,7 +122,7 @@ Public Class FormDataSelect
                 ' A missing number database is then built as a blank copy of the template.
                 If System.IO.File.Exists(ClassNumberDB.DatabaseName) = False Then
                     'DB_PN.MDB
-                    Dim sourceFileName As String = ClassNumberDB.InitialMyNumberDatabaseFolter & "\" & "DB_PN.MDB"
+                    Dim sourceFileName As String = ClassNumberDB.InitialMyNumberDatabaseFolder & "\" & "DB_PN.MDB"
                     If System.IO.File.Exists(sourceFileName) = True Then
                         Try
                             '番号DB新規作成

@@ -57,7 +57,7 @@ Public Class FormMain
         ClassNumberDB.DatabaseName = GetiniFile(SEC_NUMBER_DATA, KEY_NUMBER, "", UserFolder & "\evtarex\" & INI_NUMBER_FILE)
 
         If File.Exists(ClassNumberDB.DatabaseName) = False Then
-            ClassNumberDB.DatabaseName = ClassNumberDB.InitialMyNumberDatabaseFolter & "\DB_PN.MDB"
+            ClassNumberDB.DatabaseName = ClassNumberDB.InitialMyNumberDatabaseFolder & "\DB_PN.MDB"
             PutiniFile(SEC_NUMBER_DATA, KEY_NUMBER, ClassNumberDB.DatabaseName, UserFolder & "\evtarex\" & INI_NUMBER_FILE)
         End If
 

@@ -67,11 +67,11 @@ Public Class ClassNumberDB
     End Function
 
 
-    Public Shared InitialMyNumberDatabaseFolter As String = "C:\Database\PN"
+    Public Shared InitialMyNumberDatabaseFolder As String = "C:\Database\PN"
     ''' <summary>
     ''' Built once when the type initializes; changing the folder field later does not update this
     ''' path.
     ''' </summary>
-    Public Shared DatabaseName As String = InitialMyNumberDatabaseFolter + "\DB_PN.MDB"
+    Public Shared DatabaseName As String = InitialMyNumberDatabaseFolder + "\DB_PN.MDB"
     Public Const DB_NUMBER_NAME As String = "DB_PN.MDB"
 End Class
