@@ -5,7 +5,7 @@ Public Class FormMessagePrint
     Inherits System.Windows.Forms.Form
     ' ユーザーがキャンセルしたかどうかを表す
     Private _cancel As Boolean
-    Private TimerBrink As New Timer()
+    Private TimerBlink As New Timer()
 
     ''' <summary>
     ''' Cancel only records the button press. Clicking does not close the form, so the caller has to
@@ -23,12 +23,12 @@ Public Class FormMessagePrint
         Me.LabelCount.Text = ""
 
         'Timer 点滅
-        TimerBrink.Interval = 800
-        AddHandler TimerBrink.Tick, AddressOf Me.TimerBrink_Tick
-        TimerBrink.Enabled = True
+        TimerBlink.Interval = 800
+        AddHandler TimerBlink.Tick, AddressOf Me.TimerBlink_Tick
+        TimerBlink.Enabled = True
 
     End Sub
-    Private Sub TimerBrink_Tick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TimerBlink_Tick(ByVal sender As Object, ByVal e As EventArgs)
         ' Xor True flips the label on every 800 ms tick, which gives one full blink every 1.6
         ' seconds.
         Me.LabelWaitMessage.Visible = Me.LabelWaitMessage.Visible Xor True
@@ -38,7 +38,7 @@ Public Class FormMessagePrint
     End Sub
     Private Sub FormMessagePrint_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
         '点滅 Timer を解放する（閉じたフォームを持ち続けず、破棄されたラベルを点滅させない）
-        TimerBrink.Dispose()
+        TimerBlink.Dispose()
     End Sub
 
 

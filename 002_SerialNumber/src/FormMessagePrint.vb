@@ -1,5 +1,5 @@
 Public Class FormMessagePrint
-    Private TimerBrink As New Timer
+    Private TimerBlink As New Timer
     Private _cancel As Boolean
 
     Public ReadOnly Property Cancel() As Boolean
@@ -11,12 +11,12 @@ Public Class FormMessagePrint
     Private Sub FormMessagePrint_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me._cancel = False
         ' The label toggles every 800 ms, so one full blink cycle takes 1.6 seconds.
-        Me.TimerBrink.Interval = 800
-        AddHandler Me.TimerBrink.Tick, AddressOf Me.TimerBrink_Tick
-        Me.TimerBrink.Enabled = True
+        Me.TimerBlink.Interval = 800
+        AddHandler Me.TimerBlink.Tick, AddressOf Me.TimerBlink_Tick
+        Me.TimerBlink.Enabled = True
 
     End Sub
-    Private Sub TimerBrink_Tick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TimerBlink_Tick(ByVal sender As Object, ByVal e As EventArgs)
         Me.LabelWaitMessage.Visible = Not Me.LabelWaitMessage.Visible
     End Sub
 
@@ -27,6 +27,6 @@ Public Class FormMessagePrint
 
     Private Sub FormMessagePrint_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
         '点滅 Timer を解放する（閉じたフォームを持ち続けず、破棄されたラベルを点滅させない）
-        Me.TimerBrink.Dispose()
+        Me.TimerBlink.Dispose()
     End Sub
 End Class
