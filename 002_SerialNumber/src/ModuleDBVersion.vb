@@ -75,7 +75,7 @@ Module ModuleDBVersion
             If DatabaseVersionUp = True Then
                 ' NowVersion is the last step that succeeded, or the starting version when no step
                 ' ran.
-                UpdateDatabersion(DB_NUMBER, NowVersion)
+                UpdateDataVersion(DB_NUMBER, NowVersion)
             Else
                 MessageBox.Show(_ownerForm, "データベースのバージョンアップに失敗しました。",
                     Assembly.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -89,7 +89,7 @@ Module ModuleDBVersion
     ''' <param name="DB_NUMBER">データベースクラス</param>
     ''' <param name="Version">更新するバージョン番号</param>
     ''' <param name="Comment">更新コメント</param>
-    Private Sub UpdateDatabersion(DB_NUMBER As ClassNumberDB, Version As Integer, Optional Comment As String = "")
+    Private Sub UpdateDataVersion(DB_NUMBER As ClassNumberDB, Version As Integer, Optional Comment As String = "")
 
         Dim sql As StringBuilder
         Dim cmd As OleDb.OleDbCommand
