@@ -107,7 +107,7 @@ Module ModuleHaigusya
             Case enumHaigusyaKoujo.NoHaigusyaKoujo
                 retstr = "控除なし"
             Case enumHaigusyaKoujo.HaigusyaKoujo
-                If RoujinKoujo = 1 Then
+                If RoujinKoujo = enumHaigusyaRoujinKubun.Roujin Then
                     retstr = "老人控除"
                 Else
                     retstr = "控除あり"
