@@ -103,8 +103,7 @@ Public Module ModuleComboListBox
         ''' </summary>
         Public Overrides Function ParseFormattedValue(ByVal formattedValue As Object, ByVal cellStyle As System.Windows.Forms.DataGridViewCellStyle, ByVal formattedValueTypeConverter As System.ComponentModel.TypeConverter, ByVal valueTypeConverter As System.ComponentModel.TypeConverter) As Object
             Dim str As String = TryCast(formattedValue, String)
-            Dim item As ComboCellItem = ComboCellItem.FromFormatted(str)
-            Return item
+            Return ComboCellItem.FromFormatted(str)
         End Function
 
         ''' <summary>

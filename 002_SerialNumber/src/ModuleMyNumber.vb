@@ -14,7 +14,6 @@ Module ModuleMyNumber
         Dim j As Integer
         Dim n As Integer
         Dim x As Integer
-        Dim res As Integer
         Dim tmp As Integer
         Dim rtnValue As Boolean
 
@@ -48,9 +47,7 @@ Module ModuleMyNumber
             tmp = 11 - j
         End If
 
-        res = tmp
-
-        check_digit = res
+        check_digit = tmp
     End Function
 
 

@@ -114,9 +114,7 @@ Module ModuleSyougai
 
     Public Function GetComboSyougai(ByVal combo As System.Windows.Forms.DataGridViewComboBoxCell) As stSyougai
 
-        Dim rtn As New stSyougai
-
-        Return rtn
+        Return New stSyougai
 
     End Function
 
