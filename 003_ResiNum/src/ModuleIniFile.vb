@@ -80,7 +80,6 @@ Module ModuleIniFile
     '*  Return(BOOL)   : Integer
     '*---------------------------------------
     Public Function PutiniFile(ByVal lpszSection As String, ByVal lpszKey As String, ByVal rbuff As String, Optional ByVal FileName As String = "") As Integer
-        Dim dRet                As Integer
 
         If FileName = "" Then
             FileName = UserFolder + "\" + UserFolderName + "\" + PN_INI_NAME
@@ -88,9 +87,7 @@ Module ModuleIniFile
 
         ' The API returns nonzero on success and zero on failure, and that value is passed back as
         ' is.
-        dRet = WritePrivateProfileString(lpszSection, lpszKey, rbuff, FileName)
-
-        Return dRet
+        Return WritePrivateProfileString(lpszSection, lpszKey, rbuff, FileName)
 
     End Function
 
