@@ -27,9 +27,9 @@ Public Module ModuleComboListBox
         ''' </summary>
         Public Shared Function FromFormatted(ByVal value As String) As ComboItem
             If value IsNot Nothing Then
-                Dim numStr As Integer
+                Dim num As Integer
                 Dim items As String() = value.Split(":"c)
-                If items.Length = 2 AndAlso Integer.TryParse(items(0), numStr) Then
+                If items.Length = 2 AndAlso Integer.TryParse(items(0), num) Then
                     Return New ComboItem(items(1), CType(items(0), Integer))
                 End If
             End If
@@ -57,9 +57,9 @@ Public Module ModuleComboListBox
 
         Public Shared Function FromFormatted(ByVal value As String) As ComboCellItem
             If value IsNot Nothing Then
-                Dim numStr As Integer
+                Dim num As Integer
                 Dim items As String() = value.Split(":"c)
-                If items.Length = 2 AndAlso Integer.TryParse(items(0), numStr) Then
+                If items.Length = 2 AndAlso Integer.TryParse(items(0), num) Then
                     Return New ComboCellItem(items(1), CType(items(0), Integer))
                 End If
             End If

@@ -50,10 +50,10 @@ Module ModuleSyougai
         combo.Items.Clear()
         '追加
         For cnt As Integer = 0 To SyougaiList.Length - 1
-            Dim Jiki As stSyougai = SyougaiList(cnt)
+            Dim syougai As stSyougai = SyougaiList(cnt)
             ' The item value is the enum's integer, which SetComboSyougaiIndex maps back to a
             ' position.
-            combo.Items.Add(New ModuleComboListBox.ComboItem(Jiki.Name, CInt(Jiki.ID), ""))
+            combo.Items.Add(New ModuleComboListBox.ComboItem(syougai.Name, CInt(syougai.ID), ""))
         Next
     End Sub
 
@@ -67,8 +67,8 @@ Module ModuleSyougai
         combo.Items.Clear()
         '追加
         For cnt As Integer = 0 To SyougaiList.Length - 1
-            Dim Jiki As stSyougai = SyougaiList(cnt)
-            combo.Items.Add(New ModuleComboListBox.ComboItem(Jiki.Name, CInt(Jiki.ID), ""))
+            Dim syougai As stSyougai = SyougaiList(cnt)
+            combo.Items.Add(New ModuleComboListBox.ComboItem(syougai.Name, CInt(syougai.ID), ""))
         Next
     End Sub
 
