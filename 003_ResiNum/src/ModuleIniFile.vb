@@ -36,9 +36,9 @@ Module ModuleIniFile
                     , Optional ByVal fileName As String = "") As String
         Dim dRet                As Integer
         Dim buff                As String
-        Dim DefaultString       As String
+        Dim rtn                 As String
 
-        DefaultString = ""
+        rtn = ""
 
         ' The buffer length caps a read at 254 characters, and longer values come back cut short.
         buff = Space(255)
@@ -66,12 +66,12 @@ Module ModuleIniFile
         If dRet Then
             ' The API ends the copied text with Chr(0), and the spaces after it are leftover
             ' padding.
-            DefaultString = Left(buff, InStr(buff, Chr(0)) - 1)
+            rtn = Left(buff, InStr(buff, Chr(0)) - 1)
         Else
-            DefaultString = ""
+            rtn = ""
         End If
 
-        Return DefaultString
+        Return rtn
     End Function
 
     '***************************************
