@@ -20,7 +20,7 @@ Module ModuleKeys
         End If
     End Function
 
-    Function IsKeyNumericWithHyPhen(ByVal Key As Char) As Char
+    Function IsKeyNumericWithHyphen(ByVal Key As Char) As Char
         If ((Key >= "0" And Key <= "9") Or Key = "-" Or Key = vbBack Or Key = vbTab Or Key = vbCr) Then
             Return Key
         Else
