@@ -82,18 +82,18 @@ Public Class FormDataSelect
                         If kyuyoFolder <> "" Then kyuyoFolder = Path.GetDirectoryName(kyuyoFolder)
                     End If
                     newI = gridList.Rows.Add()
-                    gridList.Rows(newI).Cells(0).Value = iCount
-                    gridList.Rows(newI).Cells(1).Value = pnName
-                    gridList.Rows(newI).Cells(2).Value = kyuyoFolder
+                    gridList.Rows(newI).Cells(enumGrid.No).Value = iCount
+                    gridList.Rows(newI).Cells(enumGrid.Name).Value = pnName
+                    gridList.Rows(newI).Cells(enumGrid.Kyuyo).Value = kyuyoFolder
                 Else
                     '番号名称
                     pnName = GetiniFile("DATABASE" & iCount.ToString, "PN_NAME", "", "")
                     kyuyoFolder = GetiniFile("DATABASE" & iCount.ToString, "KYUYO_DATA", "", "")
                     If kyuyoFolder <> "" Then kyuyoFolder = Path.GetDirectoryName(kyuyoFolder)
                     newI = gridList.Rows.Add()
-                    gridList.Rows(newI).Cells(0).Value = iCount
-                    gridList.Rows(newI).Cells(1).Value = pnName
-                    gridList.Rows(newI).Cells(2).Value = kyuyoFolder
+                    gridList.Rows(newI).Cells(enumGrid.No).Value = iCount
+                    gridList.Rows(newI).Cells(enumGrid.Name).Value = pnName
+                    gridList.Rows(newI).Cells(enumGrid.Kyuyo).Value = kyuyoFolder
                 End If
             Next
         End If
@@ -104,13 +104,13 @@ Public Class FormDataSelect
             MessageBox.Show(Me, "データを選択してください。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
-        Dim pnNumber As String = gridList.CurrentRow.Cells(0).Value.ToString
+        Dim pnNumber As String = gridList.CurrentRow.Cells(enumGrid.No).Value.ToString
         _selectDBNo = pnNumber
-        _myNumberName = gridList.CurrentRow.Cells(1).Value.ToString
+        _myNumberName = gridList.CurrentRow.Cells(enumGrid.Name).Value.ToString
         ' Set 1 only records its number and name. The database paths are left as they are.
         If CInt(pnNumber) > 1 Then
             ' An empty payroll folder leaves the dialog open without a result.
-            If gridList.CurrentRow.Cells(2).Value.ToString = "" Then Exit Sub
+            If gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value.ToString = "" Then Exit Sub
             _selectDBNo = pnNumber
             Me.Cursor = Cursors.WaitCursor
             Try
