@@ -114,10 +114,10 @@ Public Class FormDataSelect
             _selectDBNo = pnNumber
             Me.Cursor = Cursors.WaitCursor
             Try
-                ClassNumberDB.DatabaseName = GetiniFile("DATABASE" & pnNumber.ToString, KEY_NUMBER, "", "")
-                ClassKyuyoDB.KyuyoDatabaseName.Kyuuyo = GetiniFile("DATABASE" & pnNumber.ToString, "KYUYO_DATA", "", "")
-                ClassKyuyoDB.KyuyoDatabaseName.Kihon = GetiniFile("DATABASE" & pnNumber.ToString, "KIHON_DATA", "", "")
-                ClassKyuyoDB.KyuyoDatabaseName.Syokuin = GetiniFile("DATABASE" & pnNumber.ToString, "SYOKUIN_DATA", "", "")
+                ClassNumberDB.DatabaseName = GetiniFile("DATABASE" & pnNumber, KEY_NUMBER, "", "")
+                ClassKyuyoDB.KyuyoDatabaseName.Kyuuyo = GetiniFile("DATABASE" & pnNumber, "KYUYO_DATA", "", "")
+                ClassKyuyoDB.KyuyoDatabaseName.Kihon = GetiniFile("DATABASE" & pnNumber, "KIHON_DATA", "", "")
+                ClassKyuyoDB.KyuyoDatabaseName.Syokuin = GetiniFile("DATABASE" & pnNumber, "SYOKUIN_DATA", "", "")
                 ' Sets the number database, payroll, basic and staff paths from the set's section.
                 ' A missing number database is then built as a blank copy of the template.
                 If System.IO.File.Exists(ClassNumberDB.DatabaseName) = False Then
