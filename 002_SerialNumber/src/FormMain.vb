@@ -513,8 +513,8 @@ Public Class FormMain
 
             DatabaseVersionUp(Me, NumberDB)
 
-            Dim MyNumberJigyousyo As String = StrConv(GetJigyousyoName(NumberDB.DBNumber).ToString, vbWide).Trim
-            Dim KyuyoJigyousyo As String = StrConv(GetKyuyoJigyousyoName().ToString, vbWide).Trim
+            Dim MyNumberJigyousyo As String = StrConv(GetJigyousyoName(NumberDB.DBNumber), vbWide).Trim
+            Dim KyuyoJigyousyo As String = StrConv(GetKyuyoJigyousyoName(), vbWide).Trim
             If KyuyoJigyousyo <> "" Then
                 If (MyNumberJigyousyo <> "" AndAlso KyuyoJigyousyo <> "") AndAlso MyNumberJigyousyo <> KyuyoJigyousyo Then
 
