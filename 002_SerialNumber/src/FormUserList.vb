@@ -330,7 +330,7 @@ Public Class FormUserList
             Modified = True
         ElseIf ComboBoxAuth.SelectedIndex >= 0 Then
             Dim cmbItem As ComboItem = CType(ComboBoxAuth.Items(ComboBoxAuth.SelectedIndex), ComboItem)
-            If CInt(Me.BeforeUserAuth) <> cmbItem.Data Then
+            If Me.BeforeUserAuth <> cmbItem.Data Then
                 Modified = True
             End If
         End If
