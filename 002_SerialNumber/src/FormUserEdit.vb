@@ -23,7 +23,7 @@ Public Class FormUserEdit
         End If
     End Sub
 
-    Private Sub FormLoginEdit_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
+    Private Sub FormUserEdit_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         If e.KeyChar = Chr(Keys.Escape) Then
             Me.ButtonClose.PerformClick()
             e.Handled = True
