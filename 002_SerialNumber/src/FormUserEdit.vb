@@ -91,13 +91,13 @@ Public Class FormUserEdit
     End Sub
 
     Private Sub ComboBoxAuth_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxAuth.Enter
-        Dim _txt As ComboBox = DirectCast(sender, ComboBox)
-        _txt.BackColor = FOCUS_COLOR
+        Dim _cmb As ComboBox = DirectCast(sender, ComboBox)
+        _cmb.BackColor = FOCUS_COLOR
     End Sub
 
     Private Sub ComboBoxAuth_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxAuth.Leave
-        Dim _txt As ComboBox = DirectCast(sender, ComboBox)
-        _txt.BackColor = LOST_COLOR
+        Dim _cmb As ComboBox = DirectCast(sender, ComboBox)
+        _cmb.BackColor = LOST_COLOR
     End Sub
 
     Private Sub Panel3_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel3.Paint
