@@ -49,8 +49,8 @@ Public Class FormLogin
             sbSQL.AppendLine("  COUNT(*) AS USER_COUNT")
             sbSQL.AppendLine("FROM")
             sbSQL.AppendLine("  M_USER")
-            Dim oleDB As New System.Data.OleDb.OleDbCommand(sbSQL.ToString(), numberdb.DBNumber)
-            Dim dataReader As System.Data.OleDb.OleDbDataReader = oleDB.ExecuteReader()
+            Dim oleCommand As New System.Data.OleDb.OleDbCommand(sbSQL.ToString(), numberdb.DBNumber)
+            Dim dataReader As System.Data.OleDb.OleDbDataReader = oleCommand.ExecuteReader()
             Try
                 If dataReader.Read() Then
                     iCount = dataReader("USER_COUNT")
@@ -79,10 +79,10 @@ Public Class FormLogin
                 sbSQL.AppendLine("  AND USER_PASS = ?")
                 sbSQL.AppendLine("  AND (USER_DEL = 0 OR USER_DEL IS NULL)")
 
-                Dim oleDB As New System.Data.OleDb.OleDbCommand(sbSQL.ToString(), numberdb.DBNumber)
-                oleDB.Parameters.AddWithValue("@USER_ID", user)
-                oleDB.Parameters.AddWithValue("@USER_PASS", password)
-                Dim dataReader As System.Data.OleDb.OleDbDataReader = oleDB.ExecuteReader()
+                Dim oleCommand As New System.Data.OleDb.OleDbCommand(sbSQL.ToString(), numberdb.DBNumber)
+                oleCommand.Parameters.AddWithValue("@USER_ID", user)
+                oleCommand.Parameters.AddWithValue("@USER_PASS", password)
+                Dim dataReader As System.Data.OleDb.OleDbDataReader = oleCommand.ExecuteReader()
                 Try
                     If dataReader.Read() Then
                         LogUser.UserID = dataReader("USER_ID").ToString()
