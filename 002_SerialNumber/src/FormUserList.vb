@@ -56,8 +56,8 @@ Public Class FormUserList
             StrSQL.AppendLine("ORDER BY")
             StrSQL.AppendLine("  ID")
 
-            Dim dbComment As New OleDb.OleDbCommand(StrSQL.ToString, DB_NUMBER.DBNumber)
-            Dim reader As OleDb.OleDbDataReader = dbComment.ExecuteReader
+            Dim dbSelect As New OleDb.OleDbCommand(StrSQL.ToString, DB_NUMBER.DBNumber)
+            Dim reader As OleDb.OleDbDataReader = dbSelect.ExecuteReader
             Try
                 Do Until reader.Read = False
                     Dim DataRow As New DataGridViewRow
@@ -90,7 +90,7 @@ Public Class FormUserList
 
         Dim dbCommand As New OleDb.OleDbCommand
         Dim dbInsert As OleDb.OleDbCommand = Nothing
-        Dim dbComment As OleDb.OleDbCommand = Nothing
+        Dim dbSelect As OleDb.OleDbCommand = Nothing
         Dim dbTempUpdate As OleDb.OleDbCommand = Nothing
         Dim StrSQL As System.Text.StringBuilder
         Dim tran As OleDb.OleDbTransaction = DB_NUMBER.DBNumber.BeginTransaction
@@ -121,9 +121,9 @@ Public Class FormUserList
         StrSQL.AppendLine("  M_USER")
         StrSQL.AppendLine("WHERE")
         StrSQL.AppendLine("  ID = @ID")
-        dbComment = New OleDb.OleDbCommand(StrSQL.ToString, DB_NUMBER.DBNumber, tran)
-        dbComment.CreateParameter()
-        dbComment.Parameters.Add(New OleDb.OleDbParameter("@ID", OleDb.OleDbType.Integer))
+        dbSelect = New OleDb.OleDbCommand(StrSQL.ToString, DB_NUMBER.DBNumber, tran)
+        dbSelect.CreateParameter()
+        dbSelect.Parameters.Add(New OleDb.OleDbParameter("@ID", OleDb.OleDbType.Integer))
 
         StrSQL = New System.Text.StringBuilder
         StrSQL.AppendLine("UPDATE M_USER SET")
@@ -186,9 +186,9 @@ Public Class FormUserList
             Else
                 UserID = DB_NUMBER.GetMaxID("M_USER", "ID", tran)
             End If
-            dbComment.Parameters("@ID").Value = UserID
+            dbSelect.Parameters("@ID").Value = UserID
 
-            Dim reader As OleDb.OleDbDataReader = dbComment.ExecuteReader
+            Dim reader As OleDb.OleDbDataReader = dbSelect.ExecuteReader
             Try
                 If reader.HasRows Then
                     dbTempUpdate.Parameters("@ID").Value = UserID
