@@ -378,7 +378,7 @@ Public Class FormUserList
                     Exit Sub
                 ElseIf cmbItem.Data <> enumUserAuth.SystemUser Then
                     CanEdit = True
-                ElseIf cmbItem.Data = enumUserAuth.SystemUser AndAlso CheckSystemUserMode() > 1 Then
+                ElseIf cmbItem.Data = enumUserAuth.SystemUser AndAlso CountSystemUsers() > 1 Then
                     CanEdit = True
                 Else
                     MessageBox.Show(Me, "システム管理ユーザーは１人必要のため利用不可にすることはできません。", Assembly.Title, _
@@ -426,7 +426,7 @@ Public Class FormUserList
 
     '
     '現在のシステム管理ユーザーの数を返す
-    Private Function CheckSystemUserMode() As Integer
+    Private Function CountSystemUsers() As Integer
         Dim SystemAdminCount As Integer = 0
         For Each gridRow As DataGridViewRow In gridList.Rows
             If gridRow.Cells(enumGrid.AuthID).Value = enumUserAuth.SystemUser Then
