@@ -47,16 +47,16 @@ Public Class FormDataSelect
                 gridList.CurrentRow.Cells(enumGrid.Name).Value = f.TextBoxName.Text
                 gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value = f.TextBoxFolder.Text
                 gridList.InvalidateRow(gridList.CurrentRow.Index)
-                Dim myStr As String = "DATABASE" & gridList.CurrentRow.Cells(enumGrid.No).Value.ToString
-                PutiniFile(myStr, "PN_NAME", gridList.CurrentRow.Cells(enumGrid.Name).Value.ToString, "")
+                Dim sectionName As String = "DATABASE" & gridList.CurrentRow.Cells(enumGrid.No).Value.ToString
+                PutiniFile(sectionName, "PN_NAME", gridList.CurrentRow.Cells(enumGrid.Name).Value.ToString, "")
                 ' The number database path comes from the set number, not from the edited fields.
                 ' For example, set 3 gives "3_DB_PN.MDB" in InitialMyNumberDatabaseFolter.
-                PutiniFile(myStr, KEY_NUMBER, ClassNumberDB.InitialMyNumberDatabaseFolter & "\" & gridList.CurrentRow.Cells(enumGrid.No).Value.ToString & "_DB_PN.MDB", "")
+                PutiniFile(sectionName, KEY_NUMBER, ClassNumberDB.InitialMyNumberDatabaseFolter & "\" & gridList.CurrentRow.Cells(enumGrid.No).Value.ToString & "_DB_PN.MDB", "")
                 ' The folder is stored as full file paths. Load strips the file name again with
                 ' GetDirectoryName.
-                PutiniFile(myStr, "KYUYO_DATA", gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value.ToString & "\KYUUYO.MDB", "")
-                PutiniFile(myStr, "KIHON_DATA", gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value.ToString & "\KIHON.MDB", "")
-                PutiniFile(myStr, "SYOKUIN_DATA", gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value.ToString & "\SYOKUIN.MDB", "")
+                PutiniFile(sectionName, "KYUYO_DATA", gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value.ToString & "\KYUUYO.MDB", "")
+                PutiniFile(sectionName, "KIHON_DATA", gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value.ToString & "\KIHON.MDB", "")
+                PutiniFile(sectionName, "SYOKUIN_DATA", gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value.ToString & "\SYOKUIN.MDB", "")
             End If
         Finally
             f.Dispose()
