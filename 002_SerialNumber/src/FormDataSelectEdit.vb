@@ -123,10 +123,10 @@ Public Class FormDataSelectEdit
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub ButtonSansyou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSansyou.Click
-        Using ofd As New FolderBrowserDialog
+        Using fbd As New FolderBrowserDialog
             ' Cancelling the browser leaves the current path unchanged.
-            If ofd.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                Me.TextBoxFolder.Text = ofd.SelectedPath
+            If fbd.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                Me.TextBoxFolder.Text = fbd.SelectedPath
                 Me.TextBoxFolder.Modified = True
             End If
         End Using
