@@ -47,16 +47,16 @@ Public Class FormDataSelect
                 gridList.CurrentRow.Cells(enumGrid.Name).Value = f.TextBoxName.Text
                 gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value = f.TextBoxFolder.Text
                 gridList.InvalidateRow(gridList.CurrentRow.Index)
-                Dim myStr As String = "DATABASE" & gridList.CurrentRow.Cells(enumGrid.No).Value.ToString
-                PutiniFile(myStr, "PN_NAME", gridList.CurrentRow.Cells(enumGrid.Name).Value.ToString, "")
+                Dim sectionName As String = "DATABASE" & gridList.CurrentRow.Cells(enumGrid.No).Value.ToString
+                PutiniFile(sectionName, "PN_NAME", gridList.CurrentRow.Cells(enumGrid.Name).Value.ToString, "")
                 ' The number database path comes from the set number, not from the edited fields.
                 ' For example, set 3 gives "3_DB_PN.MDB" in InitialMyNumberDatabaseFolder.
-                PutiniFile(myStr, KEY_NUMBER, ClassNumberDB.InitialMyNumberDatabaseFolder & "\" & gridList.CurrentRow.Cells(enumGrid.No).Value.ToString & "_DB_PN.MDB", "")
+                PutiniFile(sectionName, KEY_NUMBER, ClassNumberDB.InitialMyNumberDatabaseFolder & "\" & gridList.CurrentRow.Cells(enumGrid.No).Value.ToString & "_DB_PN.MDB", "")
                 ' The folder is stored as full file paths. Load strips the file name again with
                 ' GetDirectoryName.
-                PutiniFile(myStr, "KYUYO_DATA", gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value.ToString & "\KYUUYO.MDB", "")
-                PutiniFile(myStr, "KIHON_DATA", gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value.ToString & "\KIHON.MDB", "")
-                PutiniFile(myStr, "SYOKUIN_DATA", gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value.ToString & "\SYOKUIN.MDB", "")
+                PutiniFile(sectionName, "KYUYO_DATA", gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value.ToString & "\KYUUYO.MDB", "")
+                PutiniFile(sectionName, "KIHON_DATA", gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value.ToString & "\KIHON.MDB", "")
+                PutiniFile(sectionName, "SYOKUIN_DATA", gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value.ToString & "\SYOKUIN.MDB", "")
             End If
         Finally
             f.Dispose()
@@ -82,18 +82,18 @@ Public Class FormDataSelect
                         If kyuyoFolder <> "" Then kyuyoFolder = Path.GetDirectoryName(kyuyoFolder)
                     End If
                     newI = gridList.Rows.Add()
-                    gridList.Rows(newI).Cells(0).Value = iCount
-                    gridList.Rows(newI).Cells(1).Value = pnName
-                    gridList.Rows(newI).Cells(2).Value = kyuyoFolder
+                    gridList.Rows(newI).Cells(enumGrid.No).Value = iCount
+                    gridList.Rows(newI).Cells(enumGrid.Name).Value = pnName
+                    gridList.Rows(newI).Cells(enumGrid.Kyuyo).Value = kyuyoFolder
                 Else
                     '番号名称
                     pnName = GetiniFile("DATABASE" & iCount.ToString, "PN_NAME", "", "")
                     kyuyoFolder = GetiniFile("DATABASE" & iCount.ToString, "KYUYO_DATA", "", "")
                     If kyuyoFolder <> "" Then kyuyoFolder = Path.GetDirectoryName(kyuyoFolder)
                     newI = gridList.Rows.Add()
-                    gridList.Rows(newI).Cells(0).Value = iCount
-                    gridList.Rows(newI).Cells(1).Value = pnName
-                    gridList.Rows(newI).Cells(2).Value = kyuyoFolder
+                    gridList.Rows(newI).Cells(enumGrid.No).Value = iCount
+                    gridList.Rows(newI).Cells(enumGrid.Name).Value = pnName
+                    gridList.Rows(newI).Cells(enumGrid.Kyuyo).Value = kyuyoFolder
                 End If
             Next
         End If
@@ -104,20 +104,20 @@ Public Class FormDataSelect
             MessageBox.Show(Me, "データを選択してください。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
-        Dim pnNumber As String = gridList.CurrentRow.Cells(0).Value.ToString
+        Dim pnNumber As String = gridList.CurrentRow.Cells(enumGrid.No).Value.ToString
         _selectDBNo = pnNumber
-        _myNumberName = gridList.CurrentRow.Cells(1).Value.ToString
+        _myNumberName = gridList.CurrentRow.Cells(enumGrid.Name).Value.ToString
         ' Set 1 only records its number and name. The database paths are left as they are.
         If CInt(pnNumber) > 1 Then
             ' An empty payroll folder leaves the dialog open without a result.
-            If gridList.CurrentRow.Cells(2).Value.ToString = "" Then Exit Sub
+            If gridList.CurrentRow.Cells(enumGrid.Kyuyo).Value.ToString = "" Then Exit Sub
             _selectDBNo = pnNumber
             Me.Cursor = Cursors.WaitCursor
             Try
-                ClassNumberDB.DatabaseName = GetiniFile("DATABASE" & pnNumber.ToString, KEY_NUMBER, "", "")
-                ClassKyuyoDB.KyuyoDatabaseName.Kyuuyo = GetiniFile("DATABASE" & pnNumber.ToString, "KYUYO_DATA", "", "")
-                ClassKyuyoDB.KyuyoDatabaseName.Kihon = GetiniFile("DATABASE" & pnNumber.ToString, "KIHON_DATA", "", "")
-                ClassKyuyoDB.KyuyoDatabaseName.Syokuin = GetiniFile("DATABASE" & pnNumber.ToString, "SYOKUIN_DATA", "", "")
+                ClassNumberDB.DatabaseName = GetiniFile("DATABASE" & pnNumber, KEY_NUMBER, "", "")
+                ClassKyuyoDB.KyuyoDatabaseName.Kyuuyo = GetiniFile("DATABASE" & pnNumber, "KYUYO_DATA", "", "")
+                ClassKyuyoDB.KyuyoDatabaseName.Kihon = GetiniFile("DATABASE" & pnNumber, "KIHON_DATA", "", "")
+                ClassKyuyoDB.KyuyoDatabaseName.Syokuin = GetiniFile("DATABASE" & pnNumber, "SYOKUIN_DATA", "", "")
                 ' Sets the number database, payroll, basic and staff paths from the set's section.
                 ' A missing number database is then built as a blank copy of the template.
                 If System.IO.File.Exists(ClassNumberDB.DatabaseName) = False Then
