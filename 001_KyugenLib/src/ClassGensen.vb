@@ -44,7 +44,7 @@ Public Class ClassGensen
     '   TCPリクエストコマンド受信
     '-------------------------------------------------
     Public Structure stTcpRecv
-        Dim Recieved As Boolean     'True:リクエストコマンド受信済み False:未受信
+        Dim Received As Boolean     'True:リクエストコマンド受信済み False:未受信
         Dim RecvData As String      'TCPサーバーからの返信データ
     End Structure
 
@@ -146,7 +146,7 @@ Public Class ClassGensen
 
 
         '受信クリア
-        TcpRecv.Recieved = False
+        TcpRecv.Received = False
         If GOMI = False Then
             TcpRecv.RecvData = ""
         End If
@@ -170,14 +170,14 @@ Public Class ClassGensen
                     Dim tc As Long = System.Environment.TickCount
                     WaitTime = System.Environment.TickCount
                     Do Until WaitTime - tc >= 2000                  '２秒間待ってみる（TCPサーバーからのデータ受信）
-                        If TcpRecv.Recieved = True Then
+                        If TcpRecv.Received = True Then
                             Exit Do                                         'TCPサーバーからのデータ受信完了
                         End If
 
                         WaitTime = System.Environment.TickCount
                     Loop
 
-                    If TcpRecv.Recieved = True Then
+                    If TcpRecv.Received = True Then
                         MyNumber = TcpRecv.RecvData                    'TCPサーバーから受信データーセット
                     End If
                     Console.Write(WaitTime - tc & ":")
@@ -287,7 +287,7 @@ Public Class ClassGensen
         Dim RecvDatabase As String = ""
 
         '受信クリア
-        TcpRecv.Recieved = False
+        TcpRecv.Received = False
         TcpRecv.RecvData = ""
 
         If client IsNot Nothing Then
@@ -304,14 +304,14 @@ Public Class ClassGensen
                     Dim tc As Long = System.Environment.TickCount
                     WaitTime = System.Environment.TickCount
                     Do Until WaitTime - tc >= 2000                  '２秒間待ってみる（TCPサーバーからのデータ受信）
-                        If TcpRecv.Recieved = True Then
+                        If TcpRecv.Received = True Then
                             Exit Do                                         'TCPサーバーからのデータ受信完了
                         End If
 
                         WaitTime = System.Environment.TickCount
                     Loop
 
-                    If TcpRecv.Recieved = True Then
+                    If TcpRecv.Received = True Then
                         RecvDatabase = TcpRecv.RecvData                    'TCPサーバーから受信データーセット
                     End If
                 Catch ex As Exception 'エラー
@@ -326,7 +326,7 @@ Public Class ClassGensen
     Private Sub CloseTcpMyNumberDatabase()
 
         '受信クリア
-        TcpRecv.Recieved = False
+        TcpRecv.Received = False
         TcpRecv.RecvData = ""
 
         If client IsNot Nothing Then

@@ -118,12 +118,12 @@ Module ModuleTcpClient
                     StrData = ecUni.GetString(newBytes)
 
                     If Not GOMI Then
-                        ' RecvData is stored before Recieved is raised, so a reader polling the
+                        ' RecvData is stored before Received is raised, so a reader polling the
                         ' flag finds the new data already in place.
                         ClassGensen.TcpRecv.RecvData = StrData
-                        ClassGensen.TcpRecv.Recieved = True
+                        ClassGensen.TcpRecv.Received = True
                     Else
-                        ClassGensen.TcpRecv.Recieved = True
+                        ClassGensen.TcpRecv.Received = True
                         Application.DoEvents()
                         Application.DoEvents()
                         Application.DoEvents()
