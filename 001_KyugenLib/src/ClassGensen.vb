@@ -939,8 +939,8 @@ Public Class ClassGensen
                                                 End If
 
                                                 '年少扶養家族表示
-                                                Dim KariSyounenKazuko As ArrayList
-                                                KariSyounenKazuko = New ArrayList
+                                                Dim KariSyounenKazoku As ArrayList
+                                                KariSyounenKazoku = New ArrayList
 
                                                 '扶養家族人数
                                                 SyounenCount = 1
@@ -968,7 +968,7 @@ Public Class ClassGensen
                                                             End If
                                                         Else
                                                             '扶養親族氏名
-                                                            KariSyounenKazuko.Add(Kazoku)
+                                                            KariSyounenKazoku.Add(Kazoku)
                                                         End If
                                                         SyounenCount = SyounenCount + 1
                                                     Next
@@ -1072,7 +1072,7 @@ Public Class ClassGensen
                                                 Dim KariSyounenMyNumber As String = ""
 
                                                 '年少
-                                                For Each Kazoku In KariSyounenKazuko
+                                                For Each Kazoku In KariSyounenKazoku
                                                     KariNo = KariNo + 1
                                                     If LenB(HaigusyaBase) > 88 Then
                                                         strBiko = strBiko & HaigusyaBase & vbCrLf
