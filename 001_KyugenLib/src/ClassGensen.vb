@@ -774,7 +774,7 @@ Public Class ClassGensen
 
                                                 '住宅借入金等控除
                                                 msu = 0
-                                                Dim FuyouKazoku As String = ""
+                                                Dim KyojuKubun As String = ""
                                                 Dim RecvText As String
 
                                                 Dim KariNo As Integer
@@ -789,10 +789,10 @@ Public Class ClassGensen
                                                 bposikin = If(IsNumeric(dr("居住借入金残高")) = True, CInt(dr("居住借入金残高")), 0)
                                                 If CInt(dr("住宅控除")) > 0 And IsDate(dr("居住開始年月日")) Then
                                                     '居住用区分
-                                                    FuyouKazoku = GetStrKyojuKubun(If(IsNumeric(dr("居住区分_1")) = True, CInt(dr("居住区分_1")), -1))
+                                                    KyojuKubun = GetStrKyojuKubun(If(IsNumeric(dr("居住区分_1")) = True, CInt(dr("居住区分_1")), -1))
                                                     Try
                                                         If (If(IsNumeric(dr("住居特定_1")) = True, CInt(dr("住居特定_1")), -1)) = 1 Then
-                                                            FuyouKazoku += "(特)"
+                                                            KyojuKubun += "(特)"
                                                         End If
                                                     Catch ex As Exception
 
@@ -804,7 +804,7 @@ Public Class ClassGensen
                                                             XlsReport.Cell("**居住開始年1").Value = nen2.yymmdd \ 10000
                                                             XlsReport.Cell("**居住開始月1").Value = nen2.yymmdd \ 100 Mod 100
                                                             XlsReport.Cell("**居住開始日1").Value = nen2.yymmdd Mod 100
-                                                            XlsReport.Cell("**居住区分1").Value = FuyouKazoku
+                                                            XlsReport.Cell("**居住区分1").Value = KyojuKubun
 
                                                             XlsReport.Cell("**住宅借入金年末残高1").Attr.Format = "#,##0"
                                                             XlsReport.Cell("**住宅借入金年末残高1").Value = bposikin
@@ -817,10 +817,10 @@ Public Class ClassGensen
                                                 bposikin = If(IsNumeric(dr("増改築借入金残高")) = True, CInt(dr("増改築借入金残高")), 0)
                                                 If CInt(dr("住宅控除")) > 0 And IsDate(dr("増改築居住年月日")) Then
                                                     '居住用区分
-                                                    FuyouKazoku = GetStrKyojuKubun(If(IsNumeric(dr("居住区分_2")) = True, CInt(dr("居住区分_2")), -1))
+                                                    KyojuKubun = GetStrKyojuKubun(If(IsNumeric(dr("居住区分_2")) = True, CInt(dr("居住区分_2")), -1))
                                                     Try
                                                         If (If(IsNumeric(dr("住居特定_2")) = True, CInt(dr("住居特定_2")), -1)) = 1 Then
-                                                            FuyouKazoku += "(特)"
+                                                            KyojuKubun += "(特)"
                                                         End If
                                                     Catch ex As Exception
 
@@ -832,7 +832,7 @@ Public Class ClassGensen
                                                             XlsReport.Cell("**居住開始年2").Value = nen2.yymmdd \ 10000
                                                             XlsReport.Cell("**居住開始月2").Value = nen2.yymmdd \ 100 Mod 100
                                                             XlsReport.Cell("**居住開始日2").Value = nen2.yymmdd Mod 100
-                                                            XlsReport.Cell("**居住区分2").Value = FuyouKazoku
+                                                            XlsReport.Cell("**居住区分2").Value = KyojuKubun
 
                                                             XlsReport.Cell("**住宅借入金年末残高2").Attr.Format = "#,##0"
                                                             XlsReport.Cell("**住宅借入金年末残高2").Value = bposikin
