@@ -780,8 +780,8 @@ Public Class ClassGensen
                                                 Dim KariNo As Integer
                                                 Dim KariBiko As String
                                                 Dim Kazoku As stGensenKazoku
-                                                Dim ArraySyounen As ArrayList
-                                                Dim BiikoSyounen As String
+                                                Dim ArrayFuyou As ArrayList
+                                                Dim BikoFuyou As String
                                                 Dim FuyouCount As Integer
                                                 Dim SyounenCount As Integer
                                                 Dim HaigusyaBase As String
@@ -906,7 +906,7 @@ Public Class ClassGensen
 
                                                 '00/11/23    vvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvv
                                                 '扶養
-                                                ArraySyounen = New ArrayList
+                                                ArrayFuyou = New ArrayList
 
                                                 '           扶養家族人数
                                                 FuyouCount = 1
@@ -932,7 +932,7 @@ Public Class ClassGensen
                                                             End If
                                                         Else
                                                             '扶養親族氏名
-                                                            ArraySyounen.Add(Kazoku)
+                                                            ArrayFuyou.Add(Kazoku)
                                                         End If
                                                         FuyouCount = FuyouCount + 1
                                                     Next
@@ -1053,20 +1053,20 @@ Public Class ClassGensen
                                                 '00/10/26    vvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvv
                                                 Dim strBiko As String
                                                 HaigusyaBase = ""
-                                                BiikoSyounen = ""
+                                                BikoFuyou = ""
                                                 strBiko = "（摘要）  " & String.Join("", CType(ToHanasu.ToArray(GetType(String)), String())) & vbCrLf
 
                                                 HaigusyaBase = KariBiko & "  "
-                                                BiikoSyounen += RecvText
+                                                BikoFuyou += RecvText
 
-                                                For Each Kazoku In ArraySyounen
+                                                For Each Kazoku In ArrayFuyou
                                                     KariNo = KariNo + 1
                                                     If LenB(HaigusyaBase) > 88 Then
                                                         strBiko = strBiko & HaigusyaBase & vbCrLf
                                                         HaigusyaBase = ""
                                                     End If
                                                     HaigusyaBase = HaigusyaBase & "(" & KariNo & ")" & Kazoku.KazokuName & If(Kazoku.KazokuHiKyoju <> 0, "（非居住者）", "") & "  "
-                                                    BiikoSyounen = BiikoSyounen & If(BiikoSyounen.Length > 0, vbCrLf, "") & "(" & KariNo & ")" & vbCrLf & Kazoku.KazokuMyNumber
+                                                    BikoFuyou = BikoFuyou & If(BikoFuyou.Length > 0, vbCrLf, "") & "(" & KariNo & ")" & vbCrLf & Kazoku.KazokuMyNumber
                                                 Next
 
                                                 Dim KariSyounenMyNumber As String = ""
@@ -1087,7 +1087,7 @@ Public Class ClassGensen
                                                     strBiko = strBiko & HaigusyaBase
                                                 End If
                                                 XlsReport.Cell("**摘要").Value = strBiko
-                                                XlsReport.Cell("**扶養備考").Value = BiikoSyounen
+                                                XlsReport.Cell("**扶養備考").Value = BikoFuyou
                                                 If CheckSichouson(pp, Yousiki) = True Then
                                                     XlsReport.Cell("**年少備考").Value = KariSyounenMyNumber
                                                 End If
