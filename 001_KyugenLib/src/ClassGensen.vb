@@ -263,7 +263,7 @@ Public Class ClassGensen
                             End Select
                         End If
                     Next
-                    If Kazoku.KazokuKubun = 3 Then                                  '年少扶養
+                    If Kazoku.KazokuKubun = enumFuyouKubun.Nensyou Then             '年少扶養
                         If GensenMyNumberInfo.Nensyou Is Nothing = True Then
                             GensenMyNumberInfo.Nensyou = New ArrayList
                         End If
@@ -488,7 +488,7 @@ Public Class ClassGensen
                         sb.AppendLine("ORDER BY")
                         sb.AppendLine("  年調.所属ID,")
                         sb.AppendLine("  年調.配属ID,")
-                        If PrintOrder = 0 Then
+                        If PrintOrder = enumPrintOrder.SyokuinID Then
                             sb.AppendLine("  年調.職員ID")
                         Else
                             sb.AppendLine("  KYUYO_KIHON.ﾌﾘｶﾞﾅ")
