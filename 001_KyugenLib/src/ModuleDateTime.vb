@@ -111,7 +111,7 @@ Public Module ModuleDateTime
             ' Stops at the first entry with an empty Kigou, so entries after it are never matched.
             Do While i < Gen_Data.Length AndAlso Gen_Data(i).Kigou <> ""
                 If wareki(0) = Gen_Data(i).Kigou Then
-                    WarekiCount = CInt(i)
+                    WarekiCount = i
                 End If
                 i = i + 1
             Loop
@@ -515,11 +515,11 @@ Public Module ModuleDateTime
         ' Builds the first of the month from a string parsed with the current culture, so the
         ' result has no time of day. EndMonthDay(Date) keeps the time of day.
         If IsDate(nDate) Then
-            GetLastDate = CDate(DateAdd(DateInterval.Day,
-                                        -1,
-                                        DateAdd(DateInterval.Month,
-                                                1,
-                                                CDate(nDate.Year & "/" & nDate.Month & "/1"))))
+            GetLastDate = DateAdd(DateInterval.Day,
+                                  -1,
+                                  DateAdd(DateInterval.Month,
+                                          1,
+                                          CDate(nDate.Year & "/" & nDate.Month & "/1")))
         Else
             Dim emptyDate As Date
             GetLastDate = emptyDate

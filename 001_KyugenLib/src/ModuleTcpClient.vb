@@ -73,7 +73,7 @@ Module ModuleTcpClient
             Return True
 
         Catch ex As Exception
-            WriteLog("クライアント接続エラー:" & ex.Message.ToString)
+            WriteLog("クライアント接続エラー:" & ex.Message)
             Return False
         End Try
 
