@@ -769,7 +769,7 @@ Public Class ClassGensen
                                                     ToHanasu.Add("　前職分( " & CInt(dr("前職総支給額")).ToString("#,##0円 )") & "  税額( " & CInt(dr("前職所得税")).ToString("#,##0円 )") & "  社保( " & CInt(dr("前職社保控除")).ToString("#,##0円 ) "))
                                                 End If
 
-                                                Dim bposikin As Integer
+                                                Dim Zandaka As Integer
                                                 Dim msu As Integer
 
                                                 '住宅借入金等控除
@@ -786,7 +786,7 @@ Public Class ClassGensen
                                                 Dim SyounenCount As Integer
                                                 Dim HaigusyaBase As String
 
-                                                bposikin = If(IsNumeric(dr("居住借入金残高")) = True, CInt(dr("居住借入金残高")), 0)
+                                                Zandaka = If(IsNumeric(dr("居住借入金残高")) = True, CInt(dr("居住借入金残高")), 0)
                                                 If CInt(dr("住宅控除")) > 0 And IsDate(dr("居住開始年月日")) Then
                                                     '居住用区分
                                                     KyojuKubun = GetStrKyojuKubun(If(IsNumeric(dr("居住区分_1")) = True, CInt(dr("居住区分_1")), -1))
@@ -798,7 +798,7 @@ Public Class ClassGensen
 
                                                     End Try
 
-                                                    If bposikin > 0 Then
+                                                    If Zandaka > 0 Then
                                                         If IsDate(dr("居住開始年月日")) Then
                                                             Dim nen2 As stReturnWareki = ModuleDateTime.SeirekiToWarekiStructure(CDate(dr("居住開始年月日")))
                                                             XlsReport.Cell("**居住開始年1").Value = nen2.yymmdd \ 10000
@@ -807,14 +807,14 @@ Public Class ClassGensen
                                                             XlsReport.Cell("**居住区分1").Value = KyojuKubun
 
                                                             XlsReport.Cell("**住宅借入金年末残高1").Attr.Format = "#,##0"
-                                                            XlsReport.Cell("**住宅借入金年末残高1").Value = bposikin
+                                                            XlsReport.Cell("**住宅借入金年末残高1").Value = Zandaka
                                                             msu += 1
                                                         End If
                                                     End If
                                                 End If
 
                                                 '増改築
-                                                bposikin = If(IsNumeric(dr("増改築借入金残高")) = True, CInt(dr("増改築借入金残高")), 0)
+                                                Zandaka = If(IsNumeric(dr("増改築借入金残高")) = True, CInt(dr("増改築借入金残高")), 0)
                                                 If CInt(dr("住宅控除")) > 0 And IsDate(dr("増改築居住年月日")) Then
                                                     '居住用区分
                                                     KyojuKubun = GetStrKyojuKubun(If(IsNumeric(dr("居住区分_2")) = True, CInt(dr("居住区分_2")), -1))
@@ -826,7 +826,7 @@ Public Class ClassGensen
 
                                                     End Try
 
-                                                    If bposikin > 0 Then
+                                                    If Zandaka > 0 Then
                                                         If IsDate(dr("増改築居住年月日")) Then
                                                             Dim nen2 As stReturnWareki = ModuleDateTime.SeirekiToWarekiStructure(CDate(dr("増改築居住年月日")))
                                                             XlsReport.Cell("**居住開始年2").Value = nen2.yymmdd \ 10000
@@ -835,7 +835,7 @@ Public Class ClassGensen
                                                             XlsReport.Cell("**居住区分2").Value = KyojuKubun
 
                                                             XlsReport.Cell("**住宅借入金年末残高2").Attr.Format = "#,##0"
-                                                            XlsReport.Cell("**住宅借入金年末残高2").Value = bposikin
+                                                            XlsReport.Cell("**住宅借入金年末残高2").Value = Zandaka
                                                             msu += 1
                                                         End If
                                                     End If
