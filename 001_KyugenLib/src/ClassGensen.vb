@@ -44,7 +44,7 @@ Public Class ClassGensen
     '   TCPリクエストコマンド受信
     '-------------------------------------------------
     Public Structure stTcpRecv
-        Dim Recieved As Boolean     'True:リクエストコマンド受信済み False:未受信
+        Dim Received As Boolean     'True:リクエストコマンド受信済み False:未受信
         Dim RecvData As String      'TCPサーバーからの返信データ
     End Structure
 
@@ -146,7 +146,7 @@ Public Class ClassGensen
 
 
         '受信クリア
-        TcpRecv.Recieved = False
+        TcpRecv.Received = False
         If GOMI = False Then
             TcpRecv.RecvData = ""
         End If
@@ -170,14 +170,14 @@ Public Class ClassGensen
                     Dim tc As Long = System.Environment.TickCount
                     WaitTime = System.Environment.TickCount
                     Do Until WaitTime - tc >= 2000                  '２秒間待ってみる（TCPサーバーからのデータ受信）
-                        If TcpRecv.Recieved = True Then
+                        If TcpRecv.Received = True Then
                             Exit Do                                         'TCPサーバーからのデータ受信完了
                         End If
 
                         WaitTime = System.Environment.TickCount
                     Loop
 
-                    If TcpRecv.Recieved = True Then
+                    If TcpRecv.Received = True Then
                         MyNumber = TcpRecv.RecvData                    'TCPサーバーから受信データーセット
                     End If
                     Console.Write(WaitTime - tc & ":")
@@ -263,7 +263,7 @@ Public Class ClassGensen
                             End Select
                         End If
                     Next
-                    If Kazoku.KazokuKubun = 3 Then                                  '年少扶養
+                    If Kazoku.KazokuKubun = enumFuyouKubun.Nensyou Then             '年少扶養
                         If GensenMyNumberInfo.Nensyou Is Nothing = True Then
                             GensenMyNumberInfo.Nensyou = New ArrayList
                         End If
@@ -287,7 +287,7 @@ Public Class ClassGensen
         Dim RecvDatabase As String = ""
 
         '受信クリア
-        TcpRecv.Recieved = False
+        TcpRecv.Received = False
         TcpRecv.RecvData = ""
 
         If client IsNot Nothing Then
@@ -304,14 +304,14 @@ Public Class ClassGensen
                     Dim tc As Long = System.Environment.TickCount
                     WaitTime = System.Environment.TickCount
                     Do Until WaitTime - tc >= 2000                  '２秒間待ってみる（TCPサーバーからのデータ受信）
-                        If TcpRecv.Recieved = True Then
+                        If TcpRecv.Received = True Then
                             Exit Do                                         'TCPサーバーからのデータ受信完了
                         End If
 
                         WaitTime = System.Environment.TickCount
                     Loop
 
-                    If TcpRecv.Recieved = True Then
+                    If TcpRecv.Received = True Then
                         RecvDatabase = TcpRecv.RecvData                    'TCPサーバーから受信データーセット
                     End If
                 Catch ex As Exception 'エラー
@@ -326,7 +326,7 @@ Public Class ClassGensen
     Private Sub CloseTcpMyNumberDatabase()
 
         '受信クリア
-        TcpRecv.Recieved = False
+        TcpRecv.Received = False
         TcpRecv.RecvData = ""
 
         If client IsNot Nothing Then
@@ -488,7 +488,7 @@ Public Class ClassGensen
                         sb.AppendLine("ORDER BY")
                         sb.AppendLine("  年調.所属ID,")
                         sb.AppendLine("  年調.配属ID,")
-                        If PrintOrder = 0 Then
+                        If PrintOrder = enumPrintOrder.SyokuinID Then
                             sb.AppendLine("  年調.職員ID")
                         Else
                             sb.AppendLine("  KYUYO_KIHON.ﾌﾘｶﾞﾅ")
@@ -769,73 +769,73 @@ Public Class ClassGensen
                                                     ToHanasu.Add("　前職分( " & CInt(dr("前職総支給額")).ToString("#,##0円 )") & "  税額( " & CInt(dr("前職所得税")).ToString("#,##0円 )") & "  社保( " & CInt(dr("前職社保控除")).ToString("#,##0円 ) "))
                                                 End If
 
-                                                Dim bposikin As Integer
+                                                Dim Zandaka As Integer
                                                 Dim msu As Integer
 
                                                 '住宅借入金等控除
                                                 msu = 0
-                                                Dim FuyouKazoku As String = ""
+                                                Dim KyojuKubun As String = ""
                                                 Dim RecvText As String
 
                                                 Dim KariNo As Integer
                                                 Dim KariBiko As String
                                                 Dim Kazoku As stGensenKazoku
-                                                Dim ArraySyounen As ArrayList
-                                                Dim BiikoSyounen As String
+                                                Dim ArrayFuyou As ArrayList
+                                                Dim BikoFuyou As String
                                                 Dim FuyouCount As Integer
                                                 Dim SyounenCount As Integer
                                                 Dim HaigusyaBase As String
 
-                                                bposikin = If(IsNumeric(dr("居住借入金残高")) = True, CInt(dr("居住借入金残高")), 0)
+                                                Zandaka = If(IsNumeric(dr("居住借入金残高")) = True, CInt(dr("居住借入金残高")), 0)
                                                 If CInt(dr("住宅控除")) > 0 And IsDate(dr("居住開始年月日")) Then
                                                     '居住用区分
-                                                    FuyouKazoku = GetStrKyojuKubun(If(IsNumeric(dr("居住区分_1")) = True, CInt(dr("居住区分_1")), -1))
+                                                    KyojuKubun = GetStrKyojuKubun(If(IsNumeric(dr("居住区分_1")) = True, CInt(dr("居住区分_1")), -1))
                                                     Try
                                                         If (If(IsNumeric(dr("住居特定_1")) = True, CInt(dr("住居特定_1")), -1)) = 1 Then
-                                                            FuyouKazoku += "(特)"
+                                                            KyojuKubun += "(特)"
                                                         End If
                                                     Catch ex As Exception
 
                                                     End Try
 
-                                                    If bposikin > 0 Then
+                                                    If Zandaka > 0 Then
                                                         If IsDate(dr("居住開始年月日")) Then
                                                             Dim nen2 As stReturnWareki = ModuleDateTime.SeirekiToWarekiStructure(CDate(dr("居住開始年月日")))
                                                             XlsReport.Cell("**居住開始年1").Value = nen2.yymmdd \ 10000
                                                             XlsReport.Cell("**居住開始月1").Value = nen2.yymmdd \ 100 Mod 100
                                                             XlsReport.Cell("**居住開始日1").Value = nen2.yymmdd Mod 100
-                                                            XlsReport.Cell("**居住区分1").Value = FuyouKazoku
+                                                            XlsReport.Cell("**居住区分1").Value = KyojuKubun
 
                                                             XlsReport.Cell("**住宅借入金年末残高1").Attr.Format = "#,##0"
-                                                            XlsReport.Cell("**住宅借入金年末残高1").Value = bposikin
+                                                            XlsReport.Cell("**住宅借入金年末残高1").Value = Zandaka
                                                             msu += 1
                                                         End If
                                                     End If
                                                 End If
 
                                                 '増改築
-                                                bposikin = If(IsNumeric(dr("増改築借入金残高")) = True, CInt(dr("増改築借入金残高")), 0)
+                                                Zandaka = If(IsNumeric(dr("増改築借入金残高")) = True, CInt(dr("増改築借入金残高")), 0)
                                                 If CInt(dr("住宅控除")) > 0 And IsDate(dr("増改築居住年月日")) Then
                                                     '居住用区分
-                                                    FuyouKazoku = GetStrKyojuKubun(If(IsNumeric(dr("居住区分_2")) = True, CInt(dr("居住区分_2")), -1))
+                                                    KyojuKubun = GetStrKyojuKubun(If(IsNumeric(dr("居住区分_2")) = True, CInt(dr("居住区分_2")), -1))
                                                     Try
                                                         If (If(IsNumeric(dr("住居特定_2")) = True, CInt(dr("住居特定_2")), -1)) = 1 Then
-                                                            FuyouKazoku += "(特)"
+                                                            KyojuKubun += "(特)"
                                                         End If
                                                     Catch ex As Exception
 
                                                     End Try
 
-                                                    If bposikin > 0 Then
+                                                    If Zandaka > 0 Then
                                                         If IsDate(dr("増改築居住年月日")) Then
                                                             Dim nen2 As stReturnWareki = ModuleDateTime.SeirekiToWarekiStructure(CDate(dr("増改築居住年月日")))
                                                             XlsReport.Cell("**居住開始年2").Value = nen2.yymmdd \ 10000
                                                             XlsReport.Cell("**居住開始月2").Value = nen2.yymmdd \ 100 Mod 100
                                                             XlsReport.Cell("**居住開始日2").Value = nen2.yymmdd Mod 100
-                                                            XlsReport.Cell("**居住区分2").Value = FuyouKazoku
+                                                            XlsReport.Cell("**居住区分2").Value = KyojuKubun
 
                                                             XlsReport.Cell("**住宅借入金年末残高2").Attr.Format = "#,##0"
-                                                            XlsReport.Cell("**住宅借入金年末残高2").Value = bposikin
+                                                            XlsReport.Cell("**住宅借入金年末残高2").Value = Zandaka
                                                             msu += 1
                                                         End If
                                                     End If
@@ -906,7 +906,7 @@ Public Class ClassGensen
 
                                                 '00/11/23    vvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvv
                                                 '扶養
-                                                ArraySyounen = New ArrayList
+                                                ArrayFuyou = New ArrayList
 
                                                 '           扶養家族人数
                                                 FuyouCount = 1
@@ -932,15 +932,15 @@ Public Class ClassGensen
                                                             End If
                                                         Else
                                                             '扶養親族氏名
-                                                            ArraySyounen.Add(Kazoku)
+                                                            ArrayFuyou.Add(Kazoku)
                                                         End If
                                                         FuyouCount = FuyouCount + 1
                                                     Next
                                                 End If
 
                                                 '年少扶養家族表示
-                                                Dim KariSyounenKazuko As ArrayList
-                                                KariSyounenKazuko = New ArrayList
+                                                Dim KariSyounenKazoku As ArrayList
+                                                KariSyounenKazoku = New ArrayList
 
                                                 '扶養家族人数
                                                 SyounenCount = 1
@@ -968,7 +968,7 @@ Public Class ClassGensen
                                                             End If
                                                         Else
                                                             '扶養親族氏名
-                                                            KariSyounenKazuko.Add(Kazoku)
+                                                            KariSyounenKazoku.Add(Kazoku)
                                                         End If
                                                         SyounenCount = SyounenCount + 1
                                                     Next
@@ -1053,26 +1053,26 @@ Public Class ClassGensen
                                                 '00/10/26    vvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvvv
                                                 Dim strBiko As String
                                                 HaigusyaBase = ""
-                                                BiikoSyounen = ""
+                                                BikoFuyou = ""
                                                 strBiko = "（摘要）  " & String.Join("", CType(ToHanasu.ToArray(GetType(String)), String())) & vbCrLf
 
                                                 HaigusyaBase = KariBiko & "  "
-                                                BiikoSyounen += RecvText
+                                                BikoFuyou += RecvText
 
-                                                For Each Kazoku In ArraySyounen
+                                                For Each Kazoku In ArrayFuyou
                                                     KariNo = KariNo + 1
                                                     If LenB(HaigusyaBase) > 88 Then
                                                         strBiko = strBiko & HaigusyaBase & vbCrLf
                                                         HaigusyaBase = ""
                                                     End If
                                                     HaigusyaBase = HaigusyaBase & "(" & KariNo & ")" & Kazoku.KazokuName & If(Kazoku.KazokuHiKyoju <> 0, "（非居住者）", "") & "  "
-                                                    BiikoSyounen = BiikoSyounen & If(BiikoSyounen.Length > 0, vbCrLf, "") & "(" & KariNo & ")" & vbCrLf & Kazoku.KazokuMyNumber
+                                                    BikoFuyou = BikoFuyou & If(BikoFuyou.Length > 0, vbCrLf, "") & "(" & KariNo & ")" & vbCrLf & Kazoku.KazokuMyNumber
                                                 Next
 
                                                 Dim KariSyounenMyNumber As String = ""
 
                                                 '年少
-                                                For Each Kazoku In KariSyounenKazuko
+                                                For Each Kazoku In KariSyounenKazoku
                                                     KariNo = KariNo + 1
                                                     If LenB(HaigusyaBase) > 88 Then
                                                         strBiko = strBiko & HaigusyaBase & vbCrLf
@@ -1087,7 +1087,7 @@ Public Class ClassGensen
                                                     strBiko = strBiko & HaigusyaBase
                                                 End If
                                                 XlsReport.Cell("**摘要").Value = strBiko
-                                                XlsReport.Cell("**扶養備考").Value = BiikoSyounen
+                                                XlsReport.Cell("**扶養備考").Value = BikoFuyou
                                                 If CheckSichouson(pp, Yousiki) = True Then
                                                     XlsReport.Cell("**年少備考").Value = KariSyounenMyNumber
                                                 End If
