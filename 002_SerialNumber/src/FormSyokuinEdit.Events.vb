@@ -157,11 +157,11 @@ Partial Public Class FormSyokuinEdit
             ' Column 1 opens the IME in Hiragana and column 2 in Katakana. Columns 3 and 9 take
             ' dates and digits, so the IME is turned off.
             Select Case e.ColumnIndex
-                Case 1
+                Case enumGridKazoku.Name
                     grid.ImeMode = Windows.Forms.ImeMode.Hiragana
-                Case 2
+                Case enumGridKazoku.Furigana
                     grid.ImeMode = Windows.Forms.ImeMode.Katakana
-                Case 3, 9
+                Case enumGridKazoku.BirthDay, enumGridKazoku.MyNumber
                     grid.ImeMode = Windows.Forms.ImeMode.Disable
             End Select
             ' Starting edit without selecting all the text means typing adds to the existing value
@@ -184,10 +184,10 @@ Partial Public Class FormSyokuinEdit
             Return
         End If
         If grid.CurrentCell IsNot Nothing Then
-            If grid.Rows(e.RowIndex).Cells(1).Value = "" Then
+            If grid.Rows(e.RowIndex).Cells(enumGridKazoku.Name).Value = "" Then
                 Return
             End If
-            If grid.Rows(e.RowIndex).Cells(2).Value = "" Then
+            If grid.Rows(e.RowIndex).Cells(enumGridKazoku.Furigana).Value = "" Then
                 Return
             End If
         End If
@@ -313,14 +313,14 @@ Partial Public Class FormSyokuinEdit
     ' グリッドセル 表示時イベント
     Private Sub gridKazoku_CellFormatting(sender As System.Object, e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles gridKazoku.CellFormatting
         Dim grid As DataGridView = DirectCast(sender, DataGridView)
-        If e.ColumnIndex = 3 Then
+        If e.ColumnIndex = enumGridKazoku.BirthDay Then
             If e.Value IsNot Nothing Then
                 Dim dayvalue As Integer = InputDateToInteger(CType(e.Value, String))
                 If dayvalue > 0 Then
                     e.Value = ConvertWarekiDate(dayvalue)
                 End If
             End If
-        ElseIf e.ColumnIndex = 9 Then
+        ElseIf e.ColumnIndex = enumGridKazoku.MyNumber Then
             ' CellFormatting changes only the shown text. The cell value keeps the real digits, so
             ' saving is unaffected. The mask has the same length, so "1234" shows as "****".
             If e.Value IsNot Nothing AndAlso LogUser.UserAuth < 2 Then
@@ -365,18 +365,18 @@ Partial Public Class FormSyokuinEdit
                 RemoveHandler txtbx.KeyPress, AddressOf dataGridViewTextBoxNumeric_KeyPress
                 RemoveHandler txtbx.KeyPress, AddressOf dataGridViewTextBoxDate_KeyPress
                 Select Case grid.CurrentCell.ColumnIndex
-                    Case 1
+                    Case enumGridKazoku.Name
                         AddHandler txtbx.KeyPress, AddressOf dataGridViewTextBoxHirakana_KeyPress
                         ' A new conversion object is made each time column 1 is edited. It is tied
                         ' to this editing control and to the column 2 cell of the same row. The
                         ' previous one is only disabled, in CellLeave.
-                        KazokuYomiConv = New ImeYomiConversion(txtbx, grid.Item(2, grid.CurrentCell.RowIndex))
+                        KazokuYomiConv = New ImeYomiConversion(txtbx, grid.Item(enumGridKazoku.Furigana, grid.CurrentCell.RowIndex))
                         KazokuYomiConv.Enabled = True
-                    Case 2
+                    Case enumGridKazoku.Furigana
                         AddHandler txtbx.KeyPress, AddressOf dataGridViewTextBoxHirakana_KeyPress
-                    Case 9
+                    Case enumGridKazoku.MyNumber
                         AddHandler txtbx.KeyPress, AddressOf dataGridViewTextBoxNumeric_KeyPress
-                    Case 3
+                    Case enumGridKazoku.BirthDay
                         AddHandler txtbx.KeyPress, AddressOf dataGridViewTextBoxDate_KeyPress
                 End Select
             End If
@@ -689,12 +689,12 @@ Partial Public Class FormSyokuinEdit
         If grid.CurrentCell IsNot Nothing Then
             ' The new-entry row cannot be removed. Rows.Remove throws for it.
             If Not grid.CurrentRow.IsNewRow Then
-                If grid.CurrentRow.Cells(1).Value Is Nothing Then
+                If grid.CurrentRow.Cells(enumGridKazoku.Name).Value Is Nothing Then
                     grid.Rows.Remove(grid.CurrentRow)
                 Else
                     ' No is the default button, so pressing Enter does not delete the family
                     ' member.
-                    If MessageBox.Show(Me, grid.CurrentRow.Cells(1).Value & " さんを削除してもよろしいですか？", _
+                    If MessageBox.Show(Me, grid.CurrentRow.Cells(enumGridKazoku.Name).Value & " さんを削除してもよろしいですか？", _
                                        Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
                         grid.Rows.Remove(grid.CurrentRow)
                     End If

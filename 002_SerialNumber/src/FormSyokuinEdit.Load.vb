@@ -97,13 +97,13 @@ Partial Public Class FormSyokuinEdit
             TextBoxHaigusyaMyNumber.Enabled = False
             ' Column 9 is the dependant's number that ViewKazoku fills, so this index must follow
             ' the column order set in SetGridKazokuColumns.
-            gridKazoku.Columns(9).ReadOnly = True
+            gridKazoku.Columns(enumGridKazoku.MyNumber).ReadOnly = True
             ButtonPrint.Enabled = False
         Else
             TextBoxSyokuinMyNumber.PasswordChar = Nothing
             TextBoxSyokuinMyNumber.Enabled = True
             TextBoxHaigusyaMyNumber.PasswordChar = Nothing
-            gridKazoku.Columns(9).ReadOnly = False
+            gridKazoku.Columns(enumGridKazoku.MyNumber).ReadOnly = False
             ButtonPrint.Enabled = True
         End If
 
@@ -460,21 +460,21 @@ Partial Public Class FormSyokuinEdit
                     ' unchecked and became False when the cell was entered). Anything but a numeric 1 is False.
                     If IsNumeric(DataReader("KAZOKU_TAISYOUGAI")) = True AndAlso _
                         CInt(DataReader("KAZOKU_TAISYOUGAI")) = 1 Then
-                        row.Cells(0).Value = True
+                        row.Cells(enumGridKazoku.TaisyouGai).Value = True
                     Else
-                        row.Cells(0).Value = False
+                        row.Cells(enumGridKazoku.TaisyouGai).Value = False
                     End If
 
-                    row.Cells(1).Value = DataReader("KAZOKU_NAME").ToString
-                    row.Cells(2).Value = DataReader("KAZOKU_FURIGANA").ToString
+                    row.Cells(enumGridKazoku.Name).Value = DataReader("KAZOKU_NAME").ToString
+                    row.Cells(enumGridKazoku.Furigana).Value = DataReader("KAZOKU_FURIGANA").ToString
 
                     If IsDate(DataReader("KAZOKU_BIRTH_DAY")) = True Then
-                        row.Cells(3).Value = ConvertWarekiDate(DataReader("KAZOKU_BIRTH_DAY"), True, False)
+                        row.Cells(enumGridKazoku.BirthDay).Value = ConvertWarekiDate(DataReader("KAZOKU_BIRTH_DAY"), True, False)
                     Else
-                        row.Cells(3).Value = Nothing
+                        row.Cells(enumGridKazoku.BirthDay).Value = Nothing
                     End If
 
-                    row.Cells(4).Value = DataReader("KAZOKU_TUDUKI").ToString
+                    row.Cells(enumGridKazoku.TudukiGara).Value = DataReader("KAZOKU_TUDUKI").ToString
 
                     ' Only codes from 0 to Count - 1 are looked up, so with four entries 0 to 3
                     ' pass. Null or out-of-range values leave the cell empty instead of holding a
@@ -482,42 +482,42 @@ Partial Public Class FormSyokuinEdit
                     If IsNumeric(DataReader("KAZOKU_FUYOU")) = True AndAlso _
                         CInt(DataReader("KAZOKU_FUYOU")) >= 0 AndAlso _
                         CInt(DataReader("KAZOKU_FUYOU")) < FuyouKubunList.Count Then
-                        row.Cells(5).Value = SetComboBoxCell(CInt(DataReader("KAZOKU_FUYOU")), gridKazoku.Columns(5))
+                        row.Cells(enumGridKazoku.FuyouKubun).Value = SetComboBoxCell(CInt(DataReader("KAZOKU_FUYOU")), gridKazoku.Columns(enumGridKazoku.FuyouKubun))
                     Else
-                        row.Cells(5).Value = Nothing
+                        row.Cells(enumGridKazoku.FuyouKubun).Value = Nothing
                     End If
 
 
                     If IsNumeric(DataReader("KAZOKU_SYOUGAI")) = True AndAlso _
                         CInt(DataReader("KAZOKU_SYOUGAI")) >= 0 AndAlso _
                         CInt(DataReader("KAZOKU_SYOUGAI")) < SyougaiList.Count Then
-                        row.Cells(6).Value = SetComboBoxCell(CInt(DataReader("KAZOKU_SYOUGAI")), gridKazoku.Columns(6))
+                        row.Cells(enumGridKazoku.Syougai).Value = SetComboBoxCell(CInt(DataReader("KAZOKU_SYOUGAI")), gridKazoku.Columns(enumGridKazoku.Syougai))
                     Else
-                        row.Cells(6).Value = Nothing
+                        row.Cells(enumGridKazoku.Syougai).Value = Nothing
                     End If
 
                     If IsNumeric(DataReader("KAZOKU_DOUKYO")) = True AndAlso _
                         CInt(DataReader("KAZOKU_DOUKYO")) >= 0 AndAlso _
                         CInt(DataReader("KAZOKU_DOUKYO")) < DoukyoList.Count Then
-                        row.Cells(7).Value = SetComboBoxCell(CInt(DataReader("KAZOKU_DOUKYO")), gridKazoku.Columns(7))
+                        row.Cells(enumGridKazoku.Doukyo).Value = SetComboBoxCell(CInt(DataReader("KAZOKU_DOUKYO")), gridKazoku.Columns(enumGridKazoku.Doukyo))
                     Else
-                        row.Cells(7).Value = Nothing
+                        row.Cells(enumGridKazoku.Doukyo).Value = Nothing
                     End If
 
                     If IsNumeric(DataReader("KAZOKU_HI_KYOJU")) = True AndAlso _
                         CInt(DataReader("KAZOKU_HI_KYOJU")) = 1 Then
-                        row.Cells(8).Value = True
+                        row.Cells(enumGridKazoku.HiKyojusya).Value = True
                     Else
-                        row.Cells(8).Value = False
+                        row.Cells(enumGridKazoku.HiKyojusya).Value = False
                     End If
 
                     ' An empty stored number becomes an empty string rather than Nothing, so the
                     ' cell is never null.
                     If DataReader("KAZOKU_MY_NUMBER").ToString <> "" Then
                         Dim strMyNumber As String = ClassEncrypt.DecryptString(DataReader("KAZOKU_MY_NUMBER").ToString)
-                        row.Cells(9).Value = strMyNumber
+                        row.Cells(enumGridKazoku.MyNumber).Value = strMyNumber
                     Else
-                        row.Cells(9).Value = ""
+                        row.Cells(enumGridKazoku.MyNumber).Value = ""
                     End If
 
                     gridKazoku.Rows.Add(row)

@@ -51,7 +51,7 @@ Partial Public Class FormSyokuinEdit
     Private Sub SetGridKazokuColumns()
         Dim cle As New DataGridViewComboBoxColumn()
         '扶養区分
-        Dim colFuyou As DataGridViewComboBoxColumn = CType(Me.gridKazoku.Columns(5), DataGridViewComboBoxColumn)
+        Dim colFuyou As DataGridViewComboBoxColumn = CType(Me.gridKazoku.Columns(enumGridKazoku.FuyouKubun), DataGridViewComboBoxColumn)
         If TypeOf colFuyou Is DataGridViewComboBoxColumn Then
             Dim combo As DataGridViewComboBoxColumn = colFuyou
             combo.ValueType = GetType(ComboCellItem)
@@ -73,7 +73,7 @@ Partial Public Class FormSyokuinEdit
             Next
         End If
         '障害
-        Dim col As DataGridViewColumn = Me.gridKazoku.Columns(6)
+        Dim col As DataGridViewColumn = Me.gridKazoku.Columns(enumGridKazoku.Syougai)
         ' If this column is not a combo column, it is left as it is without an error.
         If TypeOf col Is DataGridViewComboBoxColumn Then
             Dim combo As DataGridViewComboBoxColumn = CType(col, DataGridViewComboBoxColumn)
@@ -89,7 +89,7 @@ Partial Public Class FormSyokuinEdit
             Next
         End If
         '同居
-        col = Me.gridKazoku.Columns(7)
+        col = Me.gridKazoku.Columns(enumGridKazoku.Doukyo)
         ' The living-arrangement column gets the same setup, so all three dropdowns store their
         ' values the same way.
         If TypeOf col Is DataGridViewComboBoxColumn Then

@@ -307,61 +307,61 @@ Partial Public Class FormSyokuinEdit
                 If row.IsNewRow Then
                     Continue For
                 End If
-                If row.Cells(0).Value Is Nothing Then   'Noneの時、bit列は Nothing
+                If row.Cells(enumGridKazoku.TaisyouGai).Value Is Nothing Then   'Noneの時、bit列は Nothing
                     command.Parameters("@KAZOKU_TAISYOUGAI").Value = 0
                 Else
-                    command.Parameters("@KAZOKU_TAISYOUGAI").Value = row.Cells(0).Value
+                    command.Parameters("@KAZOKU_TAISYOUGAI").Value = row.Cells(enumGridKazoku.TaisyouGai).Value
                 End If
                 command.Parameters("@KAZOKU_NO").Value = no
                 ' The name and furigana cells must hold a value. Calling ToString on an empty cell
                 ' throws, and the whole family save is rolled back.
-                command.Parameters("@KAZOKU_NAME").Value = row.Cells(1).Value.ToString()
+                command.Parameters("@KAZOKU_NAME").Value = row.Cells(enumGridKazoku.Name).Value.ToString()
                 ' Stores the reading as full-width katakana whatever the user typed, e.g. hiragana
                 ' or half-width kana.
-                command.Parameters("@KAZOKU_FURIGANA").Value = StrConv(row.Cells(2).Value.ToString(), VbStrConv.Wide Or VbStrConv.Katakana)
-                Dim id As Integer = InputDateToInteger(If(row.Cells(3).Value Is Nothing, "", row.Cells(3).Value))
+                command.Parameters("@KAZOKU_FURIGANA").Value = StrConv(row.Cells(enumGridKazoku.Furigana).Value.ToString(), VbStrConv.Wide Or VbStrConv.Katakana)
+                Dim id As Integer = InputDateToInteger(If(row.Cells(enumGridKazoku.BirthDay).Value Is Nothing, "", row.Cells(enumGridKazoku.BirthDay).Value))
                 If id > 0 Then
                     command.Parameters("@KAZOKU_BIRTH_DAY").Value = New Date(id \ 10000, id \ 100 Mod 100, id Mod 100)
                 Else
                     command.Parameters("@KAZOKU_BIRTH_DAY").Value = DBNull.Value
                 End If
-                If row.Cells(4).Value Is Nothing Then
+                If row.Cells(enumGridKazoku.TudukiGara).Value Is Nothing Then
                     command.Parameters("@KAZOKU_TUDUKI").Value = DBNull.Value
                 Else
-                    command.Parameters("@KAZOKU_TUDUKI").Value = row.Cells(4).Value
+                    command.Parameters("@KAZOKU_TUDUKI").Value = row.Cells(enumGridKazoku.TudukiGara).Value
                 End If
-                If row.Cells(5).Value IsNot Nothing Then
-                    With CType(row.Cells(5).Value, ModuleComboListBox.ComboCellItem)
+                If row.Cells(enumGridKazoku.FuyouKubun).Value IsNot Nothing Then
+                    With CType(row.Cells(enumGridKazoku.FuyouKubun).Value, ModuleComboListBox.ComboCellItem)
                         command.Parameters("@KAZOKU_FUYOU").Value = .Data
                     End With
                 Else
                     command.Parameters("@KAZOKU_FUYOU").Value = DBNull.Value
                 End If
-                If row.Cells(6).Value IsNot Nothing Then
-                    With CType(row.Cells(6).Value, ModuleComboListBox.ComboCellItem)
+                If row.Cells(enumGridKazoku.Syougai).Value IsNot Nothing Then
+                    With CType(row.Cells(enumGridKazoku.Syougai).Value, ModuleComboListBox.ComboCellItem)
                         command.Parameters("@KAZOKU_SYOUGAI").Value = .Data
                     End With
                 Else
                     command.Parameters("@KAZOKU_SYOUGAI").Value = DBNull.Value
                 End If
-                If row.Cells(7).Value IsNot Nothing Then
-                    With CType(row.Cells(7).Value, ModuleComboListBox.ComboCellItem)
+                If row.Cells(enumGridKazoku.Doukyo).Value IsNot Nothing Then
+                    With CType(row.Cells(enumGridKazoku.Doukyo).Value, ModuleComboListBox.ComboCellItem)
                         command.Parameters("@KAZOKU_DOUKYO").Value = .Data
                     End With
                 Else
                     command.Parameters("@KAZOKU_DOUKYO").Value = DBNull.Value
                 End If
-                If row.Cells(8).Value Is Nothing Then   'Noneの時、bit列は Nothing
+                If row.Cells(enumGridKazoku.HiKyojusya).Value Is Nothing Then   'Noneの時、bit列は Nothing
                     command.Parameters("@KAZOKU_HI_KYOJU").Value = 0
                 Else
-                    command.Parameters("@KAZOKU_HI_KYOJU").Value = row.Cells(8).Value
+                    command.Parameters("@KAZOKU_HI_KYOJU").Value = row.Cells(enumGridKazoku.HiKyojusya).Value
                 End If
-                If row.Cells(9).Value Is Nothing Then
+                If row.Cells(enumGridKazoku.MyNumber).Value Is Nothing Then
                     command.Parameters("@KAZOKU_MY_NUMBER").Value = DBNull.Value
                 Else
                     ' Family personal numbers are stored only in encrypted form. An empty cell is
                     ' stored as NULL.
-                    command.Parameters("@KAZOKU_MY_NUMBER").Value = ClassEncrypt.EncryptString(CStr(row.Cells(9).Value))
+                    command.Parameters("@KAZOKU_MY_NUMBER").Value = ClassEncrypt.EncryptString(CStr(row.Cells(enumGridKazoku.MyNumber).Value))
                 End If
 
                 command.ExecuteNonQuery()

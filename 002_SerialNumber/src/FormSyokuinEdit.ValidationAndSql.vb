@@ -112,15 +112,15 @@ Partial Public Class FormSyokuinEdit
         ' the name, furigana and individual number that the messages refer to.
         For Each row As DataGridViewRow In gridKazoku.Rows
             If Not row Is Nothing AndAlso Not row.IsNewRow Then
-                If row.Cells(1).Value Is Nothing OrElse row.Cells(1).Value.ToString.Trim = "" Then
-                    row.Cells(1).Selected = True
+                If row.Cells(enumGridKazoku.Name).Value Is Nothing OrElse row.Cells(enumGridKazoku.Name).Value.ToString.Trim = "" Then
+                    row.Cells(enumGridKazoku.Name).Selected = True
                     gridKazoku.Focus()
                     MessageBox.Show(Me, "家族の氏名を入力してください。", Me.Text, _
                                 MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return False
                 End If
-                If row.Cells(2).Value Is Nothing OrElse row.Cells(2).Value.ToString.Trim = "" Then
-                    row.Cells(2).Selected = True
+                If row.Cells(enumGridKazoku.Furigana).Value Is Nothing OrElse row.Cells(enumGridKazoku.Furigana).Value.ToString.Trim = "" Then
+                    row.Cells(enumGridKazoku.Furigana).Selected = True
                     gridKazoku.Focus()
                     MessageBox.Show(Me, "家族のフリガナを入力してください。", Me.Text, _
                                 MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -130,10 +130,10 @@ Partial Public Class FormSyokuinEdit
                 Dim mynumber As String = ""
                 ' A Nothing cell counts as an empty number, which is allowed, just as for the
                 ' employee and the spouse.
-                If Not row.Cells(9).Value Is Nothing Then mynumber = row.Cells(9).Value.ToString
+                If Not row.Cells(enumGridKazoku.MyNumber).Value Is Nothing Then mynumber = row.Cells(enumGridKazoku.MyNumber).Value.ToString
                 If mynumber <> "" Then
                     If mynumber.Length <> 12 Then
-                        row.Cells(9).Selected = True
+                        row.Cells(enumGridKazoku.MyNumber).Selected = True
                         gridKazoku.Focus()
                         MessageBox.Show(Me, "家族の個人番号に誤りがあります。" & vbNewLine _
                                         & "１２桁で入力してください。", Me.Text, _
@@ -141,7 +141,7 @@ Partial Public Class FormSyokuinEdit
                         Return False
                     End If
                     If ModuleMyNumber.CheckMyNumber(mynumber) = False Then
-                        row.Cells(9).Selected = True
+                        row.Cells(enumGridKazoku.MyNumber).Selected = True
                         gridKazoku.Focus()
                         MessageBox.Show(Me, "家族の個人番号に誤りがあります。" & vbNewLine _
                                         & "入力を確認してください。", Me.Text, _
