@@ -675,7 +675,7 @@ Partial Public Class FormSyokuinEdit
             ' When the selected item's Data is 1, ComboBoxIdent is cleared and locked. Any other
             ' item unlocks it without changing its selection.
             Dim item As ComboItem = DirectCast(cmb.Items(cmb.SelectedIndex), ComboItem)
-            If item.Data = 1 Then
+            If item.Data = enumNumberKakunin.MyNumberCard Then
                 ComboBoxIdent.SelectedIndex = -1
                 ComboBoxIdent.Enabled = False
             Else

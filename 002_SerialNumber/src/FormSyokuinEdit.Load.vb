@@ -257,9 +257,9 @@ Partial Public Class FormSyokuinEdit
                 MimotoEnable(False)
                 If IsNumeric(DataReader("MIMOTO_KAKUNIN_NO_1")) = True Then
                     ComboBoxIdent.SelectedIndex = SetComboIndex(ComboBoxIdent, CInt(DataReader("MIMOTO_KAKUNIN_NO_1")))
-                    If CInt(DataReader("MIMOTO_KAKUNIN_NO_1")) = 6 Then
+                    If CInt(DataReader("MIMOTO_KAKUNIN_NO_1")) = enumMimotoKakunin.Sonota Then
                         TextBoxMimotoSonota.Text = DataReader("MIMOTO_KAKUNIN_1").ToString
-                    ElseIf CInt(DataReader("MIMOTO_KAKUNIN_NO_1")) = 7 Then
+                    ElseIf CInt(DataReader("MIMOTO_KAKUNIN_NO_1")) = enumMimotoKakunin.NoMibunSyoumei Then
                         PanelNoMimotoKakunin.Enabled = True
                         MimotoEnable(True)
 

@@ -90,7 +90,7 @@ Partial Public Class FormSyokuinEdit
                 ' The free-text reason is kept only for identity type 6, the only type for which
                 ' ComboBoxIdent_SelectedIndexChanged enables that text box. Any other type stores
                 ' NULL.
-                If item.Data = 6 Then
+                If item.Data = enumMimotoKakunin.Sonota Then
                     command.Parameters("@MIMOTO_KAKUNIN_1").Value = Me.TextBoxMimotoSonota.Text
                 Else
                     command.Parameters("@MIMOTO_KAKUNIN_1").Value = DBNull.Value
@@ -542,14 +542,14 @@ Partial Public Class FormSyokuinEdit
         ' When nothing is selected, the enabled states are left as they are.
         If combobox.SelectedIndex >= 0 Then
             Dim item As ModuleComboListBox.ComboItem = DirectCast(combobox.Items(combobox.SelectedIndex), ModuleComboListBox.ComboItem)
-            If item.Data = 6 Then
+            If item.Data = enumMimotoKakunin.Sonota Then
                 Me.TextBoxMimotoSonota.Enabled = True
             Else
                 Me.TextBoxMimotoSonota.Enabled = False
             End If
             ' Type 7 enables the panel and the controls set by MimotoEnable. Any other type
             ' disables them.
-            If item.Data = 7 Then
+            If item.Data = enumMimotoKakunin.NoMibunSyoumei Then
                 Me.PanelNoMimotoKakunin.Enabled = True
                 Me.MimotoEnable(True)
             Else

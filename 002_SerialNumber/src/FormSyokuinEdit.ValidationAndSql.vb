@@ -61,7 +61,7 @@ Partial Public Class FormSyokuinEdit
         Dim CmbMimoto As ModuleComboListBox.ComboItem = GetComboKakunin(ComboBoxIdent)
         ' CmbMimoto may be Nothing, and then no check is made. Only the item whose Data is 6
         ' requires the free-text field.
-        If Not CmbMimoto Is Nothing AndAlso CmbMimoto.Data = 6 Then
+        If Not CmbMimoto Is Nothing AndAlso CmbMimoto.Data = enumMimotoKakunin.Sonota Then
             If TextBoxMimotoSonota.Text.Trim = "" Then
                 TextBoxMimotoSonota.Focus()
                 MessageBox.Show(Me, "身元確認手段のその他を入力してください。", Me.Text, _

@@ -480,13 +480,13 @@ Public Class FormSyokuinEditPrint
                         Dim isKariNumberCard As Boolean = False
                         If IsNumeric(dr("NUMBER_KAKUNIN_NO")) Then
                             Select Case CInt(dr("NUMBER_KAKUNIN_NO"))
-                                Case 2
+                                Case enumNumberKakunin.MyNumberTutiCard
                                     XlsReports.Cell("**個人番号通知").Value = "■"
                                     isKariNumberCard = True
-                                Case 3
+                                Case enumNumberKakunin.JuminHyou
                                     XlsReports.Cell("**住民票").Value = "■"
                                     isKariNumberCard = True
-                                Case 1
+                                Case enumNumberKakunin.MyNumberCard
                                     XlsReports.Cell("**通知カード").Value = "■"
                             End Select
                         End If
@@ -502,17 +502,17 @@ Public Class FormSyokuinEditPrint
                         ' code 6 also prints the free-text comment.
                         If isKariNumberCard AndAlso IsNumeric(dr("MIMOTO_KAKUNIN_NO_1")) Then
                             Select Case CInt(dr("MIMOTO_KAKUNIN_NO_1"))
-                                Case 1
+                                Case enumMimotoKakunin.UntenMenkyo
                                     XlsReports.Cell("**運転免許証").Value = "■"
-                                Case 2
+                                Case enumMimotoKakunin.PassPort
                                     XlsReports.Cell("**パスポート").Value = "■"
-                                Case 3
+                                Case enumMimotoKakunin.SyougaisyaNote
                                     XlsReports.Cell("**障害者手帳").Value = "■"
-                                Case 4
+                                Case enumMimotoKakunin.ZairyuCard
                                     XlsReports.Cell("**在留カード").Value = "■"
-                                Case 5
+                                Case enumMimotoKakunin.GakuseiCard
                                     XlsReports.Cell("**学生証").Value = "■"
-                                Case 6
+                                Case enumMimotoKakunin.Sonota
                                     XlsReports.Cell("**その他確認").Value = "■"
                                     XlsReports.Cell("**その他確認コメント").Value = dr("MIMOTO_KAKUNIN_1").ToString
                             End Select
