@@ -313,15 +313,15 @@ Partial Public Class FormSyokuinEdit
                 ' to no spouse.
                 Select Case If(IsNumeric(DataReader("HAIGUSYA_KOUJO")), _
                                CInt(DataReader("HAIGUSYA_KOUJO")), 0)
-                    Case 0
+                    Case enumHaigusyaKoujo.None
                         RadioButtonNoHaigusya.Checked = True
-                    Case 1
+                    Case enumHaigusyaKoujo.NoHaigusyaKoujo
                         RadioButtonNoneHaigusyaKoujo.Checked = True
-                    Case 2
+                    Case enumHaigusyaKoujo.HaigusyaKoujo
                         RadioButtonHaigusyaKoujo.Checked = True
-                    Case 3
+                    Case enumHaigusyaKoujo.TokubetsuKoujo
                         RadioButtonHaigusyaTokubetsu.Checked = True
-                    Case 4
+                    Case enumHaigusyaKoujo.DouituSeikei
                         RadioButtonHaigusyaDouitu.Checked = True
                     Case Else
                         RadioButtonNoHaigusya.Checked = True

@@ -177,15 +177,15 @@ Partial Public Class FormSyokuinEdit
     Private Function GetHaigusyaKoujo() As Integer
         ' Returns 0 when no radio button is checked. Otherwise it returns 1 to 4 in the order
         ' none, deduction, special deduction, same household.
-        Dim ret As Integer = 0
+        Dim ret As Integer = enumHaigusyaKoujo.None
         If RadioButtonNoneHaigusyaKoujo.Checked = True Then
-            ret = 1
+            ret = enumHaigusyaKoujo.NoHaigusyaKoujo
         ElseIf RadioButtonHaigusyaKoujo.Checked Then
-            ret = 2
+            ret = enumHaigusyaKoujo.HaigusyaKoujo
         ElseIf RadioButtonHaigusyaTokubetsu.Checked Then
-            ret = 3
+            ret = enumHaigusyaKoujo.TokubetsuKoujo
         ElseIf RadioButtonHaigusyaDouitu.Checked Then
-            ret = 4
+            ret = enumHaigusyaKoujo.DouituSeikei
         End If
         Return ret
     End Function

@@ -171,7 +171,7 @@ Public Class FormSyokuinEditPrint
                         ' In this ledger the spouse block is filled only for codes 2 and 3. Any
                         ' other code leaves every spouse cell blank.
                         Select Case haigusya_koujo
-                            Case 2, 3
+                            Case enumHaigusyaKoujo.HaigusyaKoujo, enumHaigusyaKoujo.TokubetsuKoujo
                                 '通常の配偶者控除  and 配偶者特別控除
                                 '*******************
                                 '配偶者情報
@@ -180,10 +180,10 @@ Public Class FormSyokuinEditPrint
                                 If IsDate(dr("HAIGUSYA_BIRTH_DAY")) Then
                                     XlsReports.Cell("**配偶者生年月日").Value = ConvertWarekiDate(CDate(dr("HAIGUSYA_BIRTH_DAY")), True, False)
                                 End If
-                                If haigusya_koujo = 2 Then
+                                If haigusya_koujo = enumHaigusyaKoujo.HaigusyaKoujo Then
                                     XlsReports.Cell("**配偶者控除").Value = "○"
                                 End If
-                                If haigusya_koujo = 3 Then
+                                If haigusya_koujo = enumHaigusyaKoujo.TokubetsuKoujo Then
                                     XlsReports.Cell("**配偶者特別控除").Value = "○"
                                 End If
                                 ' Stays 0 unless the senior flag is exactly 1.
