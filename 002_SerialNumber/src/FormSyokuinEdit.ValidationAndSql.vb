@@ -162,8 +162,8 @@ Partial Public Class FormSyokuinEdit
                 Return False
             End If
 
-            If CType(ComboBoxHaigusyaSyougai.SelectedItem, ModuleComboListBox.ComboItem).Data <> 1 AndAlso _
-                CType(ComboBoxHaigusyaSyougai.SelectedItem, ModuleComboListBox.ComboItem).Data <> 2 Then
+            If CType(ComboBoxHaigusyaSyougai.SelectedItem, ModuleComboListBox.ComboItem).Data <> enumSyougai.Ippan AndAlso _
+                CType(ComboBoxHaigusyaSyougai.SelectedItem, ModuleComboListBox.ComboItem).Data <> enumSyougai.Tokubetu Then
                 ComboBoxHaigusyaSyougai.Focus()
                 MessageBox.Show(Me, "同一生計配偶者は障害者の設定してください。", Me.Text, _
                                 MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -189,16 +189,16 @@ Public Class FormSyokuinEditPrint
                                 ' Stays 0 unless the senior flag is exactly 1.
                                 ' GetHaigusyaPrintName uses it together with the deduction code.
                                 Dim roujin As Integer = 0
-                                If IsNumeric(dr("HAIGUSYA_ROUJIN")) AndAlso CInt(dr("HAIGUSYA_ROUJIN")) = 1 Then
+                                If IsNumeric(dr("HAIGUSYA_ROUJIN")) AndAlso CInt(dr("HAIGUSYA_ROUJIN")) = enumHaigusyaRoujinKubun.Roujin Then
                                     roujin = CInt(dr("HAIGUSYA_ROUJIN"))
                                     XlsReports.Cell("**配偶者老人").Value = "○"
                                 End If
                                 ' Disability code 1 marks 障害 and code 2 marks 特別障害, so at most one
                                 ' of the two boxes is marked.
-                                If IsNumeric(dr("HAIGUSYA_SYOUGAI")) AndAlso CInt(dr("HAIGUSYA_SYOUGAI")) = 1 Then
+                                If IsNumeric(dr("HAIGUSYA_SYOUGAI")) AndAlso CInt(dr("HAIGUSYA_SYOUGAI")) = enumSyougai.Ippan Then
                                     XlsReports.Cell("**配偶者障害").Value = "○"
                                 End If
-                                If IsNumeric(dr("HAIGUSYA_SYOUGAI")) AndAlso CInt(dr("HAIGUSYA_SYOUGAI")) = 2 Then
+                                If IsNumeric(dr("HAIGUSYA_SYOUGAI")) AndAlso CInt(dr("HAIGUSYA_SYOUGAI")) = enumSyougai.Tokubetu Then
                                     XlsReports.Cell("**配偶者特別障害").Value = "○"
                                 End If
                                 If IsNumeric(dr("HAIGUSYA_HI_KYOJU")) AndAlso CInt(dr("HAIGUSYA_HI_KYOJU")) = 1 Then
@@ -236,7 +236,7 @@ Public Class FormSyokuinEditPrint
                                 '
                                 '扶養
                                 '年少未満
-                                If IsNumeric(drKazoku("KAZOKU_FUYOU")) AndAlso CInt(drKazoku("KAZOKU_FUYOU")) = 3 Then
+                                If IsNumeric(drKazoku("KAZOKU_FUYOU")) AndAlso CInt(drKazoku("KAZOKU_FUYOU")) = enumFuyouKubun.Nensyou Then
                                     ' The third argument is a row offset below the template's
                                     ' marker cell. The template needs one prepared row per
                                     ' dependant in each block.
@@ -246,9 +246,9 @@ Public Class FormSyokuinEditPrint
                                         XlsReports.Cell("**年少生年月日", 0, nenshao_index).Value = ConvertWarekiDate(CDate(drKazoku("KAZOKU_BIRTH_DAY")), True, False)
                                     End If
                                     Select Case If(IsNumeric(drKazoku("KAZOKU_SYOUGAI")), CInt(drKazoku("KAZOKU_SYOUGAI")), 0)
-                                        Case 1
+                                        Case enumSyougai.Ippan
                                             XlsReports.Cell("**年少障害", 0, nenshao_index).Value = "○"
-                                        Case 2
+                                        Case enumSyougai.Tokubetu
                                             XlsReports.Cell("**年少特別障害", 0, nenshao_index).Value = "○"
                                     End Select
                                     If IsNumeric(drKazoku("KAZOKU_HI_KYOJU")) AndAlso CInt(drKazoku("KAZOKU_HI_KYOJU")) = 1 Then
@@ -272,22 +272,22 @@ Public Class FormSyokuinEditPrint
                                     If IsDate(drKazoku("KAZOKU_BIRTH_DAY")) Then
                                         XlsReports.Cell("**扶養生年月日", 0, fuyou_index).Value = ConvertWarekiDate(CDate(drKazoku("KAZOKU_BIRTH_DAY")), True, False)
                                     End If
-                                    If IsNumeric(drKazoku("KAZOKU_DOUKYO")) AndAlso CInt(drKazoku("KAZOKU_DOUKYO")) = 1 Then
+                                    If IsNumeric(drKazoku("KAZOKU_DOUKYO")) AndAlso CInt(drKazoku("KAZOKU_DOUKYO")) = enumDoukyo.Ari Then
                                         XlsReports.Cell("**扶養同居", 0, fuyou_index).Value = "○"
                                     End If
                                     ' FUYOU 2 marks 特定 and 1 marks 老人. Any other value leaves both
                                     ' boxes empty.
                                     Select Case If(IsNumeric(drKazoku("KAZOKU_FUYOU")), CInt(drKazoku("KAZOKU_FUYOU")), 0)
-                                        Case 2
+                                        Case enumFuyouKubun.Tokutei
                                             XlsReports.Cell("**扶養特定", 0, fuyou_index).Value = "○"
-                                        Case 1
+                                        Case enumFuyouKubun.Roujin
                                             XlsReports.Cell("**扶養老人", 0, fuyou_index).Value = "○"
                                     End Select
 
                                     Select Case If(IsNumeric(drKazoku("KAZOKU_SYOUGAI")), CInt(drKazoku("KAZOKU_SYOUGAI")), 0)
-                                        Case 1
+                                        Case enumSyougai.Ippan
                                             XlsReports.Cell("**扶養障害", 0, fuyou_index).Value = "○"
-                                        Case 2
+                                        Case enumSyougai.Tokubetu
                                             XlsReports.Cell("**扶養特別障害", 0, fuyou_index).Value = "○"
                                     End Select
                                     If IsNumeric(drKazoku("KAZOKU_HI_KYOJU")) AndAlso CInt(drKazoku("KAZOKU_HI_KYOJU")) = 1 Then
