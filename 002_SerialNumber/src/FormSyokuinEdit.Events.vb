@@ -323,7 +323,7 @@ Partial Public Class FormSyokuinEdit
         ElseIf e.ColumnIndex = enumGridKazoku.MyNumber Then
             ' CellFormatting changes only the shown text. The cell value keeps the real digits, so
             ' saving is unaffected. The mask has the same length, so "1234" shows as "****".
-            If e.Value IsNot Nothing AndAlso LogUser.UserAuth < 2 Then
+            If e.Value IsNot Nothing AndAlso LogUser.UserAuth < enumUserAuth.AdminUser Then
                 e.Value = New String("*"c, e.Value.ToString.Length)
             End If
         End If

@@ -90,7 +90,7 @@ Partial Public Class FormSyokuinEdit
         ' Rights of 1 or lower mask both personal numbers, lock the dependants' number column and
         ' disable printing. This runs after the View methods, so it only changes how the loaded
         ' values are shown and edited.
-        If LogUser.UserAuth <= 1 Then
+        If LogUser.UserAuth <= enumUserAuth.GeneralUser Then
             TextBoxSyokuinMyNumber.PasswordChar = "*"c
             TextBoxSyokuinMyNumber.Enabled = False
             TextBoxHaigusyaMyNumber.PasswordChar = "*"c
