@@ -249,8 +249,8 @@ Partial Public Class FormSyokuinEdit
         ' OLE DB binds parameters by position, not by name, so these Add calls must stay in the
         ' same order as the placeholders in the VALUES list above. Only the two key values are set
         ' here; the other parameters are filled for each grid row.
-        command.Parameters.Add("@SYOKUIN_ID", OleDbType.Integer).Value = CInt(_syokuinID)
-        command.Parameters.Add("@SYOKUIN_BIRTH_DAY", OleDbType.Date).Value = CDate(_birthDay)
+        command.Parameters.Add("@SYOKUIN_ID", OleDbType.Integer).Value = _syokuinID
+        command.Parameters.Add("@SYOKUIN_BIRTH_DAY", OleDbType.Date).Value = _birthDay
         command.Parameters.Add("@KAZOKU_TAISYOUGAI", OleDbType.Integer)
         command.Parameters.Add("@KAZOKU_NO", OleDbType.Integer)
         command.Parameters.Add("@KAZOKU_NAME", OleDbType.VarChar)
@@ -293,8 +293,8 @@ Partial Public Class FormSyokuinEdit
             ' must match the values used in the inserts below.
             text.AppendLine("  AND SYOKUIN_BIRTH_DAY = @SYOKUIN_BIRTH_DAY")
             command = New OleDbCommand(text.ToString(), DB_NUMBER.DBNumber, trans)
-            command.Parameters.Add("@SYOKUIN_ID", OleDbType.Integer).Value = CInt(_syokuinID)
-            command.Parameters.Add("@SYOKUIN_BIRTH_DAY", OleDbType.Date).Value = CDate(_birthDay)
+            command.Parameters.Add("@SYOKUIN_ID", OleDbType.Integer).Value = _syokuinID
+            command.Parameters.Add("@SYOKUIN_BIRTH_DAY", OleDbType.Date).Value = _birthDay
             command.ExecuteNonQuery()
 
             command = InsertSQLSyokuinKazoku(trans)
