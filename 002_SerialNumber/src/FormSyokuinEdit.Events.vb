@@ -655,7 +655,7 @@ Partial Public Class FormSyokuinEdit
         Dim form As New FormSyokuinEditPrint
         form.SyokuinID = _syokuinID
         form.BirthDay = _birthDay
-        Dim ret As DialogResult = form.ShowDialog(Me)
+        form.ShowDialog(Me)
         ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
         form.Dispose()
     End Sub

@@ -226,8 +226,7 @@ Partial Public Class FormSyokuinEdit
                 ' An empty stored value means no number is held, so decryption is skipped and the
                 ' box is emptied (元に戻す reloads over what was typed).
                 If DataReader("MY_NUMBER").ToString <> "" Then
-                    Dim strMyNumber As String = ClassEncrypt.DecryptString(DataReader("MY_NUMBER").ToString)
-                    TextBoxSyokuinMyNumber.Text = strMyNumber
+                    TextBoxSyokuinMyNumber.Text = ClassEncrypt.DecryptString(DataReader("MY_NUMBER").ToString)
                 Else
                     TextBoxSyokuinMyNumber.Text = ""
                 End If
@@ -352,8 +351,7 @@ Partial Public Class FormSyokuinEdit
                 End If
 
                 If DataReader("HAIGUSYA_MY_NUMBER").ToString <> "" Then
-                    Dim strMyNumber As String = ClassEncrypt.DecryptString(DataReader("HAIGUSYA_MY_NUMBER").ToString)
-                    TextBoxHaigusyaMyNumber.Text = strMyNumber
+                    TextBoxHaigusyaMyNumber.Text = ClassEncrypt.DecryptString(DataReader("HAIGUSYA_MY_NUMBER").ToString)
                 Else
                     TextBoxHaigusyaMyNumber.Text = ""
                 End If
@@ -514,8 +512,7 @@ Partial Public Class FormSyokuinEdit
                     ' An empty stored number becomes an empty string rather than Nothing, so the
                     ' cell is never null.
                     If DataReader("KAZOKU_MY_NUMBER").ToString <> "" Then
-                        Dim strMyNumber As String = ClassEncrypt.DecryptString(DataReader("KAZOKU_MY_NUMBER").ToString)
-                        row.Cells(enumGridKazoku.MyNumber).Value = strMyNumber
+                        row.Cells(enumGridKazoku.MyNumber).Value = ClassEncrypt.DecryptString(DataReader("KAZOKU_MY_NUMBER").ToString)
                     Else
                         row.Cells(enumGridKazoku.MyNumber).Value = ""
                     End If

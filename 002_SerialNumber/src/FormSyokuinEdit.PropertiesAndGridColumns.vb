@@ -49,7 +49,6 @@ Partial Public Class FormSyokuinEdit
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub SetGridKazokuColumns()
-        Dim cle As New DataGridViewComboBoxColumn()
         '扶養区分
         Dim colFuyou As DataGridViewComboBoxColumn = CType(Me.gridKazoku.Columns(enumGridKazoku.FuyouKubun), DataGridViewComboBoxColumn)
         If TypeOf colFuyou Is DataGridViewComboBoxColumn Then

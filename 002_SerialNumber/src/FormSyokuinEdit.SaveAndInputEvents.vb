@@ -135,8 +135,7 @@ Partial Public Class FormSyokuinEdit
                 command.Parameters("@NUMBER_MIKAKUNIN").Value = DBNull.Value
             End If
 
-            Dim koujo As Integer = GetHaigusyaKoujo()
-            command.Parameters("@HAIGUSYA_KOUJO").Value = koujo
+            command.Parameters("@HAIGUSYA_KOUJO").Value = GetHaigusyaKoujo()
             If Me.TextBoxHaigusyaName.Text.Trim() <> "" Then
                 command.Parameters("@HAIGUSYA_NAME").Value = Me.TextBoxHaigusyaName.Text
             Else
@@ -479,8 +478,7 @@ Partial Public Class FormSyokuinEdit
         ' The check digit is worked out from the first 11 digits only when exactly 12 digits are
         ' entered. Otherwise LabelDigit keeps its previous value.
         If IsNumeric(textBox.Text) AndAlso textBox.Text.Length = 12 Then
-            Dim d As Integer = check_digit(textBox.Text.Substring(0, 11))
-            Me.LabelDigit.Text = CStr(d)
+            Me.LabelDigit.Text = CStr(check_digit(textBox.Text.Substring(0, 11)))
         End If
         textBox.BackColor = LOST_COLOR
     End Sub

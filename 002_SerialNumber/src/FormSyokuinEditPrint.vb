@@ -160,8 +160,7 @@ Public Class FormSyokuinEditPrint
                         ' just as an empty one does. The decrypted number goes into the cell as
                         ' plain text.
                         If dr("MY_NUMBER").ToString <> "" Then
-                            Dim myNumber As String = ClassEncrypt.DecryptString(dr("MY_NUMBER").ToString)
-                            XlsReports.Cell("**職員個人番号").Value = myNumber
+                            XlsReports.Cell("**職員個人番号").Value = ClassEncrypt.DecryptString(dr("MY_NUMBER").ToString)
                         End If
 
                         Dim haigusya_koujo As Integer
