@@ -185,13 +185,13 @@ Partial Public Class FormSyokuinEdit
     ''' Linear search on ComboItem.Data. It returns -1 when the ID is not listed, and that clears
     ''' the selection.
     ''' </summary>
-    Private Function SetComboIndex(ByVal cmd As ComboBox, _
+    Private Function SetComboIndex(ByVal cmb As ComboBox, _
                                    ByVal ID As Integer) As Integer
 
         Dim rtnIndex As Integer = -1
         Dim item As ComboItem
-        For Index As Integer = 0 To cmd.Items.Count - 1
-            item = cmd.Items.Item(Index)
+        For Index As Integer = 0 To cmb.Items.Count - 1
+            item = cmb.Items.Item(Index)
             If item.Data = ID Then
                 rtnIndex = Index
                 Exit For
