@@ -213,8 +213,8 @@ Public Class FormSyokuinEditPrint
                         '扶養親族情報
                         '*******************
                         Dim fuyou_cnt As Integer = 0
-                        Dim toku_cnt As Integer = 0
-                        Dim nenshao_index As Integer = 0
+                        Dim nensyou_cnt As Integer = 0
+                        Dim nensyou_index As Integer = 0
                         Dim fuyou_index As Integer = 0
                         sql = New Text.StringBuilder
                         sql.AppendLine("SELECT")
@@ -239,32 +239,32 @@ Public Class FormSyokuinEditPrint
                                     ' The third argument is a row offset below the template's
                                     ' marker cell. The template needs one prepared row per
                                     ' dependant in each block.
-                                    XlsReports.Cell("**年少氏名", 0, nenshao_index).Value = drKazoku("KAZOKU_NAME").ToString
-                                    XlsReports.Cell("**年少フリガナ", 0, nenshao_index).Value = StrConv(drKazoku("KAZOKU_FURIGANA").ToString, VbStrConv.Wide Or VbStrConv.Katakana, 0)
+                                    XlsReports.Cell("**年少氏名", 0, nensyou_index).Value = drKazoku("KAZOKU_NAME").ToString
+                                    XlsReports.Cell("**年少フリガナ", 0, nensyou_index).Value = StrConv(drKazoku("KAZOKU_FURIGANA").ToString, VbStrConv.Wide Or VbStrConv.Katakana, 0)
                                     If IsDate(drKazoku("KAZOKU_BIRTH_DAY")) Then
-                                        XlsReports.Cell("**年少生年月日", 0, nenshao_index).Value = ConvertWarekiDate(CDate(drKazoku("KAZOKU_BIRTH_DAY")), True, False)
+                                        XlsReports.Cell("**年少生年月日", 0, nensyou_index).Value = ConvertWarekiDate(CDate(drKazoku("KAZOKU_BIRTH_DAY")), True, False)
                                     End If
                                     Select Case If(IsNumeric(drKazoku("KAZOKU_SYOUGAI")), CInt(drKazoku("KAZOKU_SYOUGAI")), 0)
                                         Case enumSyougai.Ippan
-                                            XlsReports.Cell("**年少障害", 0, nenshao_index).Value = "○"
+                                            XlsReports.Cell("**年少障害", 0, nensyou_index).Value = "○"
                                         Case enumSyougai.Tokubetu
-                                            XlsReports.Cell("**年少特別障害", 0, nenshao_index).Value = "○"
+                                            XlsReports.Cell("**年少特別障害", 0, nensyou_index).Value = "○"
                                     End Select
                                     If IsNumeric(drKazoku("KAZOKU_HI_KYOJU")) AndAlso CInt(drKazoku("KAZOKU_HI_KYOJU")) = 1 Then
-                                        XlsReports.Cell("**年少非居住者", 0, nenshao_index).Value = "○"
+                                        XlsReports.Cell("**年少非居住者", 0, nensyou_index).Value = "○"
                                     End If
                                     If drKazoku("KAZOKU_MY_NUMBER").ToString <> "" Then
-                                        XlsReports.Cell("**年少個人番号", 0, nenshao_index).Value = ClassEncrypt.DecryptString(drKazoku("KAZOKU_MY_NUMBER").ToString)
+                                        XlsReports.Cell("**年少個人番号", 0, nensyou_index).Value = ClassEncrypt.DecryptString(drKazoku("KAZOKU_MY_NUMBER").ToString)
                                     End If
 
                                     If IsNumeric(drKazoku("KAZOKU_TAISYOUGAI")) AndAlso CInt(drKazoku("KAZOKU_TAISYOUGAI")) = 1 Then
-                                        XlsReports.Cell("**年少対象外", 0, nenshao_index).Value = "○"
+                                        XlsReports.Cell("**年少対象外", 0, nensyou_index).Value = "○"
                                     Else
                                         ' Counts the 年少 dependants that are not excluded. The
                                         ' total is printed as **年少人数.
-                                        toku_cnt = toku_cnt + 1
+                                        nensyou_cnt = nensyou_cnt + 1
                                     End If
-                                    nenshao_index = nenshao_index + 1
+                                    nensyou_index = nensyou_index + 1
                                 Else
                                     XlsReports.Cell("**扶養氏名", 0, fuyou_index).Value = drKazoku("KAZOKU_NAME").ToString
                                     XlsReports.Cell("**扶養フリガナ", 0, fuyou_index).Value = StrConv(drKazoku("KAZOKU_FURIGANA").ToString, VbStrConv.Wide Or VbStrConv.Katakana, 0)
@@ -309,8 +309,8 @@ Public Class FormSyokuinEditPrint
                             If fuyou_cnt > 0 Then
                                 XlsReports.Cell("**扶養人数").Value = fuyou_cnt
                             End If
-                            If toku_cnt > 0 Then
-                                XlsReports.Cell("**年少人数").Value = toku_cnt
+                            If nensyou_cnt > 0 Then
+                                XlsReports.Cell("**年少人数").Value = nensyou_cnt
                             End If
                         Finally
                             ' Closed in Finally, so the family reader is released even when a cell
