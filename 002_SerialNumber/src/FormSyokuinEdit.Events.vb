@@ -361,19 +361,19 @@ Partial Public Class FormSyokuinEdit
                 ' The grid reuses one editing text box for every text cell. The KeyPress filters
                 ' are removed first so they don't pile up or carry one column's filter into
                 ' another. Removing a handler that was never added does nothing.
-                RemoveHandler txtbx.KeyPress, AddressOf dataGridViewTextBoxHirakana_KeyPress
+                RemoveHandler txtbx.KeyPress, AddressOf dataGridViewTextBoxHiragana_KeyPress
                 RemoveHandler txtbx.KeyPress, AddressOf dataGridViewTextBoxNumeric_KeyPress
                 RemoveHandler txtbx.KeyPress, AddressOf dataGridViewTextBoxDate_KeyPress
                 Select Case grid.CurrentCell.ColumnIndex
                     Case enumGridKazoku.Name
-                        AddHandler txtbx.KeyPress, AddressOf dataGridViewTextBoxHirakana_KeyPress
+                        AddHandler txtbx.KeyPress, AddressOf dataGridViewTextBoxHiragana_KeyPress
                         ' A new conversion object is made each time column 1 is edited. It is tied
                         ' to this editing control and to the column 2 cell of the same row. The
                         ' previous one is only disabled, in CellLeave.
                         KazokuYomiConv = New ImeYomiConversion(txtbx, grid.Item(enumGridKazoku.Furigana, grid.CurrentCell.RowIndex))
                         KazokuYomiConv.Enabled = True
                     Case enumGridKazoku.Furigana
-                        AddHandler txtbx.KeyPress, AddressOf dataGridViewTextBoxHirakana_KeyPress
+                        AddHandler txtbx.KeyPress, AddressOf dataGridViewTextBoxHiragana_KeyPress
                     Case enumGridKazoku.MyNumber
                         AddHandler txtbx.KeyPress, AddressOf dataGridViewTextBoxNumeric_KeyPress
                     Case enumGridKazoku.BirthDay
@@ -387,7 +387,7 @@ Partial Public Class FormSyokuinEdit
         Dim cb As DataGridViewComboBoxEditingControl = DirectCast(sender, DataGridViewComboBoxEditingControl)
     End Sub
 
-    Private Sub dataGridViewTextBoxHirakana_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub dataGridViewTextBoxHiragana_KeyPress(sender As Object, e As KeyPressEventArgs)
         Dim txtbx As TextBox = DirectCast(sender, TextBox)
         ' Keys past the box's maximum length are dropped.
         If IsMaxLength(txtbx, e.KeyChar) = vbNullChar Then
