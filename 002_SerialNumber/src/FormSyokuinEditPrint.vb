@@ -160,8 +160,7 @@ Public Class FormSyokuinEditPrint
                         ' just as an empty one does. The decrypted number goes into the cell as
                         ' plain text.
                         If dr("MY_NUMBER").ToString <> "" Then
-                            Dim myNumber As String = ClassEncrypt.DecryptString(dr("MY_NUMBER").ToString)
-                            XlsReports.Cell("**職員個人番号").Value = myNumber
+                            XlsReports.Cell("**職員個人番号").Value = ClassEncrypt.DecryptString(dr("MY_NUMBER").ToString)
                         End If
 
                         Dim haigusya_koujo As Integer
@@ -171,7 +170,7 @@ Public Class FormSyokuinEditPrint
                         ' In this ledger the spouse block is filled only for codes 2 and 3. Any
                         ' other code leaves every spouse cell blank.
                         Select Case haigusya_koujo
-                            Case 2, 3
+                            Case enumHaigusyaKoujo.HaigusyaKoujo, enumHaigusyaKoujo.TokubetsuKoujo
                                 '通常の配偶者控除  and 配偶者特別控除
                                 '*******************
                                 '配偶者情報
@@ -180,25 +179,25 @@ Public Class FormSyokuinEditPrint
                                 If IsDate(dr("HAIGUSYA_BIRTH_DAY")) Then
                                     XlsReports.Cell("**配偶者生年月日").Value = ConvertWarekiDate(CDate(dr("HAIGUSYA_BIRTH_DAY")), True, False)
                                 End If
-                                If haigusya_koujo = 2 Then
+                                If haigusya_koujo = enumHaigusyaKoujo.HaigusyaKoujo Then
                                     XlsReports.Cell("**配偶者控除").Value = "○"
                                 End If
-                                If haigusya_koujo = 3 Then
+                                If haigusya_koujo = enumHaigusyaKoujo.TokubetsuKoujo Then
                                     XlsReports.Cell("**配偶者特別控除").Value = "○"
                                 End If
                                 ' Stays 0 unless the senior flag is exactly 1.
                                 ' GetHaigusyaPrintName uses it together with the deduction code.
                                 Dim roujin As Integer = 0
-                                If IsNumeric(dr("HAIGUSYA_ROUJIN")) AndAlso CInt(dr("HAIGUSYA_ROUJIN")) = 1 Then
+                                If IsNumeric(dr("HAIGUSYA_ROUJIN")) AndAlso CInt(dr("HAIGUSYA_ROUJIN")) = enumHaigusyaRoujinKubun.Roujin Then
                                     roujin = CInt(dr("HAIGUSYA_ROUJIN"))
                                     XlsReports.Cell("**配偶者老人").Value = "○"
                                 End If
                                 ' Disability code 1 marks 障害 and code 2 marks 特別障害, so at most one
                                 ' of the two boxes is marked.
-                                If IsNumeric(dr("HAIGUSYA_SYOUGAI")) AndAlso CInt(dr("HAIGUSYA_SYOUGAI")) = 1 Then
+                                If IsNumeric(dr("HAIGUSYA_SYOUGAI")) AndAlso CInt(dr("HAIGUSYA_SYOUGAI")) = enumSyougai.Ippan Then
                                     XlsReports.Cell("**配偶者障害").Value = "○"
                                 End If
-                                If IsNumeric(dr("HAIGUSYA_SYOUGAI")) AndAlso CInt(dr("HAIGUSYA_SYOUGAI")) = 2 Then
+                                If IsNumeric(dr("HAIGUSYA_SYOUGAI")) AndAlso CInt(dr("HAIGUSYA_SYOUGAI")) = enumSyougai.Tokubetu Then
                                     XlsReports.Cell("**配偶者特別障害").Value = "○"
                                 End If
                                 If IsNumeric(dr("HAIGUSYA_HI_KYOJU")) AndAlso CInt(dr("HAIGUSYA_HI_KYOJU")) = 1 Then
@@ -214,8 +213,8 @@ Public Class FormSyokuinEditPrint
                         '扶養親族情報
                         '*******************
                         Dim fuyou_cnt As Integer = 0
-                        Dim toku_cnt As Integer = 0
-                        Dim nenshao_index As Integer = 0
+                        Dim nensyou_cnt As Integer = 0
+                        Dim nensyou_index As Integer = 0
                         Dim fuyou_index As Integer = 0
                         sql = New Text.StringBuilder
                         sql.AppendLine("SELECT")
@@ -236,58 +235,58 @@ Public Class FormSyokuinEditPrint
                                 '
                                 '扶養
                                 '年少未満
-                                If IsNumeric(drKazoku("KAZOKU_FUYOU")) AndAlso CInt(drKazoku("KAZOKU_FUYOU")) = 3 Then
+                                If IsNumeric(drKazoku("KAZOKU_FUYOU")) AndAlso CInt(drKazoku("KAZOKU_FUYOU")) = enumFuyouKubun.Nensyou Then
                                     ' The third argument is a row offset below the template's
                                     ' marker cell. The template needs one prepared row per
                                     ' dependant in each block.
-                                    XlsReports.Cell("**年少氏名", 0, nenshao_index).Value = drKazoku("KAZOKU_NAME").ToString
-                                    XlsReports.Cell("**年少フリガナ", 0, nenshao_index).Value = StrConv(drKazoku("KAZOKU_FURIGANA").ToString, VbStrConv.Wide Or VbStrConv.Katakana, 0)
+                                    XlsReports.Cell("**年少氏名", 0, nensyou_index).Value = drKazoku("KAZOKU_NAME").ToString
+                                    XlsReports.Cell("**年少フリガナ", 0, nensyou_index).Value = StrConv(drKazoku("KAZOKU_FURIGANA").ToString, VbStrConv.Wide Or VbStrConv.Katakana, 0)
                                     If IsDate(drKazoku("KAZOKU_BIRTH_DAY")) Then
-                                        XlsReports.Cell("**年少生年月日", 0, nenshao_index).Value = ConvertWarekiDate(CDate(drKazoku("KAZOKU_BIRTH_DAY")), True, False)
+                                        XlsReports.Cell("**年少生年月日", 0, nensyou_index).Value = ConvertWarekiDate(CDate(drKazoku("KAZOKU_BIRTH_DAY")), True, False)
                                     End If
                                     Select Case If(IsNumeric(drKazoku("KAZOKU_SYOUGAI")), CInt(drKazoku("KAZOKU_SYOUGAI")), 0)
-                                        Case 1
-                                            XlsReports.Cell("**年少障害", 0, nenshao_index).Value = "○"
-                                        Case 2
-                                            XlsReports.Cell("**年少特別障害", 0, nenshao_index).Value = "○"
+                                        Case enumSyougai.Ippan
+                                            XlsReports.Cell("**年少障害", 0, nensyou_index).Value = "○"
+                                        Case enumSyougai.Tokubetu
+                                            XlsReports.Cell("**年少特別障害", 0, nensyou_index).Value = "○"
                                     End Select
                                     If IsNumeric(drKazoku("KAZOKU_HI_KYOJU")) AndAlso CInt(drKazoku("KAZOKU_HI_KYOJU")) = 1 Then
-                                        XlsReports.Cell("**年少非居住者", 0, nenshao_index).Value = "○"
+                                        XlsReports.Cell("**年少非居住者", 0, nensyou_index).Value = "○"
                                     End If
                                     If drKazoku("KAZOKU_MY_NUMBER").ToString <> "" Then
-                                        XlsReports.Cell("**年少個人番号", 0, nenshao_index).Value = ClassEncrypt.DecryptString(drKazoku("KAZOKU_MY_NUMBER").ToString)
+                                        XlsReports.Cell("**年少個人番号", 0, nensyou_index).Value = ClassEncrypt.DecryptString(drKazoku("KAZOKU_MY_NUMBER").ToString)
                                     End If
 
                                     If IsNumeric(drKazoku("KAZOKU_TAISYOUGAI")) AndAlso CInt(drKazoku("KAZOKU_TAISYOUGAI")) = 1 Then
-                                        XlsReports.Cell("**年少対象外", 0, nenshao_index).Value = "○"
+                                        XlsReports.Cell("**年少対象外", 0, nensyou_index).Value = "○"
                                     Else
                                         ' Counts the 年少 dependants that are not excluded. The
                                         ' total is printed as **年少人数.
-                                        toku_cnt = toku_cnt + 1
+                                        nensyou_cnt = nensyou_cnt + 1
                                     End If
-                                    nenshao_index = nenshao_index + 1
+                                    nensyou_index = nensyou_index + 1
                                 Else
                                     XlsReports.Cell("**扶養氏名", 0, fuyou_index).Value = drKazoku("KAZOKU_NAME").ToString
                                     XlsReports.Cell("**扶養フリガナ", 0, fuyou_index).Value = StrConv(drKazoku("KAZOKU_FURIGANA").ToString, VbStrConv.Wide Or VbStrConv.Katakana, 0)
                                     If IsDate(drKazoku("KAZOKU_BIRTH_DAY")) Then
                                         XlsReports.Cell("**扶養生年月日", 0, fuyou_index).Value = ConvertWarekiDate(CDate(drKazoku("KAZOKU_BIRTH_DAY")), True, False)
                                     End If
-                                    If IsNumeric(drKazoku("KAZOKU_DOUKYO")) AndAlso CInt(drKazoku("KAZOKU_DOUKYO")) = 1 Then
+                                    If IsNumeric(drKazoku("KAZOKU_DOUKYO")) AndAlso CInt(drKazoku("KAZOKU_DOUKYO")) = enumDoukyo.Ari Then
                                         XlsReports.Cell("**扶養同居", 0, fuyou_index).Value = "○"
                                     End If
                                     ' FUYOU 2 marks 特定 and 1 marks 老人. Any other value leaves both
                                     ' boxes empty.
                                     Select Case If(IsNumeric(drKazoku("KAZOKU_FUYOU")), CInt(drKazoku("KAZOKU_FUYOU")), 0)
-                                        Case 2
+                                        Case enumFuyouKubun.Tokutei
                                             XlsReports.Cell("**扶養特定", 0, fuyou_index).Value = "○"
-                                        Case 1
+                                        Case enumFuyouKubun.Roujin
                                             XlsReports.Cell("**扶養老人", 0, fuyou_index).Value = "○"
                                     End Select
 
                                     Select Case If(IsNumeric(drKazoku("KAZOKU_SYOUGAI")), CInt(drKazoku("KAZOKU_SYOUGAI")), 0)
-                                        Case 1
+                                        Case enumSyougai.Ippan
                                             XlsReports.Cell("**扶養障害", 0, fuyou_index).Value = "○"
-                                        Case 2
+                                        Case enumSyougai.Tokubetu
                                             XlsReports.Cell("**扶養特別障害", 0, fuyou_index).Value = "○"
                                     End Select
                                     If IsNumeric(drKazoku("KAZOKU_HI_KYOJU")) AndAlso CInt(drKazoku("KAZOKU_HI_KYOJU")) = 1 Then
@@ -310,8 +309,8 @@ Public Class FormSyokuinEditPrint
                             If fuyou_cnt > 0 Then
                                 XlsReports.Cell("**扶養人数").Value = fuyou_cnt
                             End If
-                            If toku_cnt > 0 Then
-                                XlsReports.Cell("**年少人数").Value = toku_cnt
+                            If nensyou_cnt > 0 Then
+                                XlsReports.Cell("**年少人数").Value = nensyou_cnt
                             End If
                         Finally
                             ' Closed in Finally, so the family reader is released even when a cell
@@ -480,13 +479,13 @@ Public Class FormSyokuinEditPrint
                         Dim isKariNumberCard As Boolean = False
                         If IsNumeric(dr("NUMBER_KAKUNIN_NO")) Then
                             Select Case CInt(dr("NUMBER_KAKUNIN_NO"))
-                                Case 2
+                                Case enumNumberKakunin.MyNumberTutiCard
                                     XlsReports.Cell("**個人番号通知").Value = "■"
                                     isKariNumberCard = True
-                                Case 3
+                                Case enumNumberKakunin.JuminHyou
                                     XlsReports.Cell("**住民票").Value = "■"
                                     isKariNumberCard = True
-                                Case 1
+                                Case enumNumberKakunin.MyNumberCard
                                     XlsReports.Cell("**通知カード").Value = "■"
                             End Select
                         End If
@@ -502,17 +501,17 @@ Public Class FormSyokuinEditPrint
                         ' code 6 also prints the free-text comment.
                         If isKariNumberCard AndAlso IsNumeric(dr("MIMOTO_KAKUNIN_NO_1")) Then
                             Select Case CInt(dr("MIMOTO_KAKUNIN_NO_1"))
-                                Case 1
+                                Case enumMimotoKakunin.UntenMenkyo
                                     XlsReports.Cell("**運転免許証").Value = "■"
-                                Case 2
+                                Case enumMimotoKakunin.PassPort
                                     XlsReports.Cell("**パスポート").Value = "■"
-                                Case 3
+                                Case enumMimotoKakunin.SyougaisyaNote
                                     XlsReports.Cell("**障害者手帳").Value = "■"
-                                Case 4
+                                Case enumMimotoKakunin.ZairyuCard
                                     XlsReports.Cell("**在留カード").Value = "■"
-                                Case 5
+                                Case enumMimotoKakunin.GakuseiCard
                                     XlsReports.Cell("**学生証").Value = "■"
-                                Case 6
+                                Case enumMimotoKakunin.Sonota
                                     XlsReports.Cell("**その他確認").Value = "■"
                                     XlsReports.Cell("**その他確認コメント").Value = dr("MIMOTO_KAKUNIN_1").ToString
                             End Select

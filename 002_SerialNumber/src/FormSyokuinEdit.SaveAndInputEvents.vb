@@ -90,7 +90,7 @@ Partial Public Class FormSyokuinEdit
                 ' The free-text reason is kept only for identity type 6, the only type for which
                 ' ComboBoxIdent_SelectedIndexChanged enables that text box. Any other type stores
                 ' NULL.
-                If item.Data = 6 Then
+                If item.Data = enumMimotoKakunin.Sonota Then
                     command.Parameters("@MIMOTO_KAKUNIN_1").Value = Me.TextBoxMimotoSonota.Text
                 Else
                     command.Parameters("@MIMOTO_KAKUNIN_1").Value = DBNull.Value
@@ -135,8 +135,7 @@ Partial Public Class FormSyokuinEdit
                 command.Parameters("@NUMBER_MIKAKUNIN").Value = DBNull.Value
             End If
 
-            Dim koujo As Integer = GetHaigusyaKoujo()
-            command.Parameters("@HAIGUSYA_KOUJO").Value = koujo
+            command.Parameters("@HAIGUSYA_KOUJO").Value = GetHaigusyaKoujo()
             If Me.TextBoxHaigusyaName.Text.Trim() <> "" Then
                 command.Parameters("@HAIGUSYA_NAME").Value = Me.TextBoxHaigusyaName.Text
             Else
@@ -249,8 +248,8 @@ Partial Public Class FormSyokuinEdit
         ' OLE DB binds parameters by position, not by name, so these Add calls must stay in the
         ' same order as the placeholders in the VALUES list above. Only the two key values are set
         ' here; the other parameters are filled for each grid row.
-        command.Parameters.Add("@SYOKUIN_ID", OleDbType.Integer).Value = CInt(_syokuinID)
-        command.Parameters.Add("@SYOKUIN_BIRTH_DAY", OleDbType.Date).Value = CDate(_birthDay)
+        command.Parameters.Add("@SYOKUIN_ID", OleDbType.Integer).Value = _syokuinID
+        command.Parameters.Add("@SYOKUIN_BIRTH_DAY", OleDbType.Date).Value = _birthDay
         command.Parameters.Add("@KAZOKU_TAISYOUGAI", OleDbType.Integer)
         command.Parameters.Add("@KAZOKU_NO", OleDbType.Integer)
         command.Parameters.Add("@KAZOKU_NAME", OleDbType.VarChar)
@@ -293,8 +292,8 @@ Partial Public Class FormSyokuinEdit
             ' must match the values used in the inserts below.
             text.AppendLine("  AND SYOKUIN_BIRTH_DAY = @SYOKUIN_BIRTH_DAY")
             command = New OleDbCommand(text.ToString(), DB_NUMBER.DBNumber, trans)
-            command.Parameters.Add("@SYOKUIN_ID", OleDbType.Integer).Value = CInt(_syokuinID)
-            command.Parameters.Add("@SYOKUIN_BIRTH_DAY", OleDbType.Date).Value = CDate(_birthDay)
+            command.Parameters.Add("@SYOKUIN_ID", OleDbType.Integer).Value = _syokuinID
+            command.Parameters.Add("@SYOKUIN_BIRTH_DAY", OleDbType.Date).Value = _birthDay
             command.ExecuteNonQuery()
 
             command = InsertSQLSyokuinKazoku(trans)
@@ -307,61 +306,61 @@ Partial Public Class FormSyokuinEdit
                 If row.IsNewRow Then
                     Continue For
                 End If
-                If row.Cells(0).Value Is Nothing Then   'Noneの時、bit列は Nothing
+                If row.Cells(enumGridKazoku.TaisyouGai).Value Is Nothing Then   'Noneの時、bit列は Nothing
                     command.Parameters("@KAZOKU_TAISYOUGAI").Value = 0
                 Else
-                    command.Parameters("@KAZOKU_TAISYOUGAI").Value = row.Cells(0).Value
+                    command.Parameters("@KAZOKU_TAISYOUGAI").Value = row.Cells(enumGridKazoku.TaisyouGai).Value
                 End If
                 command.Parameters("@KAZOKU_NO").Value = no
                 ' The name and furigana cells must hold a value. Calling ToString on an empty cell
                 ' throws, and the whole family save is rolled back.
-                command.Parameters("@KAZOKU_NAME").Value = row.Cells(1).Value.ToString()
+                command.Parameters("@KAZOKU_NAME").Value = row.Cells(enumGridKazoku.Name).Value.ToString()
                 ' Stores the reading as full-width katakana whatever the user typed, e.g. hiragana
                 ' or half-width kana.
-                command.Parameters("@KAZOKU_FURIGANA").Value = StrConv(row.Cells(2).Value.ToString(), VbStrConv.Wide Or VbStrConv.Katakana)
-                Dim id As Integer = InputDateToInteger(If(row.Cells(3).Value Is Nothing, "", row.Cells(3).Value))
+                command.Parameters("@KAZOKU_FURIGANA").Value = StrConv(row.Cells(enumGridKazoku.Furigana).Value.ToString(), VbStrConv.Wide Or VbStrConv.Katakana)
+                Dim id As Integer = InputDateToInteger(If(row.Cells(enumGridKazoku.BirthDay).Value Is Nothing, "", row.Cells(enumGridKazoku.BirthDay).Value))
                 If id > 0 Then
                     command.Parameters("@KAZOKU_BIRTH_DAY").Value = New Date(id \ 10000, id \ 100 Mod 100, id Mod 100)
                 Else
                     command.Parameters("@KAZOKU_BIRTH_DAY").Value = DBNull.Value
                 End If
-                If row.Cells(4).Value Is Nothing Then
+                If row.Cells(enumGridKazoku.TudukiGara).Value Is Nothing Then
                     command.Parameters("@KAZOKU_TUDUKI").Value = DBNull.Value
                 Else
-                    command.Parameters("@KAZOKU_TUDUKI").Value = row.Cells(4).Value
+                    command.Parameters("@KAZOKU_TUDUKI").Value = row.Cells(enumGridKazoku.TudukiGara).Value
                 End If
-                If row.Cells(5).Value IsNot Nothing Then
-                    With CType(row.Cells(5).Value, ModuleComboListBox.ComboCellItem)
+                If row.Cells(enumGridKazoku.FuyouKubun).Value IsNot Nothing Then
+                    With CType(row.Cells(enumGridKazoku.FuyouKubun).Value, ModuleComboListBox.ComboCellItem)
                         command.Parameters("@KAZOKU_FUYOU").Value = .Data
                     End With
                 Else
                     command.Parameters("@KAZOKU_FUYOU").Value = DBNull.Value
                 End If
-                If row.Cells(6).Value IsNot Nothing Then
-                    With CType(row.Cells(6).Value, ModuleComboListBox.ComboCellItem)
+                If row.Cells(enumGridKazoku.Syougai).Value IsNot Nothing Then
+                    With CType(row.Cells(enumGridKazoku.Syougai).Value, ModuleComboListBox.ComboCellItem)
                         command.Parameters("@KAZOKU_SYOUGAI").Value = .Data
                     End With
                 Else
                     command.Parameters("@KAZOKU_SYOUGAI").Value = DBNull.Value
                 End If
-                If row.Cells(7).Value IsNot Nothing Then
-                    With CType(row.Cells(7).Value, ModuleComboListBox.ComboCellItem)
+                If row.Cells(enumGridKazoku.Doukyo).Value IsNot Nothing Then
+                    With CType(row.Cells(enumGridKazoku.Doukyo).Value, ModuleComboListBox.ComboCellItem)
                         command.Parameters("@KAZOKU_DOUKYO").Value = .Data
                     End With
                 Else
                     command.Parameters("@KAZOKU_DOUKYO").Value = DBNull.Value
                 End If
-                If row.Cells(8).Value Is Nothing Then   'Noneの時、bit列は Nothing
+                If row.Cells(enumGridKazoku.HiKyojusya).Value Is Nothing Then   'Noneの時、bit列は Nothing
                     command.Parameters("@KAZOKU_HI_KYOJU").Value = 0
                 Else
-                    command.Parameters("@KAZOKU_HI_KYOJU").Value = row.Cells(8).Value
+                    command.Parameters("@KAZOKU_HI_KYOJU").Value = row.Cells(enumGridKazoku.HiKyojusya).Value
                 End If
-                If row.Cells(9).Value Is Nothing Then
+                If row.Cells(enumGridKazoku.MyNumber).Value Is Nothing Then
                     command.Parameters("@KAZOKU_MY_NUMBER").Value = DBNull.Value
                 Else
                     ' Family personal numbers are stored only in encrypted form. An empty cell is
                     ' stored as NULL.
-                    command.Parameters("@KAZOKU_MY_NUMBER").Value = ClassEncrypt.EncryptString(CStr(row.Cells(9).Value))
+                    command.Parameters("@KAZOKU_MY_NUMBER").Value = ClassEncrypt.EncryptString(CStr(row.Cells(enumGridKazoku.MyNumber).Value))
                 End If
 
                 command.ExecuteNonQuery()
@@ -479,8 +478,7 @@ Partial Public Class FormSyokuinEdit
         ' The check digit is worked out from the first 11 digits only when exactly 12 digits are
         ' entered. Otherwise LabelDigit keeps its previous value.
         If IsNumeric(textBox.Text) AndAlso textBox.Text.Length = 12 Then
-            Dim d As Integer = check_digit(textBox.Text.Substring(0, 11))
-            Me.LabelDigit.Text = CStr(d)
+            Me.LabelDigit.Text = CStr(check_digit(textBox.Text.Substring(0, 11)))
         End If
         textBox.BackColor = LOST_COLOR
     End Sub
@@ -542,14 +540,14 @@ Partial Public Class FormSyokuinEdit
         ' When nothing is selected, the enabled states are left as they are.
         If combobox.SelectedIndex >= 0 Then
             Dim item As ModuleComboListBox.ComboItem = DirectCast(combobox.Items(combobox.SelectedIndex), ModuleComboListBox.ComboItem)
-            If item.Data = 6 Then
+            If item.Data = enumMimotoKakunin.Sonota Then
                 Me.TextBoxMimotoSonota.Enabled = True
             Else
                 Me.TextBoxMimotoSonota.Enabled = False
             End If
             ' Type 7 enables the panel and the controls set by MimotoEnable. Any other type
             ' disables them.
-            If item.Data = 7 Then
+            If item.Data = enumMimotoKakunin.NoMibunSyoumei Then
                 Me.PanelNoMimotoKakunin.Enabled = True
                 Me.MimotoEnable(True)
             Else

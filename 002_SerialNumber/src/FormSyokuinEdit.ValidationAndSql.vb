@@ -61,7 +61,7 @@ Partial Public Class FormSyokuinEdit
         Dim CmbMimoto As ModuleComboListBox.ComboItem = GetComboKakunin(ComboBoxIdent)
         ' CmbMimoto may be Nothing, and then no check is made. Only the item whose Data is 6
         ' requires the free-text field.
-        If Not CmbMimoto Is Nothing AndAlso CmbMimoto.Data = 6 Then
+        If Not CmbMimoto Is Nothing AndAlso CmbMimoto.Data = enumMimotoKakunin.Sonota Then
             If TextBoxMimotoSonota.Text.Trim = "" Then
                 TextBoxMimotoSonota.Focus()
                 MessageBox.Show(Me, "身元確認手段のその他を入力してください。", Me.Text, _
@@ -112,15 +112,15 @@ Partial Public Class FormSyokuinEdit
         ' the name, furigana and individual number that the messages refer to.
         For Each row As DataGridViewRow In gridKazoku.Rows
             If Not row Is Nothing AndAlso Not row.IsNewRow Then
-                If row.Cells(1).Value Is Nothing OrElse row.Cells(1).Value.ToString.Trim = "" Then
-                    row.Cells(1).Selected = True
+                If row.Cells(enumGridKazoku.Name).Value Is Nothing OrElse row.Cells(enumGridKazoku.Name).Value.ToString.Trim = "" Then
+                    row.Cells(enumGridKazoku.Name).Selected = True
                     gridKazoku.Focus()
                     MessageBox.Show(Me, "家族の氏名を入力してください。", Me.Text, _
                                 MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return False
                 End If
-                If row.Cells(2).Value Is Nothing OrElse row.Cells(2).Value.ToString.Trim = "" Then
-                    row.Cells(2).Selected = True
+                If row.Cells(enumGridKazoku.Furigana).Value Is Nothing OrElse row.Cells(enumGridKazoku.Furigana).Value.ToString.Trim = "" Then
+                    row.Cells(enumGridKazoku.Furigana).Selected = True
                     gridKazoku.Focus()
                     MessageBox.Show(Me, "家族のフリガナを入力してください。", Me.Text, _
                                 MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -130,10 +130,10 @@ Partial Public Class FormSyokuinEdit
                 Dim mynumber As String = ""
                 ' A Nothing cell counts as an empty number, which is allowed, just as for the
                 ' employee and the spouse.
-                If Not row.Cells(9).Value Is Nothing Then mynumber = row.Cells(9).Value.ToString
+                If Not row.Cells(enumGridKazoku.MyNumber).Value Is Nothing Then mynumber = row.Cells(enumGridKazoku.MyNumber).Value.ToString
                 If mynumber <> "" Then
                     If mynumber.Length <> 12 Then
-                        row.Cells(9).Selected = True
+                        row.Cells(enumGridKazoku.MyNumber).Selected = True
                         gridKazoku.Focus()
                         MessageBox.Show(Me, "家族の個人番号に誤りがあります。" & vbNewLine _
                                         & "１２桁で入力してください。", Me.Text, _
@@ -141,7 +141,7 @@ Partial Public Class FormSyokuinEdit
                         Return False
                     End If
                     If ModuleMyNumber.CheckMyNumber(mynumber) = False Then
-                        row.Cells(9).Selected = True
+                        row.Cells(enumGridKazoku.MyNumber).Selected = True
                         gridKazoku.Focus()
                         MessageBox.Show(Me, "家族の個人番号に誤りがあります。" & vbNewLine _
                                         & "入力を確認してください。", Me.Text, _
@@ -162,8 +162,8 @@ Partial Public Class FormSyokuinEdit
                 Return False
             End If
 
-            If CType(ComboBoxHaigusyaSyougai.SelectedItem, ModuleComboListBox.ComboItem).Data <> 1 AndAlso _
-                CType(ComboBoxHaigusyaSyougai.SelectedItem, ModuleComboListBox.ComboItem).Data <> 2 Then
+            If CType(ComboBoxHaigusyaSyougai.SelectedItem, ModuleComboListBox.ComboItem).Data <> enumSyougai.Ippan AndAlso _
+                CType(ComboBoxHaigusyaSyougai.SelectedItem, ModuleComboListBox.ComboItem).Data <> enumSyougai.Tokubetu Then
                 ComboBoxHaigusyaSyougai.Focus()
                 MessageBox.Show(Me, "同一生計配偶者は障害者の設定してください。", Me.Text, _
                                 MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -177,15 +177,15 @@ Partial Public Class FormSyokuinEdit
     Private Function GetHaigusyaKoujo() As Integer
         ' Returns 0 when no radio button is checked. Otherwise it returns 1 to 4 in the order
         ' none, deduction, special deduction, same household.
-        Dim ret As Integer = 0
+        Dim ret As Integer = enumHaigusyaKoujo.None
         If RadioButtonNoneHaigusyaKoujo.Checked = True Then
-            ret = 1
+            ret = enumHaigusyaKoujo.NoHaigusyaKoujo
         ElseIf RadioButtonHaigusyaKoujo.Checked Then
-            ret = 2
+            ret = enumHaigusyaKoujo.HaigusyaKoujo
         ElseIf RadioButtonHaigusyaTokubetsu.Checked Then
-            ret = 3
+            ret = enumHaigusyaKoujo.TokubetsuKoujo
         ElseIf RadioButtonHaigusyaDouitu.Checked Then
-            ret = 4
+            ret = enumHaigusyaKoujo.DouituSeikei
         End If
         Return ret
     End Function
